@@ -1,0 +1,50 @@
+Partial Class Main
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ViewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InputEditDataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents QueryDataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CreateReportsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OutputDataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton3 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TreeViewProjectView As System.Windows.Forms.TreeView
+    Friend WithEvents NewProjectToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenProjectToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CloseProjectToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CloseTabToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CloseAllTabsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RecentProjectsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRP1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRP2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRP3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRP4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ProjectViewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StartPageToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FacilityAndEmissionDataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AreawideRegionalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReceptorsegSchoolsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents EmissionSummariesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PrioritizationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents QualityAssuranceReportToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AreaSourcesEmissionReportToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExportDataForAirDispersionAnalysisToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents DatabaseUtilitiesToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents CreateAUserDefinedListToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents FacilityListToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents PollutantListToolStripMenuItem As ToolStripMenuItem
+End Class
