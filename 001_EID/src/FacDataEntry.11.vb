@@ -112,17 +112,6 @@ Partial Public Class FacDataEntry
         conn.Close()
     End Sub
 
-    ''' <summary>
-    ''' Adds the five facility key values in the order FACID, CO, AB, DIS, YEAR. Callers then append
-    ''' the record's own key, so the order must match the "?" order in their SQL.
-    ''' </summary>
-    Private Sub AddFacilityKeyParameters(cmd As OleDbCommand)
-        cmd.Parameters.AddWithValue("@FACID", FACID)
-        cmd.Parameters.AddWithValue("@CO", CO)
-        cmd.Parameters.AddWithValue("@AB", AB)
-        cmd.Parameters.AddWithValue("@DIS", DIS)
-        cmd.Parameters.AddWithValue("@YEAR", YEAR)
-    End Sub
 
     Private Sub ToolStripMenuItem3_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem3.Click
         Dim NewForm As New fdeReleaseSub

@@ -595,7 +595,7 @@ start_export_kml:
         SaveHARPKMLFile.DefaultExt = ".kml"
         SaveHARPKMLFile.AddExtension = True
         ' Cancelling the dialog ends the export without writing anything.
-        If SaveHARPKMLFile.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
+        If SaveHARPKMLFile.ShowDialog <> DialogResult.OK Then Exit Sub
         Dim FilePathName As String = SaveHARPKMLFile.FileName
         If GlobalFunctions.ChkIfFileExistsInProject(SaveHARPKMLFile.FileName) Then
 

@@ -497,17 +497,6 @@ Partial Public Class FacDataEntry
         MyReader.Close()
 
         ' The count shown covers both passes together.
-        StatusLabel4.Text = "Number of Records: " & ListView2.Items.Count
-        AltRowColor()
-
-    End Sub
-    ''' <summary>
-    ''' OLE DB ignores parameter names and binds by position to each "?". So these five must be
-    ''' added before any other key parameter, in the same FACID, CO, AB, DIS, YEAR order the WHERE
-    ''' or HAVING clauses list them.
-    ''' </summary>
-    Private Sub AddFacilityKeyParameters(ByVal command As OleDb.OleDbCommand)
-        command.Parameters.AddWithValue("@FACID", FACID)
         command.Parameters.AddWithValue("@CO", CO)
         command.Parameters.AddWithValue("@AB", AB)
         command.Parameters.AddWithValue("@DIS", DIS)

@@ -617,4 +617,12 @@ Partial Public Class FacDataEntry
         End If
     End Sub
 
+    Private Sub FacIDDataBind()
+    End Sub
+
+    Private Sub FacAddressDataBind()
+    End Sub
+
+    Private Sub FacContactDataBind()
+    End Sub
 End Class

@@ -706,4 +706,12 @@ Partial Public Class FacDataEntry
         mySettings.ShowDialog()
 
     End Sub
+    Private Sub updateFACSUB(ByVal CO As Integer)
+    End Sub
+
+    Private Sub updateSIC()
+    End Sub
+
+    Private Sub updateNAICS()
+    End Sub
 End Class

@@ -26,4 +26,13 @@ Partial Class FacDataEntry
             MyBase.Dispose(disposing)
         End Try
     End Sub
+
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.SuspendLayout()
+        Me.Name = "FacDataEntry"
+        Me.Text = "Facility Data Entry"
+        Me.ResumeLayout(False)
+    End Sub
 End Class

@@ -262,20 +262,6 @@ Partial Public Class FacDataEntry
 
     Public Shared DaPROP As OleDb.OleDbDataAdapter
 
-    'Bunch of variables to control pan, zoom, and guidelines
-
-    Private minX As Single,
-        minY As Single,
-        maxX As Single,
-        maxY As Single,
-        Zi As Integer,
-        panXInteraction,
-        panYInteraction,
-        zoomInteraction,
-        xGuide,
-        yGuide,
-        axisZoomInteraction
-
     Private LocalReceptorsOnly As Integer
 
 #Region "Pollutant Profile variables"

@@ -7,7 +7,6 @@ Public Class FixedTabControl
     Private Sub Initialize(sender As Object, e As EventArgs) Handles MyBase.HandleCreated
         SetWindowTheme(Handle, "", "")
     End Sub
-    Private Declare Function SetWindowTheme Lib "uxtheme.dll" (hWnd As IntPtr, Optional ByRef pszSubAppName As String = "", Optional ByRef pszSubIdList As String = "") As Integer
     Private Sub InitializeComponent()
         SuspendLayout()
         ResumeLayout(False)

@@ -1,31 +1,8 @@
 ''' <summary>
-''' Declarations for HARPGeoTrans.DLL, plus wrappers that return the library's status code. The
+''' Wrappers over the HARPGeoTrans functions (stubs/HARPGeoTrans) that return the library's status code. The
 ''' chained conversions treat 0 as success.
 ''' </summary>
 Module GeoTrans
-
-	Public Declare Function testa Lib "HARPGeoTrans.DLL" (ByVal x As Double, ByRef y As Double) As Long
-	Public Declare Function testb Lib "HARPGeoTrans.DLL" (ByVal UTMEast As Double, ByVal UTMNorth As Double, ByVal Zone As Long, ByRef AlbersEast As Long, ByRef AlbersNorth As Long) As Long
-	'  basic conversion functions
-	Public Declare Function AlbersUTMInit Lib "HARPGeoTrans.DLL" () As Long
-	Public Declare Function HARPInit Lib "HARPGeoTrans.DLL" () As Long
-	Public Declare Function UTM2Albers Lib "HARPGeoTrans.DLL" (ByVal UTMEast As Double, ByVal UTMNorth As Double, ByVal Zone As Integer, ByRef AlbersEast As Double, ByRef AlbersNorth As Double) As Long
-	Public Declare Function Albers2UTM Lib "HARPGeoTrans.DLL" (ByVal AlbersEast As Double, ByVal AlbersNorth As Double, ByVal TargetZone As Integer, ByRef UTMEast As Double, ByRef UTMNorth As Double, ByRef Zone As Integer) As Long
-	Public Declare Function UTM2Geo Lib "HARPGeoTrans.DLL" (ByVal UTMEast As Double, ByVal UTMNorth As Double, ByVal Zone As Integer, ByRef Latitude As Double, ByRef Longitude As Double) As Long
-	Public Declare Function Geo2UTM Lib "HARPGeoTrans.DLL" (ByVal Latitude As Double, ByVal Longitude As Double, ByVal TargetZone As Integer, ByRef UTMEast As Double, ByRef UTMNorth As Double, ByRef Zone As Integer) As Long
-	Public Declare Function Albers2Geo Lib "HARPGeoTrans.DLL" (ByVal AlbersEast As Double, ByVal AlbersNorth As Double, ByRef Latitude As Double, ByRef Longitude As Double) As Long
-	Public Declare Function Geo2Albers Lib "HARPGeoTrans.DLL" (ByVal Latitude As Double, ByVal Longitude As Double, ByRef AlbersEast As Double, ByRef AlbersNorth As Double) As Long
-	Public Declare Function Lambert2Geo Lib "HARPGeoTrans.DLL" (ByVal LambertEast As Double, ByVal LambertNorth As Double, ByRef Latitude As Double, ByRef Longitude As Double) As Long
-	Public Declare Function Geo2Lambert Lib "HARPGeoTrans.DLL" (ByVal Latitude As Double, ByVal Longitude As Double, ByRef LambertEast As Double, ByRef LambertNorth As Double) As Long
-
-	'  additional functions
-	Public Declare Function SetDatums Lib "HARPGeoTrans.DLL" (ByVal DatumInput As String, ByVal DatumOutput As String) As Long
-	Public Declare Function Geo2Geo Lib "HARPGeoTrans.DLL" (ByVal LatitudeInput As Double, ByVal LongitudeInput As Double, ByRef LatitudeOutput As Double, ByRef LongitudeOutput As Double) As Long
-	Public Declare Function UTM2UTM Lib "HARPGeoTrans.DLL" (ByVal UTMEastInput As Double, ByVal UTMNorthInput As Double, ByVal ZoneInput As Integer, ByRef UTMEastOutput As Double, ByRef UTMNorthOutput As Double, ByRef ZoneOutput As Integer) As Long
-	Public Declare Function Albers2Albers Lib "HARPGeoTrans.DLL" (ByVal AlbersEast As Double, ByVal AlbersNorth As Double, ByRef p2 As Double, ByRef p3 As Double) As Long
-	Public Declare Function SetDataPath Lib "HARPGeoTrans.DLL" (ByVal GeotransDataPath As String) As Long
-
-
 
 	''' <summary>
 	''' TargetZone and Zone are Long here but Integer in the native call. VB narrows them going in

@@ -6,8 +6,6 @@ Imports System.Xml
 
 Module GlobalFunctions
 
-    Public Declare Function InternetGetConnectedState Lib "wininet.dll" (ByRef Description As Integer, ByVal ReservedValue As Integer) As Boolean
-
 
     Public Structure Vector
         Dim x As Double

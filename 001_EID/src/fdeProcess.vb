@@ -62,7 +62,7 @@ Public Class fdeProcess
         fdeConnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
         fdeConnection.Open()
 
-        strSQL = "SELECT * FROM PROCESS WHERE FACID=" & FACID & " AND CO=" & CO & " AND AB='" & AB & "' AND DIS='" & DIS & "' AND YEAR=" & YEAR & " AND DEV=" & oldDEVID & " AND PROID=" & oldPROID
+        strSQL = "SELECT * FROM PROCESS WHERE FACID=" & FacDataEntry.FACID & " AND CO=" & FacDataEntry.CO & " AND AB='" & FacDataEntry.AB & "' AND DIS='" & FacDataEntry.DIS & "' AND YEAR=" & FacDataEntry.YEAR & " AND DEV=" & oldDEVID & " AND PROID=" & oldPROID
         SourcePROCESS = New OleDb.OleDbDataAdapter(strSQL, fdeConnection)
         newDT.Clear()
         SourcePROCESS.Fill(newDT)
@@ -79,7 +79,7 @@ Public Class fdeProcess
         SourcePROCESS.Update(newDT)
         newDT.AcceptChanges()
 
-        strSQL = "SELECT * FROM EMISSION WHERE FACID=" & FACID & " AND CO=" & CO & " AND AB='" & AB & "' AND DIS='" & DIS & "' AND YEAR=" & YEAR & " AND DEV=" & oldDEVID & " AND PROID=" & oldPROID
+        strSQL = "SELECT * FROM EMISSION WHERE FACID=" & FacDataEntry.FACID & " AND CO=" & FacDataEntry.CO & " AND AB='" & FacDataEntry.AB & "' AND DIS='" & FacDataEntry.DIS & "' AND YEAR=" & FacDataEntry.YEAR & " AND DEV=" & oldDEVID & " AND PROID=" & oldPROID
         SourceEMISSION = New OleDb.OleDbDataAdapter(strSQL, fdeConnection)
         newDT2.Clear()
         SourceEMISSION.Fill(newDT2)
@@ -96,7 +96,7 @@ Public Class fdeProcess
         SourceEMISSION.Update(newDT2)
         newDT2.AcceptChanges()
 
-        strSQL = "SELECT * FROM EXCESS WHERE FACID=" & FACID & " AND CO=" & CO & " AND AB='" & AB & "' AND DIS='" & DIS & "' AND YEAR=" & YEAR & " AND DEV=" & oldDEVID & " AND PROID=" & oldPROID
+        strSQL = "SELECT * FROM EXCESS WHERE FACID=" & FacDataEntry.FACID & " AND CO=" & FacDataEntry.CO & " AND AB='" & FacDataEntry.AB & "' AND DIS='" & FacDataEntry.DIS & "' AND YEAR=" & FacDataEntry.YEAR & " AND DEV=" & oldDEVID & " AND PROID=" & oldPROID
         SourceEXCESS = New OleDb.OleDbDataAdapter(strSQL, fdeConnection)
         newDT3.Clear()
         SourceEXCESS.Fill(newDT3)
@@ -116,11 +116,11 @@ Public Class fdeProcess
     End Sub
 
     Public Sub GetPROCESSTable()
-        If FACID = "" Then Exit Sub
+        If FacDataEntry.FACID = "" Then Exit Sub
         Dim strSQL As String = ""
         fdeConnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
         fdeConnection.Open()
-        strSQL = "SELECT * FROM PROCESS WHERE FACID=" & FACID & " AND CO=" & CO & " AND AB='" & AB & "' AND DIS='" & DIS & "' AND YEAR=" & YEAR
+        strSQL = "SELECT * FROM PROCESS WHERE FACID=" & FacDataEntry.FACID & " AND CO=" & FacDataEntry.CO & " AND AB='" & FacDataEntry.AB & "' AND DIS='" & FacDataEntry.DIS & "' AND YEAR=" & FacDataEntry.YEAR
         DaPROCESS = New OleDb.OleDbDataAdapter(strSQL, fdeConnection)
         DtPROCESS.Clear()
         DaPROCESS.Fill(DtPROCESS)
@@ -146,11 +146,11 @@ Public Class fdeProcess
             Com.Connection.Open()
             strSQL = ""
             strSQL = "DELETE * FROM EMISSION WHERE"
-            strSQL = strSQL & " FACID=" & FACID
-            strSQL = strSQL & " AND CO=" & CO
-            strSQL = strSQL & " AND AB='" & AB & "'"
-            strSQL = strSQL & " AND DIS='" & DIS & "'"
-            strSQL = strSQL & " AND YEAR=" & YEAR
+            strSQL = strSQL & " FACID=" & FacDataEntry.FACID
+            strSQL = strSQL & " AND CO=" & FacDataEntry.CO
+            strSQL = strSQL & " AND AB='" & FacDataEntry.AB & "'"
+            strSQL = strSQL & " AND DIS='" & FacDataEntry.DIS & "'"
+            strSQL = strSQL & " AND YEAR=" & FacDataEntry.YEAR
             strSQL = strSQL & " AND DEV=" & DEV
             strSQL = strSQL & " AND PROID=" & PRO
             Com.CommandText = strSQL
@@ -158,11 +158,11 @@ Public Class fdeProcess
 
             strSQL = ""
             strSQL = "DELETE * FROM EXCESS WHERE"
-            strSQL = strSQL & " FACID=" & FACID
-            strSQL = strSQL & " AND CO=" & CO
-            strSQL = strSQL & " AND AB='" & AB & "'"
-            strSQL = strSQL & " AND DIS='" & DIS & "'"
-            strSQL = strSQL & " AND YEAR=" & YEAR
+            strSQL = strSQL & " FACID=" & FacDataEntry.FACID
+            strSQL = strSQL & " AND CO=" & FacDataEntry.CO
+            strSQL = strSQL & " AND AB='" & FacDataEntry.AB & "'"
+            strSQL = strSQL & " AND DIS='" & FacDataEntry.DIS & "'"
+            strSQL = strSQL & " AND YEAR=" & FacDataEntry.YEAR
             strSQL = strSQL & " AND DEV=" & DEV
             strSQL = strSQL & " AND PROID=" & PRO
             Com.CommandText = strSQL
@@ -201,7 +201,7 @@ Public Class fdeProcess
         fdeConnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
         fdeConnection.Open()
 
-        strSQL = "SELECT * FROM PROCESS WHERE FACID=" & FACID & " AND CO=" & CO & " AND AB='" & AB & "' AND DIS='" & DIS & "' AND YEAR=" & YEAR & " AND DEV=" & sourceDEVID & " AND PROID=" & sourceProID
+        strSQL = "SELECT * FROM PROCESS WHERE FACID=" & FacDataEntry.FACID & " AND CO=" & FacDataEntry.CO & " AND AB='" & FacDataEntry.AB & "' AND DIS='" & FacDataEntry.DIS & "' AND YEAR=" & FacDataEntry.YEAR & " AND DEV=" & sourceDEVID & " AND PROID=" & sourceProID
         SourcePROCESSAdapter = New OleDb.OleDbDataAdapter(strSQL, fdeConnection)
         TmpPROCESS.Clear()
         SourcePROCESSAdapter.Fill(TmpPROCESS)
@@ -226,7 +226,7 @@ Public Class fdeProcess
         End If
 
         SavePROCESSData()
-        strSQL = "SELECT * FROM EMISSION WHERE FACID=" & FACID & " AND CO=" & CO & " AND AB='" & AB & "' AND DIS='" & DIS & "' AND YEAR=" & YEAR & " AND DEV=" & sourceDEVID & " AND PROID=" & sourceProID
+        strSQL = "SELECT * FROM EMISSION WHERE FACID=" & FacDataEntry.FACID & " AND CO=" & FacDataEntry.CO & " AND AB='" & FacDataEntry.AB & "' AND DIS='" & FacDataEntry.DIS & "' AND YEAR=" & FacDataEntry.YEAR & " AND DEV=" & sourceDEVID & " AND PROID=" & sourceProID
         SourceEMISSION = New OleDb.OleDbDataAdapter(strSQL, fdeConnection)
         TmpEMISSION.Clear()
         SourceEMISSION.Fill(TmpEMISSION)
@@ -235,7 +235,7 @@ Public Class fdeProcess
             TmpEMISSION.Columns(38).SetOrdinal(8)
         End If
 
-        strSQL = "SELECT * FROM EMISSION WHERE FACID=" & FACID & " AND CO=" & CO & " AND AB='" & AB & "' AND DIS='" & DIS & "' AND YEAR=" & YEAR & " AND DEV=" & sourceDEVID & " AND PROID=" & newProID
+        strSQL = "SELECT * FROM EMISSION WHERE FACID=" & FacDataEntry.FACID & " AND CO=" & FacDataEntry.CO & " AND AB='" & FacDataEntry.AB & "' AND DIS='" & FacDataEntry.DIS & "' AND YEAR=" & FacDataEntry.YEAR & " AND DEV=" & sourceDEVID & " AND PROID=" & newProID
         SourceEMISSION2 = New OleDb.OleDbDataAdapter(strSQL, fdeConnection)
         newDT2.Clear()
         SourceEMISSION2.Fill(newDT2)
@@ -272,12 +272,12 @@ Public Class fdeProcess
         SourceEMISSION2.Update(newDT2)
         newDT2.AcceptChanges()
 
-        strSQL = "SELECT * FROM EXCESS WHERE FACID=" & FACID & " AND CO=" & CO & " AND AB='" & AB & "' AND DIS='" & DIS & "' AND YEAR=" & YEAR & " AND DEV=" & sourceDEVID & " AND PROID=" & sourceProID
+        strSQL = "SELECT * FROM EXCESS WHERE FACID=" & FacDataEntry.FACID & " AND CO=" & FacDataEntry.CO & " AND AB='" & FacDataEntry.AB & "' AND DIS='" & FacDataEntry.DIS & "' AND YEAR=" & FacDataEntry.YEAR & " AND DEV=" & sourceDEVID & " AND PROID=" & sourceProID
         SourceEXCESS = New OleDb.OleDbDataAdapter(strSQL, FacDataEntry.fdeConnection)
         TmpEXCESS.Clear()
         SourceEXCESS.Fill(TmpEXCESS)
 
-        strSQL = "SELECT * FROM EXCESS WHERE FACID=" & FACID & " AND CO=" & CO & " AND AB='" & AB & "' AND DIS='" & DIS & "' AND YEAR=" & YEAR & " AND DEV=" & sourceDEVID & " AND PROID=" & newProID
+        strSQL = "SELECT * FROM EXCESS WHERE FACID=" & FacDataEntry.FACID & " AND CO=" & FacDataEntry.CO & " AND AB='" & FacDataEntry.AB & "' AND DIS='" & FacDataEntry.DIS & "' AND YEAR=" & FacDataEntry.YEAR & " AND DEV=" & sourceDEVID & " AND PROID=" & newProID
         SourceEXCESS2 = New OleDb.OleDbDataAdapter(strSQL, FacDataEntry.fdeConnection)
         newDT3.Clear()
         SourceEXCESS2.Fill(newDT3)
@@ -436,7 +436,7 @@ Public Class fdeProcess
             FDEFacDataEntry.StatusLabel1.Text = "Saving record..."
             SavePROCESSData()
             FDEFacDataEntry.StatusLabel1.Text = "Check for duplicate records..."
-            If fdeAddFormPanels.CheckIfProcessExists(DataGridView1.Item(4, i).Value, dPROID, FACID, CO, AB, DIS, YEAR) Then
+            If fdeAddFormPanels.CheckIfProcessExists(DataGridView1.Item(4, i).Value, dPROID, FacDataEntry.FACID, FacDataEntry.CO, FacDataEntry.AB, FacDataEntry.DIS, FacDataEntry.YEAR) Then
                 MsgBox("Operation stopped.  Adding this record will create a record with duplicate primary key fields.", MsgBoxStyle.Exclamation, "Duplicate Primary Keys")
             Else
                 FDEFacDataEntry.StatusLabel1.Text = "Updating records..."
@@ -521,7 +521,7 @@ Public Class fdeProcess
 
         If dDEV <> "" Then
             strSQL = ""
-            strSQL = "SELECT * FROM EMISSION WHERE FACID=" & FACID & " AND CO=" & CO & " AND AB='" & AB & "' AND DIS='" & DIS & "' AND YEAR=" & YEAR & " AND DEV=" & dDEV & " AND PROID=" & dPROID & " AND TempCategory<>'GHG'"
+            strSQL = "SELECT * FROM EMISSION WHERE FACID=" & FacDataEntry.FACID & " AND CO=" & FacDataEntry.CO & " AND AB='" & FacDataEntry.AB & "' AND DIS='" & FacDataEntry.DIS & "' AND YEAR=" & FacDataEntry.YEAR & " AND DEV=" & dDEV & " AND PROID=" & dPROID & " AND TempCategory<>'GHG'"
             SourceEMISSION2 = New OleDb.OleDbDataAdapter(strSQL, fdeConnection)
             newDT2.Clear()
             SourceEMISSION2.Fill(newDT2)

@@ -26,7 +26,7 @@ Partial Class rdeNewRecRecord
         ' 
         ' Button1
         ' 
-        Button1.Location = New Point(36, 58)
+        Button1.Location = New System.Drawing.Point(36, 58)
         Button1.Name = "Button1"
         Button1.Size = New Size(84, 23)
         Button1.TabIndex = 5
@@ -35,7 +35,7 @@ Partial Class rdeNewRecRecord
         ' 
         ' Label1
         ' 
-        Label1.Location = New Point(12, 19)
+        Label1.Location = New System.Drawing.Point(12, 19)
         Label1.Name = "Label1"
         Label1.Size = New Size(242, 50)
         Label1.TabIndex = 4
@@ -43,7 +43,7 @@ Partial Class rdeNewRecRecord
         ' 
         ' Button2
         ' 
-        Button2.Location = New Point(126, 58)
+        Button2.Location = New System.Drawing.Point(126, 58)
         Button2.Name = "Button2"
         Button2.Size = New Size(84, 23)
         Button2.TabIndex = 6

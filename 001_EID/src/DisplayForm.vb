@@ -1,0 +1,2 @@
+Public Class DisplayForm
+End Class

@@ -1,0 +1,2 @@
+Public Class ExcelImport
+End Class

@@ -1,0 +1,2 @@
+Public Class GotoList
+End Class

@@ -1,0 +1,2 @@
+Public Class NewProject
+End Class

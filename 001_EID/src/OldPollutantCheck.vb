@@ -1,0 +1,5 @@
+Public Class OldPollutantCheck
+
+    Public Sub FormSettings(ByVal TempRec As Boolean)
+    End Sub
+End Class

@@ -1,0 +1,2 @@
+Public Class OtherPriorityFactors
+End Class

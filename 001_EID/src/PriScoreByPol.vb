@@ -1,0 +1,2 @@
+Public Class PriScoreByPol
+End Class

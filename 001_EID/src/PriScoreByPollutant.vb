@@ -1,0 +1,2 @@
+Public Class PriScoreByPollutant
+End Class

@@ -1,0 +1,2 @@
+Public Class ProximityAndFactors
+End Class

@@ -1,0 +1,2 @@
+Public Class QueryBrowser
+End Class

@@ -1,0 +1,2 @@
+Public Class Settings
+End Class

@@ -1,0 +1,20 @@
+Public Class fdeEmissionsToxics
+
+    Private Sub fdeEmissionsToxics_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        GlobalForms.FDEFacEmission = Me
+    End Sub
+
+    Public Shared SourceEMISSION As New BindingSource
+
+    Public Function CheckIfRecordsChanged() As Boolean
+    End Function
+
+    Public Sub SaveEMISSIONData()
+    End Sub
+
+    Public Sub GetEMISSIONTable()
+    End Sub
+
+    Public Sub LoadEmissions()
+    End Sub
+End Class

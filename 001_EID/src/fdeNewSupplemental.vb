@@ -1,0 +1,2 @@
+Public Class fdeNewSupplemental
+End Class
