@@ -1,0 +1,22 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Makes a new project as File > New Project does (Project.CreateNewProject on a path in a fresh
+''' temporary folder), with the main window as FMain. The program's state is global, so the
+''' tests run one at a time.
+''' </summary>
+Public Module TestProject
+
+    Public Function Create(Optional ByVal Name As String = "Test") As String
+        If EID.FMain Is Nothing Then
+            ' The main window is made but not shown: its Load would read the test host's command line.
+            EID.FMain = New EID.Main
+            EID.LoadRecentProjects()
+        End If
+        Dim Folder As String = Path.Combine(Path.GetTempPath(), "eidtest_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Folder)
+        EID.ProjectPath = Path.Combine(Folder, Name & ".eid")
+        EID.CreateNewProject()
+        Return EID.ProjectPath
+    End Function
+End Module
