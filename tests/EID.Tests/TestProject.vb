@@ -11,6 +11,10 @@ Public Module TestProject
         If EID.FMain Is Nothing Then
             ' The main window is made but not shown: its Load would read the test host's command line.
             EID.FMain = New EID.Main
+            ' Loading a project rewrites STARTUP.INI (recent projects, user); it is put back at the end.
+            Dim StartupIni As String = EID.AppFilesPath() & "/STARTUP.INI"
+            Dim Original As String = File.ReadAllText(StartupIni)
+            AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() File.WriteAllText(StartupIni, Original)
             EID.LoadRecentProjects()
         End If
         Dim Folder As String = Path.Combine(Path.GetTempPath(), "eidtest_" & Guid.NewGuid().ToString("N"))
