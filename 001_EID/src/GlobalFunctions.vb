@@ -642,7 +642,7 @@ Module GlobalFunctions
 
         Dim xdoversion As New XmlDocument
 
-        xdoversion.Load("https://harp-updates.example/toxics/harp/harpcversion.xml")
+        xdoversion.Load(INIRead(AppFilesPath() & "\STARTUP.INI", "UPDATE", "URL", "https://harp-updates.example/toxics/harp/harpcversion.xml"))
 
         ' Every element read below must appear at least once. Index 0 of an empty list is Nothing,
         ' and its InnerText access throws.
