@@ -582,7 +582,7 @@ Module GlobalFunctions
         Dim sURL As String
         Dim AppID As String = YahooAppID
 
-        sURL = "http://api.local.yahoo.com/MapsService/V1/geocode?appid=" & AppID & "&"
+        sURL = INIRead(AppFilesPath() & "\STARTUP.INI", "GEOCODE", "URL", "http://api.local.yahoo.com/MapsService/V1/geocode") & "?appid=" & AppID & "&"
         Street = Replace(Street, " ", "+")
         State = Replace(State, " ", "+")
         City = Replace(City, " ", "+")
@@ -609,7 +609,7 @@ Module GlobalFunctions
         Dim sURL As String
         Dim AppID As String = YahooAppID
 
-        sURL = "http://api.local.yahoo.com/MapsService/V1/geocode?appid=" & AppID & "&"
+        sURL = INIRead(AppFilesPath() & "\STARTUP.INI", "GEOCODE", "URL", "http://api.local.yahoo.com/MapsService/V1/geocode") & "?appid=" & AppID & "&"
         Street = Replace(Street, " ", "+")
         State = Replace(State, " ", "+")
         City = Replace(City, " ", "+")

@@ -24,3 +24,17 @@ Public Module TestProject
         Return EID.ProjectPath
     End Function
 End Module
+
+''' <summary>
+''' Starts the stand-in web server (stubs/WebServer) on a free port of 127.0.0.1, serving Folder;
+''' returns its base address.
+''' </summary>
+Public Module StandInServer
+
+    Public Function Start(ByVal Folder As String, ByRef Server As Process) As String
+        Dim Port As Integer = New Random().Next(20000, 30000)
+        Server = Process.Start("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WebServer.exe") & """ """ & Folder & """ " & Port)
+        Threading.Thread.Sleep(1500)
+        Return "http://127.0.0.1:" & Port & "/"
+    End Function
+End Module

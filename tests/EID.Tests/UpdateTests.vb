@@ -1,5 +1,5 @@
 ''' <summary>
-''' Help > Check for Updates against the stand-in update server (stubs/UpdateServer), pointed at by
+''' Help > Check for Updates against the stand-in update server (stubs/WebServer), pointed at by
 ''' STARTUP.INI [UPDATE] URL.
 ''' </summary>
 Public Class UpdateTests
@@ -10,18 +10,16 @@ Public Class UpdateTests
         Dim Original As String = File.ReadAllText(StartupIni)
         Dim Served As String = Path.Combine(Path.GetTempPath(), "eidupd_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Served)
-        Dim Port As Integer = New Random().Next(20000, 30000)
-        Dim Url As String = "http://127.0.0.1:" & Port & "/"
+        Dim Server As Process = Nothing
+        Dim Url As String = StandInServer.Start(Served, Server)
         File.WriteAllText(Path.Combine(Served, "harpcversion.xml"),
             "<?xml version=""1.0""?><V><HARP>" & EID.HARPEIDVersion & "</HARP><HARPUpgradeInstructions/>" &
             "<HealthTable>" & EID.INIRead(StartupIni, "VERSION", "HEALTHTABLE", "") & "</HealthTable><HealthURL/><HealthFileSize/><HealthDesc/>" &
             "<CEIDARS>CEIDARSNEW.mdb</CEIDARS><CEIDARSURL>" & Url & "CEIDARSNEW.mdb</CEIDARSURL><CEIDARSFileSize>1 KB</CEIDARSFileSize>" &
             "<CEIDARSDesc>New tables</CEIDARSDesc><UserDatabase/><UserDatabaseURL/><UserDatabaseFileSize/><UserDatabaseDesc/></V>")
         File.WriteAllText(Path.Combine(Served, "CEIDARSNEW.mdb"), "tables")
-        Dim Server As Process = Process.Start("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "UpdateServer.exe") & """ """ & Served & """ " & Port)
         Dim Downloaded As String = EID.AppFilesPath() & "/Tables/CEIDARSNEW.mdb"
         Try
-            Threading.Thread.Sleep(1500)
             EID.INIWrite(StartupIni, "UPDATE", "URL", Url & "harpcversion.xml")
             EID.LoadRecentProjects()
 
