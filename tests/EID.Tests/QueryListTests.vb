@@ -1,0 +1,92 @@
+Imports Mono.Data.Sqlite
+
+''' <summary>
+''' The query tab, prebuilt queries and facility lists built by radius, on a new project.
+''' </summary>
+Public Class QueryListTests
+
+    Private Sub AddFacility(ByVal FACID As Integer, ByVal Name As String, ByVal CoordSys As String, ByVal X As Double, ByVal Y As Double)
+        Using conn As New SqliteConnection("Data Source=" & EID.CDatabase.Replace("\", "/"))
+            Dim cmd As New SqliteCommand("INSERT INTO FACILITY (CO, FACID, AB, DIS, YEAR, FNAME, COORD_SYS, DATUM, X_USERCOORD, Y_USERCOORD) VALUES (19, ?, 'SC', 'SC', 2020, ?, ?, 'NAD83', ?, ?)", conn)
+            cmd.Parameters.Add(New SqliteParameter With {.Value = FACID})
+            cmd.Parameters.Add(New SqliteParameter With {.Value = Name})
+            cmd.Parameters.Add(New SqliteParameter With {.Value = CoordSys})
+            cmd.Parameters.Add(New SqliteParameter With {.Value = X})
+            cmd.Parameters.Add(New SqliteParameter With {.Value = Y})
+            conn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub QueryRunsAndItsFileReloads()
+        TestProject.Create()
+        AddFacility(1, "Plant A", "DD", -118.25, 34.05)
+        AddFacility(2, "Plant B", "DD", -118.2, 34.0)
+        Dim Query As New EID.QueryPage
+        Query.SetNewQuery(True)
+        Query.Show()
+        Query.RichTextBox1.Text = "SELECT FACID, FNAME FROM FACILITY ORDER BY FACID"
+        Query.ToolStripButton3.PerformClick()
+        Assert.Equal(2, Query.DataGridView1.RowCount)
+        Assert.Equal("Plant B", Query.DataGridView1.Rows(1).Cells(1).Value)
+
+        Dim QueryFile As String = Path.Combine(Path.GetDirectoryName(EID.ProjectPath), "facilities.qry")
+        Query.SaveListFile(QueryFile)
+        Dim Reloaded As New EID.QueryPage
+        Reloaded.LoadFile(QueryFile)
+        Assert.Equal(Query.RichTextBox1.Text, Reloaded.RichTextBox1.Text.Trim())
+        Assert.Equal(0, EID.PrimeDatabase)
+    End Sub
+
+    <Fact>
+    Public Sub PrebuiltQueryGoesIntoTheQueryTab()
+        TestProject.Create()
+        Using conn As New SqliteConnection("Data Source=" & EID.CDatabase.Replace("\", "/"))
+            Dim cmd As New SqliteCommand("INSERT INTO QUERIES VALUES (?, ?, ?, 1)", conn)
+            cmd.Parameters.Add(New SqliteParameter With {.Value = "Pollutants"})
+            cmd.Parameters.Add(New SqliteParameter With {.Value = "Every pollutant"})
+            cmd.Parameters.Add(New SqliteParameter With {.Value = "SELECT * FROM POLLUTANT"})
+            conn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim Query As New EID.QueryPage
+        Query.SetNewQuery(True)
+        Query.Show()
+        Dim Browser As New EID.QueryBrowser
+        Browser.Show()
+        Assert.Equal("Every pollutant", Browser.RichTextBox1.Text)
+        Browser.Button1.PerformClick()
+        Assert.Equal("SELECT * FROM POLLUTANT", Query.RichTextBox1.Text)
+        Assert.Equal(1, Query.ComboBox1.SelectedIndex)
+    End Sub
+
+    <Fact>
+    Public Sub RadiusListHoldsOnlyTheFacilitiesWithinItInTheListFileFormat()
+        TestProject.Create()
+        AddFacility(1, "Plant A", "DD", -118.25, 34.05)
+        AddFacility(2, "Plant B", "U11", 387.6, 3768.4)
+        AddFacility(3, "Plant C", "DD", -118.0, 34.3)
+        Dim List As New EID.ListPage
+        List.SetListType("FAC")
+        List.SetNewList(True)
+        List.Show()
+        Dim ByRange As New EID.FacilitiesByRange
+        ByRange.Show()
+        ByRange.TextBox8.Text = "-118.25"
+        ByRange.TextBox7.Text = "34.05"
+        ByRange.TextBox1.Text = "5"
+        ' Plant B lies about 3.0 km east of the origin, Plant C about 37 km away.
+        Dim Found As List(Of String) = ByRange.FacilitiesWithinRadius()
+        Assert.Equal({"1|Plant A|19|SC|SC|2020", "2|Plant B|19|SC|SC|2020"}, Found)
+        ByRange.TextBox1.Text = "2.5"
+        Assert.Equal({"1|Plant A|19|SC|SC|2020"}, ByRange.FacilitiesWithinRadius())
+
+        For Each Facility As String In Found
+            List.AddNewRecord(Facility)
+        Next
+        Dim ListFile As String = Path.Combine(Path.GetDirectoryName(EID.ProjectPath), "near.fac")
+        List.SaveListFile(ListFile)
+        Assert.Equal({"FACILITY", "note about this facility list", "facid|fname|co|ab|dis|year", "1|Plant A|19|SC|SC|2020", "2|Plant B|19|SC|SC|2020"}, File.ReadAllLines(ListFile))
+    End Sub
+End Class
