@@ -24,20 +24,24 @@ Partial Class ImportLog
         '
         'RichTextBox1
         '
-        Me.RichTextBox1.Location = New System.Drawing.Point(12, 12)
+        Me.RichTextBox1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.RichTextBox1.Location = New System.Drawing.Point(0, 0)
         Me.RichTextBox1.Name = "RichTextBox1"
+        Me.RichTextBox1.ReadOnly = True
+        Me.RichTextBox1.Size = New System.Drawing.Size(584, 361)
         Me.RichTextBox1.TabIndex = 0
+        Me.RichTextBox1.Text = ""
         '
         'ImportLog
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(300, 100)
+        Me.ClientSize = New System.Drawing.Size(584, 361)
         Me.Controls.Add(Me.RichTextBox1)
         Me.Name = "ImportLog"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "Import Log"
         Me.ResumeLayout(False)
-        Me.PerformLayout()
 
     End Sub
     Friend WithEvents RichTextBox1 As System.Windows.Forms.RichTextBox

@@ -223,7 +223,8 @@ Partial Public Class fdeExcelImport
 
     Public Sub SaveTEMPData()
         ' Commits the row still pending from the last AddNew. Without this, that row would not be
-        ' written by Update.
+        ' written by Update. Mono's AddNew leaves Position where it was, so move to that row first.
+        SourceTEMP.MoveLast()
         SourceTEMP.EndEdit()
 
         'build insert,update and delete commands for update query .

@@ -52,6 +52,8 @@ Partial Public Class fdeExcelImport
         StatusLabel1.Text = "Ready"
         Me.Cursor = Cursors.Arrow
 
+        ' The project-level Excel import (ExcelImport) runs with no facility data entry window.
+        If FDEFacDataEntry IsNot Nothing AndAlso Not FDEFacDataEntry.IsDisposed Then
         Select Case TargetCtrl
             Case 0
                 ' FACILITY rows were replaced under the open data entry form, so that form is
@@ -73,6 +75,7 @@ Partial Public Class fdeExcelImport
                 FDEFacDataEntry.UpdateTreeView1()
                 FDEFacDataEntry.EmsDataBind()
         End Select
+        End If
 
         Me.Close()
     End Sub

@@ -1,0 +1,146 @@
+''' <summary>
+''' Add/Edit Data > Import Data: a CEIDARS 2.5 transaction file, another project's database and
+''' an Excel workbook, each replacing the matching rows of the project database.
+''' </summary>
+Public Class ImportTests
+
+    ''' <summary>One transaction file line: the fields of the record's .tem layout, named values filled in.</summary>
+    Private Function Rec(ByVal Tem As String, ByVal Id As String, ByVal ParamArray Pairs() As String) As String
+        Dim Layout = File.ReadAllLines(Path.Combine(EID.AppFilesPath(), "Templates", "templates_version_1901", "CEIDARS25", Tem & ".tem"))
+        Dim Vals = Pairs.ToDictionary(Function(p) p.Split("="c)(0), Function(p) p.Split("="c)(1))
+        Return String.Join(",", Layout.Where(Function(l) l.Trim() <> "").Select(Function(l) If(l.Trim() = "TRANS_ID", Id, If(Vals.ContainsKey(l.Trim()), Vals(l.Trim()), ""))))
+    End Function
+
+    ''' <summary>Two facilities, each with a release, device, process and emission, and a receptor.</summary>
+    Private Function TransactionFile(ByVal ParamArray Extra() As String) As String
+        Dim Lines As New List(Of String) From {"CEIDARS25"}
+        For Each f In {"1001", "1002"}
+            Dim Key = {"CO=19", "FACID=" & f, "AB=SC", "DIS=SC"}
+            Lines.Add(Rec("fac", "FAC", Key.Concat({"FNAME=PLANT " & f, "FSIC=2911", "COORD_SYS=DD", "DATUM=NAD83", "X_USERCOORD=-118.25", "Y_USERCOORD=34.05"}).ToArray()))
+            Lines.Add(Rec("stk", "STK", Key.Concat({"STK=1", "SRCTYP=P", "STKHT=20", "COORD_SYS=DD", "DATUM=NAD83", "X_USERCOORD=-118.25", "Y_USERCOORD=34.05"}).ToArray()))
+            Lines.Add(Rec("dev", "DEV", Key.Concat({"DEV=1", "DEVNM=BOILER"}).ToArray()))
+            Lines.Add(Rec("pro", "PRO", Key.Concat({"DEV=1", "PROID=1", "STK=1", "SCC=10200602", "SIC=2911"}).ToArray()))
+            Lines.Add(Rec("ems", "EMS", Key.Concat({"DEV=1", "PROID=1", "POL=71432", "EMS=1.5"}).ToArray()))
+        Next
+        Lines.Add(Rec("rec", "RCP", "RECID=1", "CO=19", "AB=SC", "DIS=SC", "RECGROUP=R", "RECNAME=SCHOOL", "COORD_SYS=DD", "DATUM=NAD83", "X_USERCOORD=-118.2", "Y_USERCOORD=34.1"))
+        Lines.AddRange(Extra)
+        Dim Tra = Path.Combine(Path.GetDirectoryName(EID.ProjectPath), "data.tra")
+        File.WriteAllLines(Tra, Lines)
+        Return Tra
+    End Function
+
+    Private Function Count(ByVal Sql As String) As Integer
+        ' The program's own database stand-in (its OleDb names clash with System.Data's here).
+        Using Conn As Data.Common.DbConnection = Activator.CreateInstance(GetType(EID.Main).Assembly.GetType("System.Data.OleDb.OleDbConnection"), "Data Source=" & EID.CDatabase)
+            Conn.Open()
+            Dim Cmd = Conn.CreateCommand()
+            Cmd.CommandText = Sql
+            Return CInt(Cmd.ExecuteScalar())
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub TransactionFileImportLandsInThePermanentTables()
+        TestProject.Create()
+        ' An emission whose process is not in the file is an orphan: reported, not imported.
+        Dim Tra = TransactionFile(Rec("ems", "EMS", "CO=19", "FACID=1001", "AB=SC", "DIS=SC", "DEV=1", "PROID=9", "POL=71432", "EMS=2"))
+        Dim Frm As New EID.ImportData
+        Frm.Show()
+        Frm.TextBox1.Text = Tra
+        Frm.ComboBox1.Text = "2019"
+        Frm.CheckBox1.Checked = False
+        Frm.Button2.PerformClick()
+        Dim Log = EID.GLog.RichTextBox1.Text
+        Frm.Close()
+
+        Assert.Contains("Orphan Record Detected - Type: Emission Record (FACID:1001", Log)
+        Assert.Contains("Finished", Log)
+        Assert.Equal(2, Count("SELECT COUNT(*) FROM FACILITY WHERE YEAR = 2019"))
+        Assert.Equal(2, Count("SELECT COUNT(*) FROM STACK"))
+        Assert.Equal(2, Count("SELECT COUNT(*) FROM DEVICE"))
+        Assert.Equal(2, Count("SELECT COUNT(*) FROM PROCESS"))
+        Assert.Equal(2, Count("SELECT COUNT(*) FROM EMISSION"))
+        Assert.Equal(1, Count("SELECT COUNT(*) FROM RECEP"))
+        ' The WGS84 recompute filled the derived coordinates.
+        Assert.Equal(2, Count("SELECT COUNT(*) FROM FACILITY WHERE LAT_WGS84 > 34"))
+    End Sub
+
+    <Fact>
+    Public Sub ExcelWorkbookImportLandsInThePermanentTables()
+        TestProject.Create()
+        Dim Book As New NPOI.XSSF.UserModel.XSSFWorkbook()
+        Dim Sheets = New Dictionary(Of String, String()()) From {
+            {"Facility", {New String() {"CO", "FACID", "AB", "DIS", "YEAR", "FNAME"}, New String() {"19", "2001", "SC", "SC", "2019", "PLANT A"}, New String() {"19", "2002", "SC", "SC", "2019", "PLANT B"}}},
+            {"Release", {New String() {"STK", "STACKNAME", "STKHT"}, New String() {"1", "MAIN", "20"}}},
+            {"Device", {New String() {"DEV", "DEVNM"}, New String() {"1", "BOILER"}}},
+            {"Process", {New String() {"DEV", "PROID", "SCC"}, New String() {"1", "1", "10200602"}}},
+            {"Emission", {New String() {"DEV", "PROID", "POL", "EMS"}, New String() {"1", "1", "71432", "1.5"}}}}
+        For Each Sheet In Sheets
+            Dim S = Book.CreateSheet(Sheet.Key)
+            For r = 0 To Sheet.Value.Length - 1
+                Dim Row = S.CreateRow(r)
+                For c = 0 To Sheet.Value(r).Length - 1
+                    Row.CreateCell(c).SetCellValue(Sheet.Value(r)(c))
+                Next
+            Next
+        Next
+        Dim Xlsx = Path.Combine(Path.GetDirectoryName(EID.ProjectPath), "data.xlsx")
+        Using Out = File.Create(Xlsx)
+            Book.Write(Out)
+        End Using
+
+        Dim Frm As New EID.ExcelImport
+        Frm.Show()
+        Frm.TextBox1.Text = Xlsx
+        Using New User()
+            Frm.Button2.PerformClick()
+        End Using
+
+        Assert.Equal(2, Count("SELECT COUNT(*) FROM FACILITY WHERE YEAR = 2019"))
+        Assert.Equal(1, Count("SELECT COUNT(*) FROM STACK WHERE FACID = 2001"))
+        Assert.Equal(1, Count("SELECT COUNT(*) FROM DEVICE WHERE FACID = 2001"))
+        Assert.Equal(1, Count("SELECT COUNT(*) FROM PROCESS WHERE FACID = 2001"))
+        Assert.Equal(1, Count("SELECT COUNT(*) FROM EMISSION WHERE FACID = 2001 AND POL = 71432"))
+    End Sub
+
+    ''' <summary>
+    ''' Answers the message boxes the program shows while a handler runs (Yes, else OK) and types
+    ''' FileName into a file dialog, as the user would.
+    ''' </summary>
+    Private Class User
+        Implements IDisposable
+        Private WithEvents Clock As New Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
+        Public FileName As String
+
+        Private Sub Clock_Tick(sender As Object, e As EventArgs) Handles Clock.Tick
+            For Each F In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().Where(Function(x) x.Modal).ToList()
+                Dim Buttons = Controls(F).OfType(Of Windows.Forms.Button)()
+                If TypeOf F.Tag Is Windows.Forms.FileDialog OrElse F.GetType().Name.Contains("FileDialog") Then
+                    Console.WriteLine("FILEDIALOG " & F.GetType().FullName)
+                    For Each X In Controls(F)
+                        Console.WriteLine("  " & X.GetType().Name & " [" & X.Text & "]")
+                    Next
+                Else
+                    Dim Answer = If(Buttons.FirstOrDefault(Function(b) b.Text = "Yes"), Buttons.FirstOrDefault(Function(b) b.Text = "OK"))
+                    If Answer Is Nothing Then
+                        Console.WriteLine("MODAL " & F.GetType().FullName & " " & F.Text)
+                        For Each X In Controls(F)
+                            Console.WriteLine("  " & X.GetType().Name & " [" & X.Text & "]")
+                        Next
+                    Else
+                        Console.WriteLine("ANSWER " & F.Text & ": " & Answer.Text)
+                        Answer.PerformClick()
+                    End If
+                End If
+            Next
+        End Sub
+
+        Private Function Controls(ByVal C As Windows.Forms.Control) As IEnumerable(Of Windows.Forms.Control)
+            Return C.Controls.Cast(Of Windows.Forms.Control)().SelectMany(Function(x) {x}.Concat(Controls(x)))
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Clock.Dispose()
+        End Sub
+    End Class
+End Class
