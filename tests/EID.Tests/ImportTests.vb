@@ -11,16 +11,16 @@ Public Class ImportTests
         Return String.Join(",", Layout.Where(Function(l) l.Trim() <> "").Select(Function(l) If(l.Trim() = "TRANS_ID", Id, If(Vals.ContainsKey(l.Trim()), Vals(l.Trim()), ""))))
     End Function
 
-    ''' <summary>Two facilities, each with a release, device, process and emission, and a receptor.</summary>
-    Private Function TransactionFile(ByVal ParamArray Extra() As String) As String
+    ''' <summary>Facilities, each with a release, device, process and emission (Ems), and a receptor.</summary>
+    Private Function TransactionFile(ByVal Ems As String, ByVal Facids() As String, ByVal ParamArray Extra() As String) As String
         Dim Lines As New List(Of String) From {"CEIDARS25"}
-        For Each f In {"1001", "1002"}
+        For Each f In Facids
             Dim Key = {"CO=19", "FACID=" & f, "AB=SC", "DIS=SC"}
             Lines.Add(Rec("fac", "FAC", Key.Concat({"FNAME=PLANT " & f, "FSIC=2911", "COORD_SYS=DD", "DATUM=NAD83", "X_USERCOORD=-118.25", "Y_USERCOORD=34.05"}).ToArray()))
             Lines.Add(Rec("stk", "STK", Key.Concat({"STK=1", "SRCTYP=P", "STKHT=20", "COORD_SYS=DD", "DATUM=NAD83", "X_USERCOORD=-118.25", "Y_USERCOORD=34.05"}).ToArray()))
             Lines.Add(Rec("dev", "DEV", Key.Concat({"DEV=1", "DEVNM=BOILER"}).ToArray()))
             Lines.Add(Rec("pro", "PRO", Key.Concat({"DEV=1", "PROID=1", "STK=1", "SCC=10200602", "SIC=2911"}).ToArray()))
-            Lines.Add(Rec("ems", "EMS", Key.Concat({"DEV=1", "PROID=1", "POL=71432", "EMS=1.5"}).ToArray()))
+            Lines.Add(Rec("ems", "EMS", Key.Concat({"DEV=1", "PROID=1", "POL=71432", "EMS=" & Ems}).ToArray()))
         Next
         Lines.Add(Rec("rec", "RCP", "RECID=1", "CO=19", "AB=SC", "DIS=SC", "RECGROUP=R", "RECNAME=SCHOOL", "COORD_SYS=DD", "DATUM=NAD83", "X_USERCOORD=-118.2", "Y_USERCOORD=34.1"))
         Lines.AddRange(Extra)
@@ -39,19 +39,23 @@ Public Class ImportTests
         End Using
     End Function
 
-    <Fact>
-    Public Sub TransactionFileImportLandsInThePermanentTables()
-        TestProject.Create()
-        ' An emission whose process is not in the file is an orphan: reported, not imported.
-        Dim Tra = TransactionFile(Rec("ems", "EMS", "CO=19", "FACID=1001", "AB=SC", "DIS=SC", "DEV=1", "PROID=9", "POL=71432", "EMS=2"))
+    ''' <summary>Imports the file as the user does with Skip Validation unticked; returns the import log.</summary>
+    Private Function ImportTransactionFile(ByVal Tra As String) As String
         Dim Frm As New EID.ImportData
         Frm.Show()
         Frm.TextBox1.Text = Tra
         Frm.ComboBox1.Text = "2019"
         Frm.CheckBox1.Checked = False
         Frm.Button2.PerformClick()
-        Dim Log = EID.GLog.RichTextBox1.Text
         Frm.Close()
+        Return EID.GLog.RichTextBox1.Text
+    End Function
+
+    <Fact>
+    Public Sub TransactionFileImportLandsInThePermanentTables()
+        TestProject.Create()
+        ' An emission whose process is not in the file is an orphan: reported, not imported.
+        Dim Log = ImportTransactionFile(TransactionFile("1.5", {"1001", "1002"}, Rec("ems", "EMS", "CO=19", "FACID=1001", "AB=SC", "DIS=SC", "DEV=1", "PROID=9", "POL=71432", "EMS=2")))
 
         Assert.Contains("Orphan Record Detected - Type: Emission Record (FACID:1001", Log)
         Assert.Contains("Finished", Log)
@@ -63,6 +67,46 @@ Public Class ImportTests
         Assert.Equal(1, Count("SELECT COUNT(*) FROM RECEP"))
         ' The WGS84 recompute filled the derived coordinates.
         Assert.Equal(2, Count("SELECT COUNT(*) FROM FACILITY WHERE LAT_WGS84 > 34"))
+    End Sub
+
+    <Fact>
+    Public Sub StructureCheckStopsAFileWhoseLineDoesNotFitItsLayout()
+        TestProject.Create()
+        Dim Log = ImportTransactionFile(TransactionFile("1.5", {"1001"}, "FAC,A,19,1003"))
+
+        Assert.Contains("Error: Line 8 - The number of fields do not match the transaction file template.", Log)
+        Assert.Contains("Validation stopped", Log)
+        Assert.Equal(0, Count("SELECT COUNT(*) FROM TempFACILITY") + Count("SELECT COUNT(*) FROM FACILITY"))
+    End Sub
+
+    <Fact>
+    Public Sub ImportReplacesOnlyTheRowsWithMatchingKeys()
+        TestProject.Create()
+        ImportTransactionFile(TransactionFile("1.5", {"1001", "1002"}))
+        ImportTransactionFile(TransactionFile("9", {"1001"}))
+
+        Assert.Equal(2, Count("SELECT COUNT(*) FROM FACILITY"))
+        Assert.Equal(2, Count("SELECT COUNT(*) FROM EMISSION"))
+        Assert.Equal(1, Count("SELECT COUNT(*) FROM EMISSION WHERE FACID = 1001 AND EMS = 9"))
+        Assert.Equal(1, Count("SELECT COUNT(*) FROM EMISSION WHERE FACID = 1002 AND EMS = 1.5"))
+    End Sub
+
+    <Fact>
+    Public Sub HarpDatabaseImportLandsInThePermanentTables()
+        TestProject.Create("Other")
+        ImportTransactionFile(TransactionFile("1.5", {"1001", "1002"}))
+        Dim Other = EID.CDatabase
+        TestProject.Create()
+        Using New User() With {.FileName = Other}
+            EID.FMain.ImportFromHARPDatabaseToolStripMenuItem.PerformClick()
+        End Using
+
+        Assert.Equal(2, Count("SELECT COUNT(*) FROM FACILITY WHERE YEAR = 2019"))
+        Assert.Equal(2, Count("SELECT COUNT(*) FROM STACK"))
+        Assert.Equal(2, Count("SELECT COUNT(*) FROM DEVICE"))
+        Assert.Equal(2, Count("SELECT COUNT(*) FROM PROCESS"))
+        Assert.Equal(2, Count("SELECT COUNT(*) FROM EMISSION"))
+        Assert.Equal(1, Count("SELECT COUNT(*) FROM RECEP"))
     End Sub
 
     <Fact>
@@ -115,22 +159,13 @@ Public Class ImportTests
         Private Sub Clock_Tick(sender As Object, e As EventArgs) Handles Clock.Tick
             For Each F In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().Where(Function(x) x.Modal).ToList()
                 Dim Buttons = Controls(F).OfType(Of Windows.Forms.Button)()
-                If TypeOf F.Tag Is Windows.Forms.FileDialog OrElse F.GetType().Name.Contains("FileDialog") Then
-                    Console.WriteLine("FILEDIALOG " & F.GetType().FullName)
-                    For Each X In Controls(F)
-                        Console.WriteLine("  " & X.GetType().Name & " [" & X.Text & "]")
-                    Next
+                Dim Open = Buttons.FirstOrDefault(Function(b) b.Text = "Open")
+                If Open IsNot Nothing Then
+                    Controls(F).OfType(Of Windows.Forms.ComboBox)().First(Function(c) c.DropDownStyle = Windows.Forms.ComboBoxStyle.DropDown).Text = FileName
+                    Open.PerformClick()
                 Else
                     Dim Answer = If(Buttons.FirstOrDefault(Function(b) b.Text = "Yes"), Buttons.FirstOrDefault(Function(b) b.Text = "OK"))
-                    If Answer Is Nothing Then
-                        Console.WriteLine("MODAL " & F.GetType().FullName & " " & F.Text)
-                        For Each X In Controls(F)
-                            Console.WriteLine("  " & X.GetType().Name & " [" & X.Text & "]")
-                        Next
-                    Else
-                        Console.WriteLine("ANSWER " & F.Text & ": " & Answer.Text)
-                        Answer.PerformClick()
-                    End If
+                    Answer.PerformClick()
                 End If
             Next
         End Sub
