@@ -661,7 +661,8 @@ KickOut:            TempLine = nRead.ReadLine()
             End If
 
             ' Yes opens the pollutant editor modally and then continues to the permanent import.
-            ' No ends the run with the data left only in the TEMP tables.
+            ' No ends the run with the data left only in the TEMP tables, shown in the validation log,
+            ' which can import them later or export the log.
             If errorF3 Then
                 If MsgBox("There are obsolete or unknown pollutant IDs in the transaction file." & _
                           "  The import cannot continue until the data is updated or deleted." & _
@@ -670,6 +671,10 @@ KickOut:            TempLine = nRead.ReadLine()
                     pCheck.FormSettings(True)
                     pCheck.ShowDialog()
                 Else
+                    fmvlog = New ValidationLog
+                    fmvlog.RichTextBox1.Text = GlobalForms.GLog.RichTextBox1.Text
+                    fmvlog.btnImport.Visible = True
+                    fmvlog.Show()
                     Exit Sub
                 End If
             End If

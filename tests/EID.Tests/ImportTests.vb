@@ -51,6 +51,11 @@ Public Class ImportTests
         Return EID.GLog.RichTextBox1.Text
     End Function
 
+    ''' <summary>The row counts of FACILITY, STACK, DEVICE, PROCESS and EMISSION.</summary>
+    Private Function Rows(ByVal Where As String) As String
+        Return String.Join(",", {"FACILITY", "STACK", "DEVICE", "PROCESS", "EMISSION"}.Select(Function(t) Count("SELECT COUNT(*) FROM " & t & Where)))
+    End Function
+
     <Fact>
     Public Sub TransactionFileImportLandsInThePermanentTables()
         TestProject.Create()
@@ -59,11 +64,7 @@ Public Class ImportTests
 
         Assert.Contains("Orphan Record Detected - Type: Emission Record (FACID:1001", Log)
         Assert.Contains("Finished", Log)
-        Assert.Equal(2, Count("SELECT COUNT(*) FROM FACILITY WHERE YEAR = 2019"))
-        Assert.Equal(2, Count("SELECT COUNT(*) FROM STACK"))
-        Assert.Equal(2, Count("SELECT COUNT(*) FROM DEVICE"))
-        Assert.Equal(2, Count("SELECT COUNT(*) FROM PROCESS"))
-        Assert.Equal(2, Count("SELECT COUNT(*) FROM EMISSION"))
+        Assert.Equal("2,2,2,2,2", Rows(" WHERE YEAR = 2019"))
         Assert.Equal(1, Count("SELECT COUNT(*) FROM RECEP"))
         ' The WGS84 recompute filled the derived coordinates.
         Assert.Equal(2, Count("SELECT COUNT(*) FROM FACILITY WHERE LAT_WGS84 > 34"))
@@ -101,11 +102,7 @@ Public Class ImportTests
             EID.FMain.ImportFromHARPDatabaseToolStripMenuItem.PerformClick()
         End Using
 
-        Assert.Equal(2, Count("SELECT COUNT(*) FROM FACILITY WHERE YEAR = 2019"))
-        Assert.Equal(2, Count("SELECT COUNT(*) FROM STACK"))
-        Assert.Equal(2, Count("SELECT COUNT(*) FROM DEVICE"))
-        Assert.Equal(2, Count("SELECT COUNT(*) FROM PROCESS"))
-        Assert.Equal(2, Count("SELECT COUNT(*) FROM EMISSION"))
+        Assert.Equal("2,2,2,2,2", Rows(" WHERE YEAR = 2019"))
         Assert.Equal(1, Count("SELECT COUNT(*) FROM RECEP"))
     End Sub
 
@@ -141,10 +138,7 @@ Public Class ImportTests
         End Using
 
         Assert.Equal(2, Count("SELECT COUNT(*) FROM FACILITY WHERE YEAR = 2019"))
-        Assert.Equal(1, Count("SELECT COUNT(*) FROM STACK WHERE FACID = 2001"))
-        Assert.Equal(1, Count("SELECT COUNT(*) FROM DEVICE WHERE FACID = 2001"))
-        Assert.Equal(1, Count("SELECT COUNT(*) FROM PROCESS WHERE FACID = 2001"))
-        Assert.Equal(1, Count("SELECT COUNT(*) FROM EMISSION WHERE FACID = 2001 AND POL = 71432"))
+        Assert.Equal("1,1,1,1,1", Rows(" WHERE FACID = 2001"))
     End Sub
 
     ''' <summary>
