@@ -15,8 +15,8 @@ Public Module TestProject
             Dim StartupIni As String = EID.AppFilesPath() & "/STARTUP.INI"
             Dim Original As String = File.ReadAllText(StartupIni)
             AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() File.WriteAllText(StartupIni, Original)
-            EID.LoadRecentProjects()
         End If
+        EID.LoadRecentProjects()
         Dim Folder As String = Path.Combine(Path.GetTempPath(), "eidtest_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Folder)
         EID.ProjectPath = Path.Combine(Folder, Name & ".eid")
