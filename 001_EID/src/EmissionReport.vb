@@ -109,8 +109,11 @@ Partial Public Class EmissionReport
         End If
     End Sub
     
-    Private Sub EmissionReport_Load(sender As Object, e As EventArgs)
+    Private Sub EmissionReport_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         PopulateAllYears()
+        ' The pollutant templates are the .pol files in AppFiles\Templates, listed after the placeholder.
+        pollutantListFiles = IO.Directory.GetFiles(AppFilesPath() & "\Templates", "*.pol").Select(Function(f) IO.Path.GetFileNameWithoutExtension(f)).ToArray()
+        ComboBox3.Items.AddRange(pollutantListFiles)
         ' ComboBox3 must already hold at least one item, or setting index 0 throws.
         ComboBox3.SelectedIndex = 0
         'load list drop-down boxes
