@@ -50,6 +50,11 @@ Namespace Global.System.Data.OleDb
                     Dim w = sql.Substring(i, j - i)
                     sb.Append(If(w.Equals("TRUE", StringComparison.OrdinalIgnoreCase), "-1", If(w.Equals("FALSE", StringComparison.OrdinalIgnoreCase), "0", w)))
                     i = j
+                ElseIf ch = ")"c AndAlso sb.ToString().TrimEnd().EndsWith(",") Then
+                    ' A list that ends in a comma, as the reports' "Year IN (2019, 2020, )": the empty item is dropped.
+                    sb.Length = sb.ToString().TrimEnd().Length - 1
+                    sb.Append(ch)
+                    i += 1
                 Else
                     sb.Append(ch)
                     i += 1
