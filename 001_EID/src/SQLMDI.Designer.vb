@@ -25,9 +25,11 @@ Partial Class SQLMDI
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(300, 100)
+        Me.ClientSize = New System.Drawing.Size(1000, 700)
+        Me.IsMdiContainer = True
         Me.Name = "SQLMDI"
-        Me.Text = "SQLMDI"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "SQL Viewer"
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
