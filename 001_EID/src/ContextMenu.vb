@@ -320,6 +320,7 @@ Module ContextMenu
             End If
 
             ' Removing the page shifts every later tab down one index.
+            FMain.TabControl1.Focus() ' Mono's TabControl fails to remove a page that holds the focused control.
             GlobalForms.FMain.TabControl1.Controls.RemoveAt(GlobalVariables.TabIndex)
             ' With no pages left the control is hidden rather than shown empty.
             If GlobalForms.FMain.TabControl1.TabPages.Count = 0 Then

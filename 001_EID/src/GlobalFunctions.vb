@@ -318,7 +318,9 @@ Module GlobalFunctions
                 Cursor.Current = Cursors.WaitCursor
                 ' The archiver gets the add command, zip format, target and the quoted list file.
                 ' Shell with Wait False returns as soon as the process starts.
-                Shell(zipFileName & " a -tzip " & target & " @" & """" & AppFilesPath() & "\HARPEIDzlist.txt" & """", _
+                ' 7-Zip is a native program: under Mono the "\" of the list's paths must reach it as "/".
+                File.WriteAllText(AppFilesPath() & "\HARPEIDzlist.txt", File.ReadAllText(AppFilesPath() & "\HARPEIDzlist.txt").Replace("\", Path.DirectorySeparatorChar))
+                Shell(zipFileName & " a -tzip " & target & " @" & """" & (AppFilesPath() & "\HARPEIDzlist.txt").Replace("\", Path.DirectorySeparatorChar) & """", _
                     vbHide, False)
                 Cursor.Current = Cursors.Default
                 MsgBox("Finished.  Your project has been zipped to " & target & ".", MsgBoxStyle.Information, "HARP")

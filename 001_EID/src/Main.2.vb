@@ -29,6 +29,7 @@ Partial Public Class Main
                 End If
                 ' This always removes the first tab page. It relies on OpenedTabs listing tabs in
                 ' the same order as TabControl1.
+                FMain.TabControl1.Focus() ' Mono's TabControl fails to remove a page that holds the focused control.
                 FMain.TabControl1.Controls.RemoveAt(0)
                 ' The list entry is removed along with its page, so both stay in step.
                 UpdateTabList("DELETE", s(i))

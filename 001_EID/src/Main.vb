@@ -316,6 +316,7 @@ Partial Public Class Main
                     Exit Sub
                 End If
             End If
+            FMain.TabControl1.Focus() ' Mono's TabControl fails to remove a page that holds the focused control.
             TabControl1.Controls.Remove(TabControl1.SelectedTab)
 
             If TabControl1.TabPages.Count = 0 Then

@@ -236,6 +236,7 @@ Module TabPages
             If tmpArr(cnt) = System.IO.Path.GetFileName(Filename) Then
                 ' The tab is removed before its name is deleted, so the two lists shift down
                 ' together and indices stay aligned.
+                FMain.TabControl1.Focus() ' Mono's TabControl fails to remove a page that holds the focused control.
                 FMain.TabControl1.Controls.RemoveAt(cnt)
                 UpdateTabList("DELETE", System.IO.Path.GetFileName(Filename))
                 Exit Sub
