@@ -21,7 +21,7 @@ Public Class NewProject
             MsgBox("Please enter a project name and a folder.", MsgBoxStyle.Exclamation, "New Project")
             Exit Sub
         End If
-        ProjectPath = TextBox2.Text.TrimEnd("\"c, "/"c) & "\" & Trim(TextBox1.Text) & ".eid"
+        ProjectPath = System.IO.Path.Combine(TextBox2.Text, Trim(TextBox1.Text) & ".eid")
         Me.Close()
         CreateNewProject()
     End Sub
