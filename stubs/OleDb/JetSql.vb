@@ -182,7 +182,8 @@ Namespace Global.System.Data.OleDb
         End Function
 
         ''' <summary>Jet fills "INSERT INTO T SELECT ..." by column name: name T's columns from the SELECT's (a "*" from a
-        ''' single table becomes the columns both tables have).</summary>
+        ''' single table becomes the columns both tables have); as Jet does, rows that would break a key are left out
+        ''' without an error.</summary>
         Function InsertByName(c As SqliteCommand) As String
             Dim s = c.CommandText
             Dim m = Regex.Match(s, "^\s*INSERT\s+INTO\s+((?:\w+\.)?(?:\[[^\]]+\]|\w+))\s+(\(?\s*SELECT\s.*)$", Opt)
@@ -196,7 +197,7 @@ Namespace Global.System.Data.OleDb
                 outputs = outputs.Where(Function(o) columns.Contains(o, StringComparer.OrdinalIgnoreCase)).ToList()
                 sel = "SELECT " & String.Join(", ", outputs.Select(Function(o) "[" & o & "]")) & sel.Substring(star.Length - 6)
             End If
-            Return "INSERT INTO " & target & " (" & String.Join(", ", outputs.Select(Function(o) "[" & o & "]")) & ") " & sel
+            Return "INSERT OR IGNORE INTO " & target & " (" & String.Join(", ", outputs.Select(Function(o) "[" & o & "]")) & ") " & sel
         End Function
 
         ''' <summary>Column <paramref name="field"/> of each row, or the column names when field is -1.</summary>
