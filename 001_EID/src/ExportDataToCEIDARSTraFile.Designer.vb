@@ -340,7 +340,7 @@ Partial Class ExportDataToCEIDARSTraFile
         Me.CheckBox2.Name = "CheckBox2"
         Me.CheckBox2.Size = New System.Drawing.Size(326, 17)
         Me.CheckBox2.TabIndex = 0
-        Me.CheckBox2.Text = "Original emission records only (CR_FLAG 0 or empty)"
+        Me.CheckBox2.Text = "Original emission records only (estimation status 0 or empty)"
         Me.CheckBox2.UseVisualStyleBackColor = True
         '
         'GroupBox4

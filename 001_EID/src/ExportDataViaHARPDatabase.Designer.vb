@@ -16,18 +16,15 @@ Partial Class ExportDataViaHARPDatabase
         '
         'Button9
         '
-        Me.Button9.Location = New System.Drawing.Point(648, 430)
+        Me.Button9.Location = Me.Button3.Location
         Me.Button9.Name = "Button9"
-        Me.Button9.Size = New System.Drawing.Size(100, 23)
+        Me.Button9.Size = Me.Button3.Size
         Me.Button9.TabIndex = 7
         Me.Button9.Text = "Export"
         Me.Button9.UseVisualStyleBackColor = True
         '
         'ExportDataViaHARPDatabase
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(760, 466)
         Me.Controls.Add(Me.Button9)
         Me.Name = "ExportDataViaHARPDatabase"
         Me.Text = "Export Data to HARP Database"

@@ -11,16 +11,16 @@ Public Class ExportTests
             Insert("STACK", "STK", Id, 1)
             Insert("DEVICE", "DEV", Id, 1)
             Insert("PROCESS", "DEV, PROID, STK", Id, 1, 1, 1)
-            Insert("EMISSION", "DEV, PROID, POL, EMS", Id, 1, 1, 7440382, 1.5)
-            Insert("EXCESS", "DEV, PROID, POL", Id, 1, 1, 7440382)
-            Insert("S_UP", "POL", Id, 7440382)
+            Insert("EMISSION", "DEV, PROID, POL, EMS", Id, 1, 1, 42101, 1.5)
+            Insert("EXCESS", "DEV, PROID, POL", Id, 1, 1, 42101)
+            Insert("S_UP", "POL", Id, 42101)
             Insert("BLDG", "ID, TIER", Id, 1, 1)
             Insert("BLDGPNTS", "ID, TIER, POINTID", Id, 1, 1, 1)
             Insert("PROP", "ID", Id, 1)
             Insert("PROPPNTS", "ID, POINTID", Id, 1, 1)
         Next
         Insert("PROCESS", "DEV, PROID", 0, 0, 12345)
-        Insert("EMISSION", "DEV, PROID, POL, EMS", 0, 0, 12345, 7440382, 2.5)
+        Insert("EMISSION", "DEV, PROID, POL, EMS", 0, 0, 12345, 42101, 2.5)
         Sql("INSERT INTO RECEP (RECID, CO, AB, DIS, RECGROUP, RECNAME) VALUES (?, ?, ?, ?, ?, ?)", 1, 19, "SC", "SC", "G1", "R1")
     End Sub
 
