@@ -264,7 +264,7 @@ Partial Class OtherPriorityFactors
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(384, 366)
+        Me.ClientSize = New System.Drawing.Size(410, 366)
         Me.Controls.Add(Me.Button2)
         Me.Controls.Add(Me.Button1)
         Me.Controls.Add(Me.txtOTHERFACT3)
