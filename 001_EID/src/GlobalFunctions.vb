@@ -229,7 +229,7 @@ Module GlobalFunctions
     ''' "C:\P\a.mdb" against "c:\p\a.mdb" gives False.
     ''' </summary>
     Public Function ChckIfFileSavedtoProjectDirectory(ByVal Filename As String) As Boolean
-        If Path.GetDirectoryName(ProjectPath) & "\" & Path.GetFileName(Filename) = Filename Then
+        If Path.Combine(Path.GetDirectoryName(ProjectPath), Path.GetFileName(Filename)) = Filename Then
             ChckIfFileSavedtoProjectDirectory = True
         Else
             ChckIfFileSavedtoProjectDirectory = False

@@ -105,6 +105,11 @@ Public Class RecDataEntry
 
     Public Function CheckIfRecordsChanged() As Boolean
         SourceREC.EndEdit()
+        ' A row the bound boxes only wrote its own values back into, as shown (they do as the
+        ' position moves), has not changed.
+        For Each r As DataRow In DtREC.Rows
+            If r.RowState = DataRowState.Modified AndAlso DtREC.Columns.Cast(Of DataColumn).All(Function(c) r(c, DataRowVersion.Original).ToString = r(c).ToString) Then r.AcceptChanges()
+        Next
         Return Not IsNothing(DtREC.GetChanges)
     End Function
 

@@ -263,8 +263,10 @@ Public Class rdeExcelImport
     ''' which is interpreted according to COORD_SYS and DATUM.
     ''' </summary>
     Sub UpdateRECEPRecords()
-        ' This commits the row still pending from the last SourceRECEP.AddNew, so it appears in
-        ' DtRECEP with state Added and gets converted.
+        ' This commits the row still pending from the last SourceRECEP.AddNew (the view's last item;
+        ' EndEdit alone ends only the current row's edit), so it appears in DtRECEP with state Added
+        ' and gets converted.
+        If SourceRECEP.Count > 0 Then CType(SourceRECEP(SourceRECEP.Count - 1), DataRowView).EndEdit()
         SourceRECEP.EndEdit()
         Dim row As System.Data.DataRow
         Dim DatumIn As String, CoordIn As String, UTMZoneIn As Integer, UE83In As Double, UN83In As Double

@@ -51,13 +51,22 @@ Module rdeFunctions
             Dim p() As String = Split(Pair, "=")
             Dim c As Control = Form.Controls.Find(p(0), True)(0)
             c.DataBindings.Clear()
-            Dim b As Binding = c.DataBindings.Add("Text", RecDataEntry.SourceREC, p(1), True, DataSourceUpdateMode.OnPropertyChanged)
+            Dim b As Binding = c.DataBindings.Add("Text", RecDataEntry.SourceREC, p(1), True, DataSourceUpdateMode.OnPropertyChanged, "")
             If p(1) = "COORD_SYS" Or p(1) = "DATUM" Then
                 AddHandler b.Format, Sub(s, e) If Array.IndexOf(RECCodes, e.Value.ToString) >= 0 Then e.Value = RECCodeTexts(Array.IndexOf(RECCodes, e.Value.ToString))
-                AddHandler b.Parse, Sub(s, e) If Array.IndexOf(RECCodeTexts, e.Value.ToString) >= 0 Then e.Value = RECCodes(Array.IndexOf(RECCodeTexts, e.Value.ToString))
+                AddHandler b.Parse, Sub(s, e) e.Value = RECCode(e.Value)
             End If
         Next
     End Sub
+
+    ''' <summary>
+    ''' The code of a coordinate system or datum text; an empty box is Null, as before it was shown.
+    ''' </summary>
+    Private Function RECCode(ByVal Text As Object) As Object
+        If Text.ToString = "" Then Return DBNull.Value
+        If Array.IndexOf(RECCodeTexts, Text.ToString) < 0 Then Return Text
+        Return RECCodes(Array.IndexOf(RECCodeTexts, Text.ToString))
+    End Function
 
     ''' <summary>
     ''' Converts a location given as X (longitude or easting) and Y (latitude or northing) in

@@ -246,8 +246,10 @@ Public Class rdeKMLImport
         Dim LON As Double = 0
         Dim perr As Boolean = False
         Dim TmpZone As Integer = 0
-        ' Commits the row still pending from the last AddNew. Until then it is not in DtRECEP.Rows
-        ' and would get no converted coordinates.
+        ' Commits the row still pending from the last AddNew (the view's last item; EndEdit alone
+        ' ends only the current row's edit). Until then it is not in DtRECEP.Rows and would get no
+        ' converted coordinates.
+        If SourceRECEP.Count > 0 Then CType(SourceRECEP(SourceRECEP.Count - 1), DataRowView).EndEdit()
         SourceRECEP.EndEdit()
         ' Only rows added or edited in this session, with both longitude and latitude set, are
         ' converted. Rows read from the table unchanged are left as they are.

@@ -393,6 +393,9 @@ Public Class rdeKMLImport2
         '--17-LAT_NAD83, 18-LONG_NAD83, 19-X_TA83, 20-Y_TA83
         '--29-LON_WGS84, 30-LAT_WGS84, 31-UTME_WGS84, 32-UTMN_WGS84
 
+        ' EndEdit ends only the current row's edit: the row pending from the last AddNew (the view's
+        ' last item) is committed first.
+        If SourceRECEP.Count > 0 Then CType(SourceRECEP(SourceRECEP.Count - 1), DataRowView).EndEdit()
         SourceRECEP.EndEdit()
 
         Dim iRow As DataRow

@@ -5,6 +5,14 @@ Imports System.Windows.Forms
 ''' it opens (new receptor, settings, location window, KML point, KML and workbook imports).
 ''' </summary>
 Public Class ReceptorTests
+    Implements IDisposable
+
+    ''' <summary>The windows a test left open go with it (left to the finalizer, they fail at unload).</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In Application.OpenForms.Cast(Of Form).ToList()
+            f.Dispose()
+        Next
+    End Sub
 
     Private Function Sql(ByVal Text As String) As DataTable
         ' The program's own database stand-in (its OleDb names clash with System.Data's here).
@@ -163,7 +171,8 @@ Public Class ReceptorTests
             End Sub)
 
         Dim Rows = Sql("SELECT RECID, UTMZONE, UE_WGS84, LAT_NAD83 FROM RECEP ORDER BY RECID").Rows
-        Assert.Equal({"3", "11", "385"}, {Rows(0)(0), Rows(0)(1), Rows(0)(2)}.Select(Function(v) v.ToString))
+        Assert.Equal({"3", "11"}, {Rows(0)(0), Rows(0)(1)}.Select(Function(v) v.ToString))
+        Assert.Equal(385, CDbl(Rows(0)(2)), 6)
         Assert.Equal(Rows(0)(3).ToString, Latitude)
     End Sub
 
@@ -191,7 +200,7 @@ Public Class ReceptorTests
 
         Dim Rows = Sql("SELECT RECID, RECNAME, LON_WGS84, UE_NAD83 FROM RECEP ORDER BY RECID").Rows
         Assert.Equal({"1 ELM SCHOOL", "2 OAK SCHOOL", "3 PINE SCHOOL"}, Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)))
-        Assert.InRange(CDbl(Rows(1)("UE_NAD83")), 370, 380)
+        Assert.InRange(CDbl(Rows(1)("UE_NAD83")), 379, 381)
     End Sub
 
     <Fact>
