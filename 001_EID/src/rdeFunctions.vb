@@ -51,13 +51,13 @@ Module rdeFunctions
             Dim p() As String = Split(Pair, "=")
             Dim c As Control = Form.Controls.Find(p(0), True)(0)
             c.DataBindings.Clear()
-            Dim b As New Binding("Text", RecDataEntry.SourceREC, p(1), True, DataSourceUpdateMode.OnPropertyChanged, "")
-            ' The handlers come before Add, which shows the current value at once.
+            Dim b As Binding = c.DataBindings.Add("Text", RecDataEntry.SourceREC, p(1), True, DataSourceUpdateMode.OnPropertyChanged, "")
             If p(1) = "COORD_SYS" Or p(1) = "DATUM" Then
                 AddHandler b.Format, Sub(s, e) If Array.IndexOf(RECCodes, e.Value.ToString) >= 0 Then e.Value = RECCodeTexts(Array.IndexOf(RECCodes, e.Value.ToString))
                 AddHandler b.Parse, Sub(s, e) e.Value = RECCode(e.Value)
+                ' Add showed the value before the handlers were there: show it again as its text.
+                b.ReadValue()
             End If
-            c.DataBindings.Add(b)
         Next
     End Sub
 
