@@ -9,13 +9,15 @@ Public Module TestProject
 
     Public Function Create(Optional ByVal Name As String = "Test") As String
         If EID.FMain Is Nothing Then
-            ' The main window is made but not shown: its Load would read the test host's command line.
-            EID.FMain = New EID.Main
             ' Loading a project rewrites STARTUP.INI (recent projects, user); it is put back at the end.
             Dim StartupIni As String = EID.AppFilesPath() & "/STARTUP.INI"
             Dim Original As String = File.ReadAllText(StartupIni)
             AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() File.WriteAllText(StartupIni, Original)
         End If
+        ' A fresh main window, with no tabs left from another test; it is not shown, since its Load
+        ' would read the test host's command line.
+        EID.FMain = New EID.Main
+        EID.OpenedTabs = ""
         EID.LoadRecentProjects()
         Dim Folder As String = Path.Combine(Path.GetTempPath(), "eidtest_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Folder)
