@@ -34,7 +34,7 @@ Public Class AreaDataEntry
     ''' an empty string.
     ''' </summary>
     Public Sub SetCurrentRecord()
-        If DataGridView1.SelectedRows.Count = 0 Then Exit Sub
+        If DataGridView1.SelectedRows.Count = 0 OrElse DataGridView1.CurrentRow.Cells(5).Value Is Nothing Then Exit Sub
         Dim RowIndex As Integer = DataGridView1.CurrentRow.Index
         PROID = DataGridView1.Rows(RowIndex).Cells(5).Value.ToString
         CO = DataGridView1.Rows(RowIndex).Cells(0).Value.ToString
@@ -81,11 +81,12 @@ Public Class AreaDataEntry
         DaPROCESS.Fill(DtPROCESS)
         SourcePROCESS.DataSource = DtPROCESS
         adeConnection.Close()
+        ' Positioning happens before the grid and text boxes are bound, so they show the selected
+        ' record from the start and the grid's selection keeps its key. A new record skips this and
+        ' is created below instead.
+        If NewRecord = False Then GetAreaRecordPosition()
         DataGridView1.DataSource = SourcePROCESS
         HideColumns()
-        ' Positioning happens before the bindings are added, so the text boxes show the selected
-        ' record from the start. A new record skips this and is created below instead.
-        If NewRecord = False Then GetAreaRecordPosition()
 
         txtPROID.CharacterCasing = CharacterCasing.Upper
         txtPRDESC.CharacterCasing = CharacterCasing.Upper
@@ -289,6 +290,7 @@ Public Class AreaDataEntry
     Public Sub SavePROCESSData()
         ' Pushes the edit still open in the bound text boxes into the DataTable. Without this, the
         ' row state checked below would miss the last edit.
+        For Each b As Binding In SourcePROCESS.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
         SourcePROCESS.EndEdit()
         ' Every row saved in one call gets the same time value.
         Dim timeStamp As Date = Date.Now
@@ -360,7 +362,7 @@ Public Class AreaDataEntry
 
     End Sub
 
-    Public Sub DeleteProcess(DEV As Integer, PRO As Integer)
+    Public Sub DeleteProcess(DEV As Integer, PRO As Double)
         Dim result As MsgBoxResult = MsgBox("You are about to delete this process record and all associated child records.  Are you sure you want to proceed?", MsgBoxStyle.YesNo, "Warning")
         If result = MsgBoxResult.Yes Then
             ' Marks the current row deleted. SaveAll then writes it together with any other

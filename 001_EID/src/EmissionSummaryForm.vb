@@ -299,8 +299,6 @@ Public Class EmissionSummaryForm
     Public Sub AREAUPopulateListView()
 
         Dim RecNo = 0
-        ListView1.Items.Clear()
-        ListView1.Columns.Clear()
 
         Dim UConnection As New OleDbConnection(("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & UDDatabase & ""))
         Dim CConnection As New OleDbConnection(("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & ""))
@@ -346,9 +344,6 @@ Public Class EmissionSummaryForm
         ListView1.LabelEdit = False
         ListView1.GridLines = True
 
-        ListView1.Columns.Add("Pollutant ID", 100, HorizontalAlignment.Left)
-        ListView1.Columns.Add("Pollutant Name", 150, HorizontalAlignment.Left)
-        ListView1.Columns.Add("Unreconciled Area Emissions", 200, HorizontalAlignment.Right)
         While UREADER.Read()
             Dim EMSITEM As New ListViewItem(UREADER("POL").ToString)
             EMSITEM.SubItems.Add(UREADER("POLN").ToString)

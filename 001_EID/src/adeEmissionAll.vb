@@ -123,14 +123,15 @@ Public Class adeEmissionAll
         Dim dt As DateTime
         ' EndEdit commits the pending edit on the current row first, so its RowState is Added or
         ' Modified when the loop checks it.
+        For Each b As Binding In SourceEMISSION.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
         SourceEMISSION.EndEdit()
         dt = DateTime.Now
         Dim row As DataRow
         For Each row In DtEMISSION.Rows
             If row.RowState = DataRowState.Added Or row.RowState = DataRowState.Modified Then
-                ' Every saved row gets the same timestamp. Deleted rows are not stamped. Index 34
+                ' Every saved row gets the same timestamp. Deleted rows are not stamped. Index 36
                 ' counts from the column order set in GetEMISSIONTable.
-                row(34) = dt
+                row(36) = dt
             End If
         Next
         ' The builder takes its commands from the select and needs the table's primary key to
@@ -186,7 +187,7 @@ Public Class adeEmissionAll
     Public Sub HideColumns()
         Dim Column As Integer
         For Column = 0 To DataGridView1.ColumnCount - 1 Step 1
-            If Column <> 5 And Column <> 6 And Column <> 8 And Column <> 9 And Column <> 16 And Column <> 29 And Column <> 34 Then
+            If Column <> 5 And Column <> 6 And Column <> 8 And Column <> 9 And Column <> 16 And Column <> 29 And Column <> 36 Then
                 DataGridView1.Columns(Column).Visible = False
             End If
         Next
@@ -195,7 +196,7 @@ Public Class adeEmissionAll
         DataGridView1.Columns(8).HeaderText = "Name"
         DataGridView1.Columns(9).HeaderText = "Category"
         DataGridView1.Columns(16).HeaderText = "Annual EMS"
-        DataGridView1.Columns(34).HeaderText = "Last Updated"
+        DataGridView1.Columns(36).HeaderText = "Last Updated"
         DataGridView1.AutoResizeColumns()
     End Sub
 

@@ -1,0 +1,217 @@
+''' <summary>
+''' Areawide sources (PROCESS rows with FACID 0 and DEV 0, and their EMISSION rows) through the
+''' explorer, the data entry form and its dialogs.
+''' </summary>
+Public Class AreawideTests
+    Implements IDisposable
+
+    ''' <summary>
+    ''' Closes the forms a test opened, so none is left to the finalizer. A data entry grid is
+    ''' unbound first: it stays bound to the shared SourcePROCESS and would move the shared key on
+    ''' the next test's load.
+    ''' </summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each F As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
+            If TypeOf F Is EID.AreaDataEntry Then CType(F, EID.AreaDataEntry).DataGridView1.DataSource = Nothing
+            F.Dispose()
+        Next
+    End Sub
+
+    ''' <summary>Runs SQL on the project database through the program's database stand-in and returns the first value.</summary>
+    Private Shared Function Db(Sql As String) As Object
+        Dim T As Type = GetType(EID.Main).Assembly.GetType("System.Data.OleDb.OleDbConnection")
+        Using Con As Data.Common.DbConnection = CType(Activator.CreateInstance(T, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & EID.CDatabase), Data.Common.DbConnection)
+            Con.Open()
+            Dim Cmd As Data.Common.DbCommand = Con.CreateCommand()
+            Cmd.CommandText = Sql
+            Return Cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    ''' <summary>A new project with two 2019 areawide sources, one emission each, listed in the explorer.</summary>
+    Private Shared Function NewExplorer() As EID.AreawideExplorer
+        TestProject.Create()
+        Db("INSERT INTO PROCESS (CO,FACID,AB,DIS,DEV,PROID,YEAR,PRDESC,GEOID) VALUES (19,0,'SC','SC',0,52040012000000,2019,'DEGREASING','2019_19_SC_SC_0')")
+        Db("INSERT INTO PROCESS (CO,FACID,AB,DIS,DEV,PROID,YEAR,PRDESC,GEOID) VALUES (1,0,'SF','BA',0,61060024000000,2019,'WOOD STOVES','2019_1_SF_BA_0')")
+        Db("INSERT INTO EMISSION (CO,FACID,AB,DIS,DEV,PROID,POL,YEAR,UNREMS) VALUES (19,0,'SC','SC',0,52040012000000,71432,2019,1.5)")
+        Db("INSERT INTO EMISSION (CO,FACID,AB,DIS,DEV,PROID,POL,YEAR,UNREMS) VALUES (1,0,'SF','BA',0,61060024000000,50000,2019,2)")
+        Dim Explorer As New EID.AreawideExplorer
+        Explorer.Show()
+        Return Explorer
+    End Function
+
+    ''' <summary>Answers every message box with Result until disposed (a message box waits for a user).</summary>
+    Private Shared Function Answer(Result As Windows.Forms.DialogResult) As Windows.Forms.Timer
+        Dim T As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler T.Tick, Sub()
+                               For Each F As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
+                                   If F.Modal AndAlso F.GetType().Assembly Is GetType(Windows.Forms.Form).Assembly Then F.DialogResult = Result
+                               Next
+                           End Sub
+        T.Start()
+        Return T
+    End Function
+
+    ''' <summary>The data entry form on the explorer's first source (Edit Record).</summary>
+    Private Shared Function NewDataEntry(Explorer As EID.AreawideExplorer) As EID.AreaDataEntry
+        Dim Entry As New EID.AreaDataEntry
+        Dim R As Windows.Forms.DataGridViewRow = Explorer.DataGridView1.Rows(0)
+        Entry.SetAlphaRecord(R.Cells(0).Value.ToString, R.Cells(2).Value.ToString, R.Cells(3).Value.ToString, R.Cells(4).Value.ToString, R.Cells(5).Value.ToString)
+        Entry.SetNewRecord(False)
+        Entry.Show()
+        Entry.SetCurrentRecord()
+        Return Entry
+    End Function
+
+    <Fact>
+    Public Sub ExplorerSearchesAndFiltersWithTheFilterSavedInTheProject()
+        Dim Explorer As EID.AreawideExplorer = NewExplorer()
+        Assert.Equal(2, Explorer.DataGridView1.Rows.Count)
+        Explorer.ToolStripTextBox1.Text = "wood"
+        Explorer.ToolStripButton5.PerformClick()
+        Assert.Equal("WOOD STOVES", Explorer.DataGridView1.Rows(0).Cells(1).Value)
+        Assert.Equal(1, Explorer.DataGridView1.Rows.Count)
+        Explorer.ToolStripTextBox1.Text = ""
+
+        Dim Filter As New EID.AreaFilter
+        Filter.Show()
+        Filter.chkFilter.Checked = True
+        Filter.chkCOABDIS.Checked = True
+        Filter.txtCO.Text = "19"
+        Filter.chkDAB.Checked = True
+        Filter.chkDDIS.Checked = True
+        Filter.Button2.PerformClick()
+        Assert.Equal(1, Explorer.DataGridView1.Rows.Count)
+        Assert.Equal("Filter is ON", Explorer.FilterS.Text)
+        Dim Ini As String = File.ReadAllText(EID.ProjectPath)
+        Assert.Contains("FilterON=Y", Ini)
+        Assert.Contains("COON=N", Ini)
+    End Sub
+
+    <Fact>
+    Public Sub ExplorerExportsCsvAndSummarisesEmissions()
+        Dim Explorer As EID.AreawideExplorer = NewExplorer()
+        Explorer.ToolStripButton10.PerformClick()
+        Dim Csv As String = Path.Combine(Path.GetDirectoryName(EID.ProjectPath), "area.csv")
+        Explorer.SaveCSVFile(Csv)
+        Assert.Equal({"PROID,PRDESC,CO,AB,DIS,YEAR", "52040012000000,""DEGREASING"",19,""SC"",""SC"",2019", "61060024000000,""WOOD STOVES"",1,""SF"",""BA"",2019"}, File.ReadAllLines(Csv))
+
+        Explorer.ToolStripButton9.PerformClick()
+        Dim Summary As EID.EmissionSummary = Windows.Forms.Application.OpenForms.OfType(Of EID.EmissionSummary).Last()
+        Dim Lists = Summary.MdiChildren.Cast(Of EID.EmissionSummaryForm)().Select(Function(F) F.ListView1.Items(0).SubItems(1).Text & "=" & F.ListView1.Items(0).SubItems(2).Text)
+        Assert.Equal({"BENZENE=1.5", "FORMALDEHYDE=2"}, Lists.OrderBy(Function(S) S))
+    End Sub
+
+    <Fact>
+    Public Sub ExplorerDeleteRemovesTheSourceAndItsEmissionsOnly()
+        Dim Explorer As EID.AreawideExplorer = NewExplorer()
+        Explorer.DataGridView1.ClearSelection()
+        Explorer.DataGridView1.Rows(0).Selected = True
+        Using Answer(Windows.Forms.DialogResult.Yes)
+            Explorer.ToolStripButton3.PerformClick()
+        End Using
+        Assert.Equal(0L, Db("SELECT COUNT(*) FROM PROCESS WHERE PROID=52040012000000"))
+        Assert.Equal(0L, Db("SELECT COUNT(*) FROM EMISSION WHERE PROID=52040012000000"))
+        Assert.Equal(1L, Db("SELECT COUNT(*) FROM EMISSION WHERE PROID=61060024000000"))
+        Assert.Equal(1, Explorer.DataGridView1.Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub CopyYearCopiesAllSourcesWithNewKeysAndReplacesTheTargetYear()
+        Dim Explorer As EID.AreawideExplorer = NewExplorer()
+        Dim Copy As New EID.CopyYearAreawide
+        Copy.Show()
+        Copy.ComboBox1.Text = "2019"
+        Copy.TextBox1.Text = "2020"
+        Copy.Button1.PerformClick()
+        Assert.Equal(2L, Db("SELECT COUNT(*) FROM PROCESS WHERE YEAR=2020"))
+        Assert.Equal("2020_19_SC_SC_0", Db("SELECT GEOID FROM PROCESS WHERE YEAR=2020 AND CO=19"))
+        Assert.Equal(4, Explorer.DataGridView1.Rows.Count)
+
+        ' A target year that already holds data is emptied first, so copying again adds no duplicates.
+        Db("DELETE FROM EMISSION WHERE YEAR=2019 AND CO=1")
+        Copy = New EID.CopyYearAreawide
+        Copy.Show()
+        Copy.ComboBox1.Text = "2019"
+        Copy.TextBox1.Text = "2020"
+        Using Answer(Windows.Forms.DialogResult.Yes)
+            Copy.Button1.PerformClick()
+        End Using
+        Assert.Equal(2L, Db("SELECT COUNT(*) FROM PROCESS WHERE YEAR=2020"))
+        Assert.Equal(1L, Db("SELECT COUNT(*) FROM EMISSION WHERE YEAR=2020"))
+    End Sub
+
+    <Fact>
+    Public Sub DataEntryEditsPicksAndSavesTheProcessFields()
+        Dim Entry As EID.AreaDataEntry = NewDataEntry(NewExplorer())
+        Entry.txtPRDESC.Text = "VAPOR DEGREASING"
+        Entry.Button1.PerformClick()
+        Dim Picker As New EID.SelectForm
+        Picker.FormSettings(EID.SelectForm.TrgtCntrl.adeProcessHPDY, EID.SelectForm.FormTyp.HPDY, "Select HPDY", "Select HPDY", False, True)
+        Picker.Show()
+        Picker.DataGridView1.CurrentCell = Picker.DataGridView1.Rows(1).Cells(0)
+        Picker.AddtoForm()
+        Entry.btnSave.PerformClick()
+        Assert.Equal("VAPOR DEGREASING|8.33|16.0", Db("SELECT PRDESC || '|' || JANT || '|' || HPDY FROM PROCESS WHERE CO=19"))
+
+        Entry.NextRecordToolStripMenuItem.PerformClick()
+        Assert.Equal("WOOD STOVES", Entry.txtPRDESC.Text)
+        Entry.txtPRDESC.Text = "CHANGED"
+        Entry.UndoAllToolStripMenuItem.PerformClick()
+        Assert.False(Entry.CheckIfRecordsChanged())
+    End Sub
+
+    <Fact>
+    Public Sub NewSourceTakesItsKeyFromTheDialogAndTheSavedDefaults()
+        Dim Entry As EID.AreaDataEntry = NewDataEntry(NewExplorer())
+        Dim Settings As New EID.adeSettings
+        Settings.Show()
+        Settings.CheckBox1.Checked = True
+        Settings.txtCO.Text = "30"
+        Settings.txtAB.Text = "SC"
+        Settings.txtDIS.Text = "SC"
+        Settings.TextBox5.Text = "2021"
+        Settings.Button4.PerformClick()
+        Assert.Contains("DVCO=30", File.ReadAllText(EID.ProjectPath))
+
+        Dim NewSource As New EID.adeNewAreaRecord
+        NewSource.Show()
+        Assert.Equal("2021", NewSource.ComboBox2.Text)
+        NewSource.TextBox5.Text = "62060011000000"
+        NewSource.Button1.PerformClick()
+        Assert.Equal("NEW AREAWIDE|2021", Db("SELECT PRDESC || '|' || YEAR FROM PROCESS WHERE FACID=0 AND DEV=0 AND CO=30 AND AB='SC' AND DIS='SC' AND PROID=62060011000000"))
+        Assert.Equal(3, Entry.DataGridView1.Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub EmissionsOfASourceAreAddedEditedAndDeleted()
+        Dim Entry As EID.AreaDataEntry = NewDataEntry(NewExplorer())
+        Dim Emissions As New EID.adeEmissionAll
+        Emissions.SetPROID(EID.AreaDataEntry.CO, EID.AreaDataEntry.AB, EID.AreaDataEntry.DIS, EID.AreaDataEntry.PROID, EID.AreaDataEntry.YEAR)
+        Emissions.Show()
+        Dim AddEmission As New EID.adeNewEmissionRecord
+        AddEmission.Show()
+        AddEmission.TextBox1.Text = "50000"
+        AddEmission.Button1.PerformClick()
+        Dim Edit As New EID.adeEmission
+        Edit.Show()
+        Edit.txtUMREMS.Text = "3"
+        Edit.Button2.PerformClick()
+        Assert.Equal(3.0, Db("SELECT UNREMS FROM EMISSION WHERE CO=19 AND POL=50000"))
+        Assert.NotNull(Db("SELECT EMSUP_D FROM EMISSION WHERE CO=19 AND POL=50000"))
+
+        Emissions.DeleteToolStripMenuItem.PerformClick()
+        Emissions.SaveRecordToolStripMenuItem1.PerformClick()
+        Assert.Equal(1L, Db("SELECT COUNT(*) FROM EMISSION WHERE CO=19"))
+    End Sub
+
+    <Fact>
+    Public Sub DataEntryDeleteRemovesTheShownSource()
+        Dim Entry As EID.AreaDataEntry = NewDataEntry(NewExplorer())
+        Using Answer(Windows.Forms.DialogResult.Yes)
+            Entry.DeleteRecordToolStripMenuItem.PerformClick()
+        End Using
+        Assert.Equal(0L, Db("SELECT COUNT(*) FROM PROCESS WHERE CO=19"))
+        Assert.Equal(1L, Db("SELECT COUNT(*) FROM PROCESS WHERE CO=1"))
+    End Sub
+End Class
