@@ -190,8 +190,8 @@ Public Class adeProcess
     Private Sub Button9_Click(sender As Object, e As EventArgs) Handles Button9.Click
         Dim SelectFormDPWK As New SelectForm
 
-        ' Same pattern as the HPDY picker, using the target code fdeProcessDPWKSub.
-        SelectFormDPWK.FormSettings(SelectForm.TrgtCntrl.fdeProcessDPWKSub, SelectForm.FormTyp.DPWK, "Select DPWK", "Select DPWK", False, True)
+        ' Same pattern as the HPDY picker, using the target code adeProcessDPWKSub.
+        SelectFormDPWK.FormSettings(SelectForm.TrgtCntrl.adeProcessDPWKSub, SelectForm.FormTyp.DPWK, "Select DPWK", "Select DPWK", False, True)
         SelectFormDPWK.ShowDialog()
     End Sub
 

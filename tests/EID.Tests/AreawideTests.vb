@@ -162,6 +162,19 @@ Public Class AreawideTests
     End Sub
 
     <Fact>
+    Public Sub ProcessWindowOfTheListViewSavesOnClose()
+        Dim Entry As EID.AreaDataEntry = NewDataEntry(NewExplorer())
+        Entry.SplitViewToolStripMenuItem.PerformClick()
+        Dim Process As New EID.adeProcess
+        Process.Show()
+        Process.Button1.PerformClick()
+        Using Answer(Windows.Forms.DialogResult.Yes)
+            Process.Close()
+        End Using
+        Assert.Equal(8.33, Db("SELECT DECT FROM PROCESS WHERE CO=19"))
+    End Sub
+
+    <Fact>
     Public Sub NewSourceTakesItsKeyFromTheDialogAndTheSavedDefaults()
         Dim Entry As EID.AreaDataEntry = NewDataEntry(NewExplorer())
         Dim Settings As New EID.adeSettings
