@@ -40,18 +40,6 @@ Public Class AreawideTests
         Return Explorer
     End Function
 
-    ''' <summary>Answers every message box with Result until disposed (a message box waits for a user).</summary>
-    Private Shared Function Answer(Result As Windows.Forms.DialogResult) As Windows.Forms.Timer
-        Dim T As New Windows.Forms.Timer With {.Interval = 50}
-        AddHandler T.Tick, Sub()
-                               For Each F As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
-                                   If F.Modal AndAlso F.GetType().Assembly Is GetType(Windows.Forms.Form).Assembly Then F.DialogResult = Result
-                               Next
-                           End Sub
-        T.Start()
-        Return T
-    End Function
-
     ''' <summary>The data entry form on the explorer's first source (Edit Record).</summary>
     Private Shared Function NewDataEntry(Explorer As EID.AreawideExplorer) As EID.AreaDataEntry
         Dim Entry As New EID.AreaDataEntry
@@ -107,9 +95,7 @@ Public Class AreawideTests
         Dim Explorer As EID.AreawideExplorer = NewExplorer()
         Explorer.DataGridView1.ClearSelection()
         Explorer.DataGridView1.Rows(0).Selected = True
-        Using Answer(Windows.Forms.DialogResult.Yes)
-            Explorer.ToolStripButton3.PerformClick()
-        End Using
+        Dialogs.Answer(Sub() Explorer.ToolStripButton3.PerformClick(), Dialogs.Press(Windows.Forms.DialogResult.Yes), Dialogs.Press(Windows.Forms.DialogResult.OK))
         Assert.Equal(0L, Db("SELECT COUNT(*) FROM PROCESS WHERE PROID=52040012000000"))
         Assert.Equal(0L, Db("SELECT COUNT(*) FROM EMISSION WHERE PROID=52040012000000"))
         Assert.Equal(1L, Db("SELECT COUNT(*) FROM EMISSION WHERE PROID=61060024000000"))
@@ -134,9 +120,7 @@ Public Class AreawideTests
         Copy.Show()
         Copy.ComboBox1.Text = "2019"
         Copy.TextBox1.Text = "2020"
-        Using Answer(Windows.Forms.DialogResult.Yes)
-            Copy.Button1.PerformClick()
-        End Using
+        Dialogs.Answer(Sub() Copy.Button1.PerformClick(), Dialogs.Press(Windows.Forms.DialogResult.Yes))
         Assert.Equal(2L, Db("SELECT COUNT(*) FROM PROCESS WHERE YEAR=2020"))
         Assert.Equal(1L, Db("SELECT COUNT(*) FROM EMISSION WHERE YEAR=2020"))
     End Sub
@@ -168,9 +152,7 @@ Public Class AreawideTests
         Dim Process As New EID.adeProcess
         Process.Show()
         Process.Button1.PerformClick()
-        Using Answer(Windows.Forms.DialogResult.Yes)
-            Process.Close()
-        End Using
+        Dialogs.Answer(Sub() Process.Close(), Dialogs.Press(Windows.Forms.DialogResult.Yes))
         Assert.Equal(8.33, Db("SELECT DECT FROM PROCESS WHERE CO=19"))
     End Sub
 
@@ -221,9 +203,7 @@ Public Class AreawideTests
     <Fact>
     Public Sub DataEntryDeleteRemovesTheShownSource()
         Dim Entry As EID.AreaDataEntry = NewDataEntry(NewExplorer())
-        Using Answer(Windows.Forms.DialogResult.Yes)
-            Entry.DeleteRecordToolStripMenuItem.PerformClick()
-        End Using
+        Dialogs.Answer(Sub() Entry.DeleteRecordToolStripMenuItem.PerformClick(), Dialogs.Press(Windows.Forms.DialogResult.Yes))
         Assert.Equal(0L, Db("SELECT COUNT(*) FROM PROCESS WHERE CO=19"))
         Assert.Equal(1L, Db("SELECT COUNT(*) FROM PROCESS WHERE CO=1"))
     End Sub
