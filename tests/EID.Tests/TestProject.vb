@@ -14,10 +14,11 @@ Public Module TestProject
             Dim Original As String = File.ReadAllText(StartupIni)
             AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() File.WriteAllText(StartupIni, Original)
         End If
-        ' A fresh main window, with no tabs left from another test; it is not shown, since its Load
+        ' A fresh main window, with no tabs or facility window left from another test; it is not shown, since its Load
         ' would read the test host's command line.
         EID.FMain = New EID.Main
         EID.OpenedTabs = ""
+        EID.FDEFacDataEntry = Nothing
         EID.LoadRecentProjects()
         Dim Folder As String = Path.Combine(Path.GetTempPath(), "eidtest_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Folder)
