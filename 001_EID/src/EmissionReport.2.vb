@@ -154,7 +154,7 @@ Partial Public Class EmissionReport
                 Loop While tempx IsNot Nothing
 
                 'check if the file is in project folder 
-                If Path.GetDirectoryName(ProjectPath) & "\" & Path.GetFileName(OpenDialog.FileName) <> OpenDialog.FileName Then
+                If Not ChckIfFileSavedtoProjectDirectory(OpenDialog.FileName) Then
                     MsgBox("A copy of the file will be added to your project directory", MsgBoxStyle.OkOnly, "Copying File to Project Folder")
                     If FileExists(Path.GetDirectoryName(ProjectPath) & "\" & Path.GetFileName(OpenDialog.FileName)) Then
                         If MsgBox(Path.GetDirectoryName(ProjectPath) & "\" & Path.GetFileName(OpenDialog.FileName) & _

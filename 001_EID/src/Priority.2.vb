@@ -120,7 +120,7 @@ Partial Public Class Priority
                 Loop Until (s Is Nothing)
                 ' Copy only when the picked file is not already in the project folder; the tree
                 ' and list registration below use only its file name.
-                If Path.GetDirectoryName(ProjectPath) + "\" + Path.GetFileName(OpenFileDialog1.FileName) <> OpenFileDialog1.FileName Then
+                If Not ChckIfFileSavedtoProjectDirectory(OpenFileDialog1.FileName) Then
                     MsgBox("A copy of the file will be added to your project directory", , "Copying File to Project Folder")
                     If (FileExists(Path.GetDirectoryName(ProjectPath) + "\" + Path.GetFileName(OpenFileDialog1.FileName))) Then
                         If (MsgBox((Path.GetDirectoryName(ProjectPath) + "\" + Path.GetFileName(OpenFileDialog1.FileName) + " already exists." + Chr(13) + "Do you want to replace it?"), MsgBoxStyle.YesNo, "Copy File")) = MsgBoxResult.Yes Then

@@ -1404,7 +1404,7 @@ errCantRepair:
                             End If
                         Loop Until TempLine Is Nothing
                         ' True when the chosen file is outside the project folder.
-                        If Path.GetDirectoryName(ProjectPath) & "\" & Path.GetFileName(openFileDialog1.FileName) <> openFileDialog1.FileName Then
+                        If Not ChckIfFileSavedtoProjectDirectory(openFileDialog1.FileName) Then
                             MsgBox("A copy of the file will be placed in your project directory", MsgBoxStyle.OkOnly, "Copying File to Project Folder")
                             If FileExists(Path.GetDirectoryName(ProjectPath) & "\" & Path.GetFileName(openFileDialog1.FileName)) Then
                                 Dim res As MsgBoxResult
@@ -1449,7 +1449,7 @@ errCantRepair:
                                 Exit Sub
                             End If
                         Loop Until TempLine Is Nothing
-                        If Path.GetDirectoryName(ProjectPath) & "\" & Path.GetFileName(openFileDialog1.FileName) <> openFileDialog1.FileName Then
+                        If Not ChckIfFileSavedtoProjectDirectory(openFileDialog1.FileName) Then
                             MsgBox("A copy of the file will be added to your project directory", MsgBoxStyle.OkOnly, "Copying File to Project Folder")
                             If FileExists(Path.GetDirectoryName(ProjectPath) & "\" & Path.GetFileName(openFileDialog1.FileName)) Then
                                 Dim res As MsgBoxResult
@@ -1489,7 +1489,7 @@ errCantRepair:
                                 Exit Sub
                             End If
                         Loop Until TempLine Is Nothing
-                        If Path.GetDirectoryName(ProjectPath) & "\" & Path.GetFileName(openFileDialog1.FileName) <> openFileDialog1.FileName Then
+                        If Not ChckIfFileSavedtoProjectDirectory(openFileDialog1.FileName) Then
                             MsgBox("A copy of the file will be added to your project directory", MsgBoxStyle.OkOnly, "Copying File to Project Folder")
                             If FileExists(Path.GetDirectoryName(ProjectPath) & "\" & Path.GetFileName(openFileDialog1.FileName)) Then
                                 Dim res As MsgBoxResult
@@ -1531,7 +1531,7 @@ errCantRepair:
                                 Exit Sub
                             End If
                         Loop Until TempLine Is Nothing
-                        If Path.GetDirectoryName(ProjectPath) & "\" & Path.GetFileName(openFileDialog1.FileName) <> openFileDialog1.FileName Then
+                        If Not ChckIfFileSavedtoProjectDirectory(openFileDialog1.FileName) Then
                             MsgBox("A copy of the file will be added to your project directory", MsgBoxStyle.OkOnly, "Copying File to Project Folder")
                             If FileExists(Path.GetDirectoryName(ProjectPath) & "\" & Path.GetFileName(openFileDialog1.FileName)) Then
                                 Dim res As MsgBoxResult

@@ -151,7 +151,7 @@ Public Class QAReport
                 Loop Until TextLine1 Is Nothing
 
                 'make a copy of the file to the project directory
-                If Path.GetDirectoryName(GlobalVariables.ProjectPath) + "\" + Path.GetFileName(openFileDiag1.FileName) <> openFileDiag1.FileName Then
+                If Not ChckIfFileSavedtoProjectDirectory(openFileDiag1.FileName) Then
                     MsgBox("A copy of the file will be added to your project directory", MsgBoxStyle.OkOnly, "Copying File to Project Folder")
                     If FileExists(Path.GetDirectoryName(GlobalVariables.ProjectPath) + "\" + Path.GetFileName(openFileDiag1.FileName)) Then
                         If MsgBox(Path.GetDirectoryName(GlobalVariables.ProjectPath) + "\" + Path.GetFileName(openFileDiag1.FileName) + " already exists." + vbCr + "Do you want to replace it?", MsgBoxStyle.YesNo, "Copy File") = MsgBoxResult.Yes Then
