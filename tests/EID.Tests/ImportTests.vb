@@ -145,7 +145,7 @@ Public Class ImportTests
     ''' Answers the message boxes the program shows while a handler runs (Yes, else OK) and types
     ''' FileName into a file dialog, as the user would.
     ''' </summary>
-    Private Class User
+    Friend Class User
         Implements IDisposable
         Private WithEvents Clock As New Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
         Public FileName As String
