@@ -145,7 +145,6 @@ Public Class DatabaseTests
     <Fact>
     Public Sub HandMadeProjectOnTemplateCopiesLoadsWithoutAPrompt()
         TestProject.Create()
-        EID.ProjectUnload()
         Dim Folder = Path.Combine(Path.GetTempPath(), "eidtest_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Folder)
         File.Copy(Path.Combine(EID.AppFilesPath(), "Templates", "USERDATABASE.mdb"), Path.Combine(Folder, "Site.mdb"))
