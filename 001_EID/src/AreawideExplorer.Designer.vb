@@ -129,6 +129,8 @@ Partial Class AreawideExplorer
         Me.ToolStripTextBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ToolStripTextBox1.Name = "ToolStripTextBox1"
         Me.ToolStripTextBox1.Size = New System.Drawing.Size(299, 32)
+        ' Mono sizes a tool strip text box to its text; the minimum keeps the empty search box visible.
+        Me.ToolStripTextBox1.TextBox.MinimumSize = New System.Drawing.Size(299, 0)
         '
         'ToolStripButton5
         '

@@ -120,6 +120,8 @@ Partial Class ReceptorExplorer
         Me.ToolStripTextBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.ToolStripTextBox1.Name = "ToolStripTextBox1"
         Me.ToolStripTextBox1.Size = New System.Drawing.Size(200, 25)
+        ' Mono sizes a tool strip text box to its text; the minimum keeps the empty search box visible.
+        Me.ToolStripTextBox1.TextBox.MinimumSize = New System.Drawing.Size(200, 0)
         '
         'ToolStripButton5
         '
