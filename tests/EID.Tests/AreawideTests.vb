@@ -17,24 +17,13 @@ Public Class AreawideTests
         Next
     End Sub
 
-    ''' <summary>Runs SQL on the project database through the program's database stand-in and returns the first value.</summary>
-    Private Shared Function Db(Sql As String) As Object
-        Dim T As Type = GetType(EID.Main).Assembly.GetType("System.Data.OleDb.OleDbConnection")
-        Using Con As Data.Common.DbConnection = CType(Activator.CreateInstance(T, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & EID.CDatabase), Data.Common.DbConnection)
-            Con.Open()
-            Dim Cmd As Data.Common.DbCommand = Con.CreateCommand()
-            Cmd.CommandText = Sql
-            Return Cmd.ExecuteScalar()
-        End Using
-    End Function
-
     ''' <summary>A new project with two 2019 areawide sources, one emission each, listed in the explorer.</summary>
     Private Shared Function NewExplorer() As EID.AreawideExplorer
         TestProject.Create()
-        Db("INSERT INTO PROCESS (CO,FACID,AB,DIS,DEV,PROID,YEAR,PRDESC,GEOID) VALUES (19,0,'SC','SC',0,52040012000000,2019,'DEGREASING','2019_19_SC_SC_0')")
-        Db("INSERT INTO PROCESS (CO,FACID,AB,DIS,DEV,PROID,YEAR,PRDESC,GEOID) VALUES (1,0,'SF','BA',0,61060024000000,2019,'WOOD STOVES','2019_1_SF_BA_0')")
-        Db("INSERT INTO EMISSION (CO,FACID,AB,DIS,DEV,PROID,POL,YEAR,UNREMS) VALUES (19,0,'SC','SC',0,52040012000000,71432,2019,1.5)")
-        Db("INSERT INTO EMISSION (CO,FACID,AB,DIS,DEV,PROID,POL,YEAR,UNREMS) VALUES (1,0,'SF','BA',0,61060024000000,50000,2019,2)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO PROCESS (CO,FACID,AB,DIS,DEV,PROID,YEAR,PRDESC,GEOID) VALUES (19,0,'SC','SC',0,52040012000000,2019,'DEGREASING','2019_19_SC_SC_0')")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO PROCESS (CO,FACID,AB,DIS,DEV,PROID,YEAR,PRDESC,GEOID) VALUES (1,0,'SF','BA',0,61060024000000,2019,'WOOD STOVES','2019_1_SF_BA_0')")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO EMISSION (CO,FACID,AB,DIS,DEV,PROID,POL,YEAR,UNREMS) VALUES (19,0,'SC','SC',0,52040012000000,71432,2019,1.5)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO EMISSION (CO,FACID,AB,DIS,DEV,PROID,POL,YEAR,UNREMS) VALUES (1,0,'SF','BA',0,61060024000000,50000,2019,2)")
         Dim Explorer As New EID.AreawideExplorer
         Explorer.Show()
         Return Explorer
@@ -96,9 +85,9 @@ Public Class AreawideTests
         Explorer.DataGridView1.ClearSelection()
         Explorer.DataGridView1.Rows(0).Selected = True
         Dialogs.Answer(Sub() Explorer.ToolStripButton3.PerformClick(), Dialogs.Press(Windows.Forms.DialogResult.Yes), Dialogs.Press(Windows.Forms.DialogResult.OK))
-        Assert.Equal(0L, Db("SELECT COUNT(*) FROM PROCESS WHERE PROID=52040012000000"))
-        Assert.Equal(0L, Db("SELECT COUNT(*) FROM EMISSION WHERE PROID=52040012000000"))
-        Assert.Equal(1L, Db("SELECT COUNT(*) FROM EMISSION WHERE PROID=61060024000000"))
+        Assert.Equal(0L, TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM PROCESS WHERE PROID=52040012000000"))
+        Assert.Equal(0L, TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM EMISSION WHERE PROID=52040012000000"))
+        Assert.Equal(1L, TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM EMISSION WHERE PROID=61060024000000"))
         Assert.Equal(1, Explorer.DataGridView1.Rows.Count)
     End Sub
 
@@ -110,19 +99,19 @@ Public Class AreawideTests
         Copy.ComboBox1.Text = "2019"
         Copy.TextBox1.Text = "2020"
         Copy.Button1.PerformClick()
-        Assert.Equal(2L, Db("SELECT COUNT(*) FROM PROCESS WHERE YEAR=2020"))
-        Assert.Equal("2020_19_SC_SC_0", Db("SELECT GEOID FROM PROCESS WHERE YEAR=2020 AND CO=19"))
+        Assert.Equal(2L, TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM PROCESS WHERE YEAR=2020"))
+        Assert.Equal("2020_19_SC_SC_0", TestDb.Sql(EID.CDatabase, "SELECT GEOID FROM PROCESS WHERE YEAR=2020 AND CO=19"))
         Assert.Equal(4, Explorer.DataGridView1.Rows.Count)
 
         ' A target year that already holds data is emptied first, so copying again adds no duplicates.
-        Db("DELETE FROM EMISSION WHERE YEAR=2019 AND CO=1")
+        TestDb.Sql(EID.CDatabase, "DELETE FROM EMISSION WHERE YEAR=2019 AND CO=1")
         Copy = New EID.CopyYearAreawide
         Copy.Show()
         Copy.ComboBox1.Text = "2019"
         Copy.TextBox1.Text = "2020"
         Dialogs.Answer(Sub() Copy.Button1.PerformClick(), Dialogs.Press(Windows.Forms.DialogResult.Yes))
-        Assert.Equal(2L, Db("SELECT COUNT(*) FROM PROCESS WHERE YEAR=2020"))
-        Assert.Equal(1L, Db("SELECT COUNT(*) FROM EMISSION WHERE YEAR=2020"))
+        Assert.Equal(2L, TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM PROCESS WHERE YEAR=2020"))
+        Assert.Equal(1L, TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM EMISSION WHERE YEAR=2020"))
     End Sub
 
     <Fact>
@@ -136,7 +125,7 @@ Public Class AreawideTests
         Picker.DataGridView1.CurrentCell = Picker.DataGridView1.Rows(1).Cells(0)
         Picker.AddtoForm()
         Entry.btnSave.PerformClick()
-        Assert.Equal("VAPOR DEGREASING|8.33|16.0", Db("SELECT PRDESC || '|' || JANT || '|' || HPDY FROM PROCESS WHERE CO=19"))
+        Assert.Equal("VAPOR DEGREASING|8.33|16.0", TestDb.Sql(EID.CDatabase, "SELECT PRDESC || '|' || JANT || '|' || HPDY FROM PROCESS WHERE CO=19"))
 
         Entry.NextRecordToolStripMenuItem.PerformClick()
         Assert.Equal("WOOD STOVES", Entry.txtPRDESC.Text)
@@ -153,7 +142,7 @@ Public Class AreawideTests
         Process.Show()
         Process.Button1.PerformClick()
         Dialogs.Answer(Sub() Process.Close(), Dialogs.Press(Windows.Forms.DialogResult.Yes))
-        Assert.Equal(8.33, Db("SELECT DECT FROM PROCESS WHERE CO=19"))
+        Assert.Equal(8.33, TestDb.Sql(EID.CDatabase, "SELECT DECT FROM PROCESS WHERE CO=19"))
     End Sub
 
     <Fact>
@@ -174,7 +163,7 @@ Public Class AreawideTests
         Assert.Equal("2021", NewSource.ComboBox2.Text)
         NewSource.TextBox5.Text = "62060011000000"
         NewSource.Button1.PerformClick()
-        Assert.Equal("NEW AREAWIDE|2021", Db("SELECT PRDESC || '|' || YEAR FROM PROCESS WHERE FACID=0 AND DEV=0 AND CO=30 AND AB='SC' AND DIS='SC' AND PROID=62060011000000"))
+        Assert.Equal("NEW AREAWIDE|2021", TestDb.Sql(EID.CDatabase, "SELECT PRDESC || '|' || YEAR FROM PROCESS WHERE FACID=0 AND DEV=0 AND CO=30 AND AB='SC' AND DIS='SC' AND PROID=62060011000000"))
         Assert.Equal(3, Entry.DataGridView1.Rows.Count)
     End Sub
 
@@ -192,19 +181,19 @@ Public Class AreawideTests
         Edit.Show()
         Edit.txtUMREMS.Text = "3"
         Edit.Button2.PerformClick()
-        Assert.Equal(3.0, Db("SELECT UNREMS FROM EMISSION WHERE CO=19 AND POL=50000"))
-        Assert.NotNull(Db("SELECT EMSUP_D FROM EMISSION WHERE CO=19 AND POL=50000"))
+        Assert.Equal(3.0, TestDb.Sql(EID.CDatabase, "SELECT UNREMS FROM EMISSION WHERE CO=19 AND POL=50000"))
+        Assert.NotNull(TestDb.Sql(EID.CDatabase, "SELECT EMSUP_D FROM EMISSION WHERE CO=19 AND POL=50000"))
 
         Emissions.DeleteToolStripMenuItem.PerformClick()
         Emissions.SaveRecordToolStripMenuItem1.PerformClick()
-        Assert.Equal(1L, Db("SELECT COUNT(*) FROM EMISSION WHERE CO=19"))
+        Assert.Equal(1L, TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM EMISSION WHERE CO=19"))
     End Sub
 
     <Fact>
     Public Sub DataEntryDeleteRemovesTheShownSource()
         Dim Entry As EID.AreaDataEntry = NewDataEntry(NewExplorer())
         Dialogs.Answer(Sub() Entry.DeleteRecordToolStripMenuItem.PerformClick(), Dialogs.Press(Windows.Forms.DialogResult.Yes))
-        Assert.Equal(0L, Db("SELECT COUNT(*) FROM PROCESS WHERE CO=19"))
-        Assert.Equal(1L, Db("SELECT COUNT(*) FROM PROCESS WHERE CO=1"))
+        Assert.Equal(0L, TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM PROCESS WHERE CO=19"))
+        Assert.Equal(1L, TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM PROCESS WHERE CO=1"))
     End Sub
 End Class

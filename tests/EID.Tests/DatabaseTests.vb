@@ -11,70 +11,63 @@ Public Class DatabaseTests
         Target.GetType().GetField(Name, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Target, Value)
     End Sub
 
-    ''' <summary>The first value of a query on another database file (through the project database's connection).</summary>
-    Private Shared Function Value(ByVal Db As String, ByVal Sql As String) As Object
-        Return ReportData.Query(Sql.Replace("FROM ", "FROM [" & Db & "]."))
-    End Function
-
     <Fact>
     Public Sub HarpVersionConversionsCopyEveryTableByNameBetweenFiles()
         TestProject.Create()
-        ReportData.Query("INSERT INTO FACILITY (CO, FACID, AB, DIS, YEAR, FNAME, COORD_SYS, DATUM, X_USERCOORD, Y_USERCOORD, UTMZONE) VALUES (19, 1001, 'SC', 'SC', 2019, 'PLANT', 'DD', 'NAD83', -118.25, 34.05, 11)")
-        ReportData.Query("INSERT INTO FACILITY (CO, FACID, AB, DIS, YEAR) VALUES (19, 0, 'SC', 'SC', 2019)")
-        ReportData.Query("INSERT INTO PROCESS (CO, FACID, AB, DIS, DEV, PROID, YEAR) VALUES (19, 0, 'SC', 'SC', 0, 10005011000000, 2019)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO FACILITY (CO, FACID, AB, DIS, YEAR, FNAME, COORD_SYS, DATUM, X_USERCOORD, Y_USERCOORD, UTMZONE) VALUES (19, 1001, 'SC', 'SC', 2019, 'PLANT', 'DD', 'NAD83', -118.25, 34.05, 11)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO FACILITY (CO, FACID, AB, DIS, YEAR) VALUES (19, 0, 'SC', 'SC', 2019)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO PROCESS (CO, FACID, AB, DIS, DEV, PROID, YEAR) VALUES (19, 0, 'SC', 'SC', 0, 10005011000000, 2019)")
         Dim Folder = Path.GetDirectoryName(EID.ProjectPath)
         Dim V1 = Path.Combine(Folder, "v1.mdb"), V2 = Path.Combine(Folder, "v2.mdb")
         Dim Frm As New EID.ConvertDatabase
         Frm.Show()
-        Using New ImportTests.User()
-            ' To HARP 1.x, where the areawide facility row is named.
-            SetField(Frm, "SrcFile", EID.CDatabase) : SetField(Frm, "DestFile", V1) : Frm.TextBox3.Text = V1
-            Frm.Button3.PerformClick()
-            Assert.Equal("AREA WIDE", Value(V1, "SELECT FNAME FROM FACILITY WHERE FACID = 0 AND YEAR = 2019"))
-            ' And back: that row goes; the facility gets its GEOID and WGS84 location.
-            SetField(Frm, "SrcFile", V1) : SetField(Frm, "DestFile", V2) : Frm.TextBox1.Text = V1 : Frm.TextBox2.Text = V2
-            Frm.Button4.PerformClick()
-        End Using
-        Assert.Equal(1, CInt(Value(V2, "SELECT COUNT(*) FROM FACILITY")))
-        Assert.Equal(1, CInt(Value(V2, "SELECT COUNT(*) FROM PROCESS WHERE FACID = 0")))
-        Assert.Equal("2019_19_SC_SC_1001", Value(V2, "SELECT GEOID FROM FACILITY"))
-        Assert.Equal(34.05, CDbl(Value(V2, "SELECT LAT_WGS84 FROM FACILITY")), 3)
+        ' To HARP 1.x, where the areawide facility row is named.
+        SetField(Frm, "SrcFile", EID.CDatabase) : SetField(Frm, "DestFile", V1) : Frm.TextBox3.Text = V1
+        Dialogs.Answer(Sub() Frm.Button3.PerformClick(), Dialogs.Press(DialogResult.OK))
+        Assert.Equal("AREA WIDE", TestDb.Sql(V1, "SELECT FNAME FROM FACILITY WHERE FACID = 0 AND YEAR = 2019"))
+        ' And back: that row goes; the facility gets its GEOID and WGS84 location.
+        SetField(Frm, "SrcFile", V1) : SetField(Frm, "DestFile", V2) : Frm.TextBox1.Text = V1 : Frm.TextBox2.Text = V2
+        Dialogs.Answer(Sub() Frm.Button4.PerformClick(), Dialogs.Press(DialogResult.OK))
+        Assert.Equal(1, TestDb.Count(V2, "FACILITY"))
+        Assert.Equal(1, TestDb.Count(V2, "PROCESS WHERE FACID = 0"))
+        Assert.Equal("2019_19_SC_SC_1001", TestDb.Sql(V2, "SELECT GEOID FROM FACILITY"))
+        Assert.Equal(34.05, CDbl(TestDb.Sql(V2, "SELECT LAT_WGS84 FROM FACILITY")), 3)
         Frm.Close()
     End Sub
 
     <Fact>
     Public Sub StagedEmissionsTakeTheirCategoriesAndReplaceTheSavedOnes()
         TestProject.Create()
-        ReportData.Query("INSERT INTO EMISSION (CO, FACID, AB, DIS, DEV, PROID, POL, YEAR, EMS) VALUES (19, 1001, 'SC', 'SC', 1, 1, 42101, 2019, 1)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO EMISSION (CO, FACID, AB, DIS, DEV, PROID, POL, YEAR, EMS) VALUES (19, 1001, 'SC', 'SC', 1, 1, 42101, 2019, 1)")
         For Each Pol In {42101, 71432, 124389, 99999}
-            ReportData.Query("INSERT INTO TempEMISSION (CO, FACID, AB, DIS, DEV, PROID, POL, YEAR, EMS) VALUES (19, 1001, 'SC', 'SC', 1, 1, " & Pol & ", 2019, 2)")
+            TestDb.Sql(EID.CDatabase, "INSERT INTO TempEMISSION (CO, FACID, AB, DIS, DEV, PROID, POL, YEAR, EMS) VALUES (19, 1001, 'SC', 'SC', 1, 1, ?, 2019, 2)", Pol)
         Next
-        ReportData.Query("INSERT INTO TempEMISSION (CO, FACID, AB, DIS, DEV, PROID, POL, YEAR) VALUES (19, 1002, 'SC', NULL, 1, 1, 42101, 2019)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO TempEMISSION (CO, FACID, AB, DIS, DEV, PROID, POL, YEAR) VALUES (19, 1002, 'SC', NULL, 1, 1, 42101, 2019)")
 
         EID.GlobalFunctions.UpdateEMSRecords(EID.CDatabase, True)
         ' Categories from the utility tables; a pollutant not there keeps Nulls, which & joins as empty.
-        Dim Named As DataTable = ReportData.Query("SELECT POL, TempName & ' ' & TempCategory AS Shown FROM TempEMISSION WHERE FACID = 1001 ORDER BY POL")
+        Dim Named As DataTable = TestDb.Query(EID.CDatabase, "SELECT POL, TempName & ' ' & TempCategory AS Shown FROM TempEMISSION WHERE FACID = 1001 ORDER BY POL")
         Assert.Equal({"CO Criteria", "Benzene Toxics", " ", "CO2 GHG"}, Named.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Shown"))))
-        Assert.Equal("2019_19_SC__1002", ReportData.Query("SELECT GEOID FROM TempEMISSION WHERE FACID = 1002"))
+        Assert.Equal("2019_19_SC__1002", TestDb.Sql(EID.CDatabase, "SELECT GEOID FROM TempEMISSION WHERE FACID = 1002"))
 
         EID.FMain.SaveEmissionData()
-        Assert.Equal(5, CInt(ReportData.Query("SELECT COUNT(*) FROM EMISSION")))
-        Assert.Equal(2.0, ReportData.Query("SELECT EMS FROM EMISSION WHERE FACID = 1001 AND POL = 42101"))
+        Assert.Equal(5, TestDb.Count(EID.CDatabase, "EMISSION"))
+        Assert.Equal(2.0, TestDb.Sql(EID.CDatabase, "SELECT EMS FROM EMISSION WHERE FACID = 1001 AND POL = 42101"))
         EID.ClearTempTables()
-        Assert.Equal(0, CInt(ReportData.Query("SELECT COUNT(*) FROM TempEMISSION")))
+        Assert.Equal(0, TestDb.Count(EID.CDatabase, "TempEMISSION"))
     End Sub
 
     <Fact>
     Public Sub ReportQueriesGiveJetResults()
         ReportData.Create()
         ' First(): the note of the first emission row of the group.
-        ReportData.Query("UPDATE EMISSION SET NOTE_EMS = 'first' WHERE FACID = 101 AND POL = 71432 AND YEAR = 2019")
-        ReportData.Query("INSERT INTO EMISSION (CO, FACID, AB, DIS, DEV, PROID, POL, YEAR, EMS, NOTE_EMS) VALUES (19, 101, 'SC', 'SC', 1, 2, 71432, 2019, 1, 'second')")
+        TestDb.Sql(EID.CDatabase, "UPDATE EMISSION SET NOTE_EMS = 'first' WHERE FACID = 101 AND POL = 71432 AND YEAR = 2019")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO EMISSION (CO, FACID, AB, DIS, DEV, PROID, POL, YEAR, EMS, NOTE_EMS) VALUES (19, 101, 'SC', 'SC', 1, 2, 71432, 2019, 1, 'second')")
         Dim Report As New EID.EmissionReport
         EID.FEmissionReport = Report
         Report.Show()
         Report.Button6.PerformClick()
-        Dim Benzene = CType(ReportData.Query(Report.BuildFacilitySQL()), DataTable).Select("facid = 101 AND pol = 71432 AND year = 2019")(0)
+        Dim Benzene = TestDb.Query(EID.CDatabase, Report.BuildFacilitySQL()).Select("facid = 101 AND pol = 71432 AND year = 2019")(0)
         Assert.Equal("first", Benzene("FirstOfNOTE_EMS"))
         Assert.Equal(11.0, Benzene("totalemission"))
 
@@ -84,18 +77,18 @@ Public Class DatabaseTests
         Assert.Equal({7440439.0, 18540299.0}, Factors.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CDbl(r.Cells(0).Value)))
 
         ' TEMPFACILITY2 is filled by a select list in another order than its columns.
-        ReportData.Query("UPDATE FACILITY SET CAN_PRI_MULT = 2, ANNUALOPHOUR = 4000 WHERE FACID = 101")
+        TestDb.Sql(EID.CDatabase, "UPDATE FACILITY SET CAN_PRI_MULT = 2, ANNUALOPHOUR = 4000 WHERE FACID = 101")
         Dim Priority As New EID.Priority
         EID.FPrioritization = Priority
         Priority.Show()
         Priority.ComboBox5.Text = "2019"
         Priority.YEAR = 2019
         Assert.False(Priority.LoadTempFacTable())
-        Assert.Equal(2.0, ReportData.Query("SELECT CAN_PRI_MULT FROM TEMPFACILITY2 WHERE FACID = 101"))
-        Assert.Equal(4000.0, ReportData.Query("SELECT ANNUALOPHOUR FROM TEMPFACILITY2 WHERE FACID = 101"))
+        Assert.Equal(2.0, TestDb.Sql(EID.CDatabase, "SELECT CAN_PRI_MULT FROM TEMPFACILITY2 WHERE FACID = 101"))
+        Assert.Equal(4000.0, TestDb.Sql(EID.CDatabase, "SELECT ANNUALOPHOUR FROM TEMPFACILITY2 WHERE FACID = 101"))
 
         ' SELECT * over a join names a column several tables share table.col (QAReport's stack query for one year).
-        Dim Joined As DataTable = ReportData.Query("select * from facility as f,stack as s,process as outr where  f.year=2020 and  f.facid<>0 and  s.facid=outr.facid and  s.co=outr.co and  s.ab=outr.ab and  s.dis=outr.dis and  s.stk=outr.stk and  s.year=outr.year and  f.facid=outr.facid and  f.co=outr.co and  f.ab=outr.ab and  f.dis=outr.dis and  f.year=outr.year ORDER BY f.facid")
+        Dim Joined As DataTable = TestDb.Query(EID.CDatabase, "select * from facility as f,stack as s,process as outr where  f.year=2020 and  f.facid<>0 and  s.facid=outr.facid and  s.co=outr.co and  s.ab=outr.ab and  s.dis=outr.dis and  s.stk=outr.stk and  s.year=outr.year and  f.facid=outr.facid and  f.co=outr.co and  f.ab=outr.ab and  f.dis=outr.dis and  f.year=outr.year ORDER BY f.facid")
         Assert.Equal(3, Joined.Rows.Count)
         Assert.Equal("101 1 1 50", String.Join(" ", Joined.Rows(0)("f.facid"), Joined.Rows(0)("s.stk"), Joined.Rows(0)("outr.STK"), Joined.Rows(0)("stkht")))
     End Sub
@@ -154,8 +147,8 @@ Public Class DatabaseTests
                                          "HEALTHTABLE=" & EID.InstalledHealthTableVersion, "Queries=", "Reports=", "Lists=", "Outputs=", "LastUserID=",
                                          "[USER DEFINED DATABASE]", "Database=UDSite.mdb", "[FACILITY]", "CEIDARSOPT=-1"})
         EID.CDatabase = Path.Combine(Folder, "Site.mdb")
-        ReportData.Query("INSERT INTO FACILITY (CO, FACID, AB, DIS, YEAR) VALUES (19, 1001, 'SC', 'SC', 2019), (19, 1002, 'SC', 'SC', 2019)")
-        ReportData.Query("INSERT INTO RECEP (RECID, CO, AB, DIS, RECGROUP) VALUES (1, 19, 'SC', 'SC', 'R')")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO FACILITY (CO, FACID, AB, DIS, YEAR) VALUES (19, 1001, 'SC', 'SC', 2019), (19, 1002, 'SC', 'SC', 2019)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO RECEP (RECID, CO, AB, DIS, RECGROUP) VALUES (1, 19, 'SC', 'SC', 'R')")
 
         Dim Prompts As New List(Of String)
         Using Watch As New Windows.Forms.Timer With {.Interval = 100, .Enabled = True}

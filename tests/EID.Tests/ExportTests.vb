@@ -1,4 +1,3 @@
-Imports System.Data.Common
 Imports System.Reflection
 
 Public Class ExportTests
@@ -21,35 +20,14 @@ Public Class ExportTests
         Next
         Insert("PROCESS", "DEV, PROID", 0, 0, 12345)
         Insert("EMISSION", "DEV, PROID, POL, EMS", 0, 0, 12345, 42101, 2.5)
-        Sql("INSERT INTO RECEP (RECID, CO, AB, DIS, RECGROUP, RECNAME) VALUES (?, ?, ?, ?, ?, ?)", 1, 19, "SC", "SC", "G1", "R1")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO RECEP (RECID, CO, AB, DIS, RECGROUP, RECNAME) VALUES (?, ?, ?, ?, ?, ?)", 1, 19, "SC", "SC", "G1", "R1")
     End Sub
 
     ' A row of county 19, basin and district SC, year 2020.
     Private Sub Insert(Table As String, Columns As String, FacId As Integer, ParamArray Values() As Object)
-        Sql("INSERT INTO " & Table & " (CO, FACID, AB, DIS, YEAR, " & Columns & ") VALUES (?, ?, ?, ?, ?" & String.Concat(Values.Select(Function(v) ", ?")) & ")",
+        TestDb.Sql(EID.CDatabase, "INSERT INTO " & Table & " (CO, FACID, AB, DIS, YEAR, " & Columns & ") VALUES (?, ?, ?, ?, ?" & String.Concat(Values.Select(Function(v) ", ?")) & ")",
             {19, FacId, "SC", "SC", 2020}.Concat(Values).ToArray())
     End Sub
-
-    ' Through EID's own OleDbConnection (the database stand-in), which here can only be named by
-    ' reflection: System.Data declares a class of the same name.
-    Private Function Sql(Text As String, ParamArray Values() As Object) As Object
-        Dim Provider As Type = GetType(EID.Main).Assembly.GetType("System.Data.OleDb.OleDbConnection")
-        Using Conn As DbConnection = Activator.CreateInstance(Provider, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & EID.CDatabase)
-            Dim Cmd As DbCommand = Conn.CreateCommand()
-            Cmd.CommandText = Text
-            For Each V In Values
-                Dim P As DbParameter = Cmd.CreateParameter()
-                P.Value = V
-                Cmd.Parameters.Add(P)
-            Next
-            Conn.Open()
-            Return Cmd.ExecuteScalar()
-        End Using
-    End Function
-
-    Private Function Count(Table As String, Optional Db As String = Nothing) As Integer
-        Return CInt(Sql("SELECT COUNT(*) FROM " & If(Db Is Nothing, "", "[" & Db & "].") & Table))
-    End Function
 
     Private Function NewForm() As EID.ExportDataToCEIDARSTraFile
         TestProject.Create()
@@ -100,12 +78,12 @@ Public Class ExportTests
         Frm.RadioButton1.Checked = True ' no receptors
         Dim Db As String = Path.Combine(Path.GetDirectoryName(EID.ProjectPath), "Harp.mdb")
         Frm.ExportToHARPDatabase(Db)
-        Assert.Equal(2, Count("FACILITY", Db))
-        Assert.Equal(3, Count("PROCESS", Db))
-        Assert.Equal(3, Count("EMISSION", Db))
-        Assert.Equal(2, Count("PROPPNTS", Db))
-        Assert.Equal(0, Count("RECEP", Db))
-        Assert.Equal("2", Sql("SELECT [VALUE] FROM [" & Db & "].VERSION_INFO WHERE PARAM = ?", "DatabaseVersion"))
+        Assert.Equal(2, TestDb.Count(Db, "FACILITY"))
+        Assert.Equal(3, TestDb.Count(Db, "PROCESS"))
+        Assert.Equal(3, TestDb.Count(Db, "EMISSION"))
+        Assert.Equal(2, TestDb.Count(Db, "PROPPNTS"))
+        Assert.Equal(0, TestDb.Count(Db, "RECEP"))
+        Assert.Equal("2", TestDb.Sql(Db, "SELECT [VALUE] FROM VERSION_INFO WHERE PARAM = ?", "DatabaseVersion"))
     End Sub
 
     <Fact>
@@ -115,10 +93,10 @@ Public Class ExportTests
         Frm.TextBox3.Text = "2|Fac 2|19|SC|SC|2020"
         Frm.DeleteOldData()
         Frm.ExportFacility()
-        Assert.Equal(2, CInt(Sql("SELECT FACID FROM TempFACILITY")))
-        Assert.Equal(1, Count("TempFACILITY"))
-        Assert.Equal(1, Count("TempSTACK"))
-        Assert.Equal(1, Count("TempPROCESS"))
+        Assert.Equal(2, CInt(TestDb.Sql(EID.CDatabase, "SELECT FACID FROM TempFACILITY")))
+        Assert.Equal(1, TestDb.Count(EID.CDatabase, "TempFACILITY"))
+        Assert.Equal(1, TestDb.Count(EID.CDatabase, "TempSTACK"))
+        Assert.Equal(1, TestDb.Count(EID.CDatabase, "TempPROCESS"))
     End Sub
 
     <Fact>
@@ -130,9 +108,9 @@ Public Class ExportTests
         Frm.ComboBox1.Text = "one.fac"
         Frm.DeleteOldData()
         Frm.ExportFacility()
-        Assert.Equal(1, CInt(Sql("SELECT FACID FROM TempFACILITY")))
-        Assert.Equal(1, Count("TempFACILITY"))
-        Assert.Equal(1, Count("TempEMISSION"))
+        Assert.Equal(1, CInt(TestDb.Sql(EID.CDatabase, "SELECT FACID FROM TempFACILITY")))
+        Assert.Equal(1, TestDb.Count(EID.CDatabase, "TempFACILITY"))
+        Assert.Equal(1, TestDb.Count(EID.CDatabase, "TempEMISSION"))
     End Sub
 
     <Fact>
@@ -142,11 +120,11 @@ Public Class ExportTests
         Frm.txtDate.Text = "2020-01-01"
         Frm.DeleteOldData()
         Frm.ExportFacility()
-        Assert.Equal(1, CInt(Sql("SELECT FACID FROM TempFACILITY")))
-        Assert.Equal(1, Count("TempFACILITY"))
+        Assert.Equal(1, CInt(TestDb.Sql(EID.CDatabase, "SELECT FACID FROM TempFACILITY")))
+        Assert.Equal(1, TestDb.Count(EID.CDatabase, "TempFACILITY"))
         ' The child rows of the facility left out go too.
-        Assert.Equal(1, Count("TempSTACK"))
-        Assert.Equal(1, Count("TempBLDGPNTS"))
+        Assert.Equal(1, TestDb.Count(EID.CDatabase, "TempSTACK"))
+        Assert.Equal(1, TestDb.Count(EID.CDatabase, "TempBLDGPNTS"))
     End Sub
 
     <Fact>

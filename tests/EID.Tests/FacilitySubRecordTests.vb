@@ -7,28 +7,6 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Class FacilitySubRecordTests
 
-    ''' <summary>
-    ''' A command of the program's database stand-in (its OleDb names clash with System.Data's here).
-    ''' </summary>
-    Private Shared Function Command(ByVal sql As String) As Object
-        Dim Db As Assembly = GetType(EID.FacDataEntry).Assembly
-        Dim cn As Object = Activator.CreateInstance(Db.GetType("System.Data.OleDb.OleDbConnection"), "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & EID.CDatabase)
-        cn.Open()
-        Return Activator.CreateInstance(Db.GetType("System.Data.OleDb.OleDbCommand"), sql, cn)
-    End Function
-
-    Private Shared Sub Exec(ByVal sql As String)
-        Dim cmd As Object = Command(sql)
-        cmd.ExecuteNonQuery()
-        cmd.Connection.Close()
-    End Sub
-
-    Private Shared Function Scalar(ByVal sql As String) As Object
-        Dim cmd As Object = Command(sql)
-        Scalar = cmd.ExecuteScalar()
-        cmd.Connection.Close()
-    End Function
-
     Private Const Keys As String = "FACID=1 AND CO=19 AND AB='SC' AND DIS='SC' AND YEAR=2019"
 
     ''' <summary>
@@ -38,7 +16,7 @@ Public Class FacilitySubRecordTests
     ''' </summary>
     Private Shared Function Facility() As EID.FacDataEntry
         TestProject.Create()
-        Exec("INSERT INTO FACILITY (CO, FACID, AB, DIS, YEAR, FNAME, GEOID, PROXIMITY) VALUES (19, 1, 'SC', 'SC', 2019, 'Plant', '2019_19_SC_SC_1', 300)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO FACILITY (CO, FACID, AB, DIS, YEAR, FNAME, GEOID, PROXIMITY) VALUES (19, 1, 'SC', 'SC', 2019, 'Plant', '2019_19_SC_SC_1', 300)")
         EID.FacDataEntry.FACID = "1" : EID.FacDataEntry.CO = "19" : EID.FacDataEntry.AB = "SC"
         EID.FacDataEntry.DIS = "SC" : EID.FacDataEntry.YEAR = "2019" : EID.FacDataEntry.GEOID = "2019_19_SC_SC_1"
         Dim fde As EID.FacDataEntry
@@ -59,27 +37,6 @@ Public Class FacilitySubRecordTests
         Return fde
     End Function
 
-    ''' <summary>
-    ''' Runs action while a timer answers the first button (Yes / OK) of each message box it shows.
-    ''' </summary>
-    Private Shared Sub Answering(ByVal action As Action)
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f.GetType().Name.Contains("MessageBox") Then
-                                       Dim b = f.Controls.OfType(Of Button).OrderBy(Function(x) x.Left).FirstOrDefault()
-                                       If b IsNot Nothing Then b.PerformClick()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            action()
-        Finally
-            t.Stop()
-        End Try
-    End Sub
-
     <Fact>
     Public Sub ReleaseIsAddedEditedAndItsLocationConverted()
         Facility()
@@ -92,7 +49,7 @@ Public Class FacilitySubRecordTests
         nr.Show()
         nr.TextBox1.Text = "3"
         nr.Button1.PerformClick()
-        Assert.Equal("NEW RELEASE", Scalar("SELECT STACKNAME FROM STACK WHERE " & Keys & " AND STK=3"))
+        Assert.Equal("NEW RELEASE", TestDb.Sql(EID.CDatabase, "SELECT STACKNAME FROM STACK WHERE " & Keys & " AND STK=3"))
 
         sub1.txtSTACKNAME.Text = "Boiler stack"
         sub1.ComboBox4.SelectedIndex = 0
@@ -101,10 +58,10 @@ Public Class FacilitySubRecordTests
         sub1.txtX_USERCOORD.Text = "-118.25"
         sub1.txtY_USERCOORD.Text = "34.05"
         sub1.SaveAndConvert()
-        Assert.Equal("Boiler stack", Scalar("SELECT STACKNAME FROM STACK WHERE " & Keys & " AND STK=3"))
-        Assert.Equal("DD|WGS84", Scalar("SELECT COORD_SYS & '|' & DATUM FROM STACK WHERE " & Keys & " AND STK=3"))
+        Assert.Equal("Boiler stack", TestDb.Sql(EID.CDatabase, "SELECT STACKNAME FROM STACK WHERE " & Keys & " AND STK=3"))
+        Assert.Equal("DD|WGS84", TestDb.Sql(EID.CDatabase, "SELECT COORD_SYS & '|' & DATUM FROM STACK WHERE " & Keys & " AND STK=3"))
         ' -118.25 is in UTM zone 11, about 385 km east.
-        Assert.InRange(CDbl(Scalar("SELECT SUTME_NAD83 FROM STACK WHERE " & Keys & " AND STK=3")), 384, 386)
+        Assert.InRange(CDbl(TestDb.Sql(EID.CDatabase, "SELECT SUTME_NAD83 FROM STACK WHERE " & Keys & " AND STK=3")), 384, 386)
         Assert.InRange(CDbl(sub1.TextBox8.Text), 34.04, 34.06)
         sub1.Dispose()
     End Sub
@@ -125,51 +82,51 @@ Public Class FacilitySubRecordTests
         sub1.txtDEVNM.Text = "Boiler"
         sub1.txtEQUNITC.Text = "MMBTU/HR"
         sub1.SaveDEVICEData()
-        Assert.Equal("Boiler|MMBTU/HR", Scalar("SELECT DEVNM & '|' & EQUNITC FROM DEVICE WHERE " & Keys & " AND DEV=5"))
+        Assert.Equal("Boiler|MMBTU/HR", TestDb.Sql(EID.CDatabase, "SELECT DEVNM & '|' & EQUNITC FROM DEVICE WHERE " & Keys & " AND DEV=5"))
         sub1.Dispose()
     End Sub
 
     <Fact>
     Public Sub DeviceReKeyMovesItsChildRows()
         Dim fde = Facility()
-        Exec("INSERT INTO DEVICE (CO, FACID, AB, DIS, YEAR, DEV) VALUES (19, 1, 'SC', 'SC', 2019, 5)")
-        Exec("INSERT INTO PROCESS (CO, FACID, AB, DIS, YEAR, DEV, PROID) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1)")
-        Exec("INSERT INTO EMISSION (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 71432)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO DEVICE (CO, FACID, AB, DIS, YEAR, DEV) VALUES (19, 1, 'SC', 'SC', 2019, 5)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO PROCESS (CO, FACID, AB, DIS, YEAR, DEV, PROID) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO EMISSION (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 71432)")
         fde.UpdateDeviceandChildRecKeys(5, 7)
-        Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM PROCESS WHERE DEV=5") + Scalar("SELECT COUNT(*) FROM EMISSION WHERE DEV=5")))
-        Assert.Equal(3L, CLng(Scalar("SELECT COUNT(*) FROM DEVICE WHERE DEV=7") + Scalar("SELECT COUNT(*) FROM PROCESS WHERE DEV=7") + Scalar("SELECT COUNT(*) FROM EMISSION WHERE DEV=7")))
+        Assert.Equal(0L, CLng(TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM PROCESS WHERE DEV=5") + TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM EMISSION WHERE DEV=5")))
+        Assert.Equal(3L, CLng(TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM DEVICE WHERE DEV=7") + TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM PROCESS WHERE DEV=7") + TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM EMISSION WHERE DEV=7")))
     End Sub
 
     <Fact>
     Public Sub ProcessDeleteRemovesItsEmissionsAndRateUpdatesAnnualEmissions()
         Facility()
-        Exec("INSERT INTO PROCESS (CO, FACID, AB, DIS, YEAR, DEV, PROID, SIC, SCC, PR) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 2911, 10200401, 200)")
-        Exec("INSERT INTO PROCESS (CO, FACID, AB, DIS, YEAR, DEV, PROID, SIC, SCC, PR) VALUES (19, 1, 'SC', 'SC', 2019, 5, 2, 2911, 10200401, 1)")
-        Exec("INSERT INTO EMISSION (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL, EMFACT) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 71432, 0.5)")
-        Exec("INSERT INTO EXCESS (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 71432)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO PROCESS (CO, FACID, AB, DIS, YEAR, DEV, PROID, SIC, SCC, PR) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 2911, 10200401, 200)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO PROCESS (CO, FACID, AB, DIS, YEAR, DEV, PROID, SIC, SCC, PR) VALUES (19, 1, 'SC', 'SC', 2019, 5, 2, 2911, 10200401, 1)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO EMISSION (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL, EMFACT) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 71432, 0.5)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO EXCESS (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 71432)")
         Dim ps As New EID.fdeProcessSub
         ps.SetAlphaRecord("1", "19", "SC", "SC", "2019", "5", "1")
         ps.Show()
         ' A toxic pollutant: EMS = EMFACT x PR.
-        Answering(Sub() ps.UpdateAllEmissionsWithProcessRateToolStripMenuItem.PerformClick())
-        Assert.Equal(100.0, CDbl(Scalar("SELECT EMS FROM EMISSION WHERE " & Keys & " AND DEV=5")))
-        Answering(Sub() ps.DeleteProcess(5, 1))
-        Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM PROCESS WHERE PROID=1") + Scalar("SELECT COUNT(*) FROM EMISSION") + Scalar("SELECT COUNT(*) FROM EXCESS")))
+        Dialogs.Answer(Sub() ps.UpdateAllEmissionsWithProcessRateToolStripMenuItem.PerformClick(), Dialogs.Press(DialogResult.Yes), Dialogs.Press(DialogResult.OK), Dialogs.Press(DialogResult.OK))
+        Assert.Equal(100.0, CDbl(TestDb.Sql(EID.CDatabase, "SELECT EMS FROM EMISSION WHERE " & Keys & " AND DEV=5")))
+        Dialogs.Answer(Sub() ps.DeleteProcess(5, 1), Dialogs.Press(DialogResult.Yes), Dialogs.Press(DialogResult.OK))
+        Assert.Equal(0L, CLng(TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM PROCESS WHERE PROID=1") + TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM EMISSION") + TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM EXCESS")))
         ps.Dispose()
     End Sub
 
     <Fact>
     Public Sub ToxicsPanelListsAndSavesToxicEmissions()
         Facility()
-        Exec("INSERT INTO EMISSION (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL, TempName, TempCategory, EMS) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 71432, 'Benzene', 'Toxics', 1)")
-        Exec("INSERT INTO EMISSION (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL, TempName, TempCategory, EMS) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 42101, 'CO', 'Criteria', 1)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO EMISSION (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL, TempName, TempCategory, EMS) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 71432, 'Benzene', 'Toxics', 1)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO EMISSION (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL, TempName, TempCategory, EMS) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 42101, 'CO', 'Criteria', 1)")
         Dim tox As New EID.fdeEmissionsToxics
         tox.Show()
         Assert.Equal(1, EID.fdeEmissionsToxics.SourceEMISSION.Count)
         EID.fdeEmissionsToxics.SourceEMISSION.Current("EMS") = 2.5
         Assert.True(tox.CheckIfRecordsChanged())
         tox.SaveEMISSIONData()
-        Assert.Equal(2.5, CDbl(Scalar("SELECT EMS FROM EMISSION WHERE POL=71432")))
+        Assert.Equal(2.5, CDbl(TestDb.Sql(EID.CDatabase, "SELECT EMS FROM EMISSION WHERE POL=71432")))
         Dim all As New EID.fdeEmissionsAll
         all.Show()
         Assert.Equal(2, EID.fdeEmissionsAll.SourceEMISSION.Count)
@@ -188,19 +145,16 @@ Public Class FacilitySubRecordTests
         ns.Show()
         ns.TextBox1.Text = "71432"
         ns.Button1.PerformClick()
-        Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM S_UP WHERE " & Keys & " AND POL=71432")))
+        Assert.Equal(1L, CLng(TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM S_UP WHERE " & Keys & " AND POL=71432")))
         sup.Dispose()
     End Sub
 
     <Fact>
     Public Sub PriorityScoresFollowTheScreeningFormulas()
         Dim fde = Facility()
-        Exec("INSERT INTO PROCESS (CO, FACID, AB, DIS, YEAR, DEV, PROID) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1)")
-        Exec("INSERT INTO EMISSION (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL, EMS, HRMAXEMS) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 71432, 100, 1)")
-        Using dt As New DataTable
-            Dim cmd As Object = Command("SELECT * FROM FACILITY")
-            dt.Load(cmd.ExecuteReader())
-            cmd.Connection.Close()
+        TestDb.Sql(EID.CDatabase, "INSERT INTO PROCESS (CO, FACID, AB, DIS, YEAR, DEV, PROID) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO EMISSION (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL, EMS, HRMAXEMS) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 71432, 100, 1)")
+        Using dt As DataTable = TestDb.Query(EID.CDatabase, "SELECT * FROM FACILITY")
             EID.FacDataEntry.SourceFAC.DataSource = dt
             Dim opf As New EID.OtherPriorityFactors
             opf.Show()
@@ -213,8 +167,8 @@ Public Class FacilitySubRecordTests
         Assert.False(fde.CalculateScores())
         ' Proximity 300 m gives 0.04. Benzene: cancer 100 x 2.9E-05 x 0.04 x 7700; acute 1 / 27 x 0.04 x
         ' 1500; chronic 100 / 8760 / 3 x 0.04 x 150. The total is the larger of cancer and non-cancer.
-        Assert.Equal(0.8932, CDbl(Scalar("SELECT CANCEREPP FROM EMISSION")), 4)
-        Assert.Equal(2.2222, CDbl(Scalar("SELECT NONCANCEREPP FROM EMISSION")), 4)
+        Assert.Equal(0.8932, CDbl(TestDb.Sql(EID.CDatabase, "SELECT CANCEREPP FROM EMISSION")), 4)
+        Assert.Equal(2.2222, CDbl(TestDb.Sql(EID.CDatabase, "SELECT NONCANCEREPP FROM EMISSION")), 4)
         Assert.Equal("2.2222", fde.txtTS.Text)
         Dim byPol As New EID.PriScoreByPollutant
         byPol.Show()

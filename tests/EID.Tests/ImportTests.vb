@@ -29,16 +29,6 @@ Public Class ImportTests
         Return Tra
     End Function
 
-    Private Function Count(ByVal Sql As String) As Integer
-        ' The program's own database stand-in (its OleDb names clash with System.Data's here).
-        Using Conn As Data.Common.DbConnection = Activator.CreateInstance(GetType(EID.Main).Assembly.GetType("System.Data.OleDb.OleDbConnection"), "Data Source=" & EID.CDatabase)
-            Conn.Open()
-            Dim Cmd = Conn.CreateCommand()
-            Cmd.CommandText = Sql
-            Return CInt(Cmd.ExecuteScalar())
-        End Using
-    End Function
-
     ''' <summary>Imports the file as the user does with Skip Validation unticked; returns the import log.</summary>
     Private Function ImportTransactionFile(ByVal Tra As String) As String
         Dim Frm As New EID.ImportData
@@ -53,7 +43,7 @@ Public Class ImportTests
 
     ''' <summary>The row counts of FACILITY, STACK, DEVICE, PROCESS and EMISSION.</summary>
     Private Function Rows(ByVal Where As String) As String
-        Return String.Join(",", {"FACILITY", "STACK", "DEVICE", "PROCESS", "EMISSION"}.Select(Function(t) Count("SELECT COUNT(*) FROM " & t & Where)))
+        Return String.Join(",", {"FACILITY", "STACK", "DEVICE", "PROCESS", "EMISSION"}.Select(Function(t) TestDb.Count(EID.CDatabase, t & Where)))
     End Function
 
     <Fact>
@@ -65,9 +55,9 @@ Public Class ImportTests
         Assert.Contains("Orphan Record Detected - Type: Emission Record (FACID:1001", Log)
         Assert.Contains("Finished", Log)
         Assert.Equal("2,2,2,2,2", Rows(" WHERE YEAR = 2019"))
-        Assert.Equal(1, Count("SELECT COUNT(*) FROM RECEP"))
+        Assert.Equal(1, TestDb.Count(EID.CDatabase, "RECEP"))
         ' The WGS84 recompute filled the derived coordinates.
-        Assert.Equal(2, Count("SELECT COUNT(*) FROM FACILITY WHERE LAT_WGS84 > 34"))
+        Assert.Equal(2, TestDb.Count(EID.CDatabase, "FACILITY WHERE LAT_WGS84 > 34"))
     End Sub
 
     <Fact>
@@ -77,7 +67,7 @@ Public Class ImportTests
 
         Assert.Contains("Error: Line 8 - The number of fields do not match the transaction file template.", Log)
         Assert.Contains("Validation stopped", Log)
-        Assert.Equal(0, Count("SELECT COUNT(*) FROM TempFACILITY") + Count("SELECT COUNT(*) FROM FACILITY"))
+        Assert.Equal(0, TestDb.Count(EID.CDatabase, "TempFACILITY") + TestDb.Count(EID.CDatabase, "FACILITY"))
     End Sub
 
     <Fact>
@@ -86,10 +76,10 @@ Public Class ImportTests
         ImportTransactionFile(TransactionFile("1.5", {"1001", "1002"}))
         ImportTransactionFile(TransactionFile("9", {"1001"}))
 
-        Assert.Equal(2, Count("SELECT COUNT(*) FROM FACILITY"))
-        Assert.Equal(2, Count("SELECT COUNT(*) FROM EMISSION"))
-        Assert.Equal(1, Count("SELECT COUNT(*) FROM EMISSION WHERE FACID = 1001 AND EMS = 9"))
-        Assert.Equal(1, Count("SELECT COUNT(*) FROM EMISSION WHERE FACID = 1002 AND EMS = 1.5"))
+        Assert.Equal(2, TestDb.Count(EID.CDatabase, "FACILITY"))
+        Assert.Equal(2, TestDb.Count(EID.CDatabase, "EMISSION"))
+        Assert.Equal(1, TestDb.Count(EID.CDatabase, "EMISSION WHERE FACID = 1001 AND EMS = 9"))
+        Assert.Equal(1, TestDb.Count(EID.CDatabase, "EMISSION WHERE FACID = 1002 AND EMS = 1.5"))
     End Sub
 
     <Fact>
@@ -98,12 +88,11 @@ Public Class ImportTests
         ImportTransactionFile(TransactionFile("1.5", {"1001", "1002"}))
         Dim Other = EID.CDatabase
         TestProject.Create()
-        Using New User() With {.FileName = Other}
-            EID.FMain.ImportFromHARPDatabaseToolStripMenuItem.PerformClick()
-        End Using
+        Dialogs.Answer(Sub() EID.FMain.ImportFromHARPDatabaseToolStripMenuItem.PerformClick(),
+            Dialogs.Press(DialogResult.Yes), Dialogs.Press(DialogResult.OK), Dialogs.PickFile(Other), Dialogs.Press(DialogResult.OK))
 
         Assert.Equal("2,2,2,2,2", Rows(" WHERE YEAR = 2019"))
-        Assert.Equal(1, Count("SELECT COUNT(*) FROM RECEP"))
+        Assert.Equal(1, TestDb.Count(EID.CDatabase, "RECEP"))
     End Sub
 
     <Fact>
@@ -133,43 +122,11 @@ Public Class ImportTests
         Dim Frm As New EID.ExcelImport
         Frm.Show()
         Frm.TextBox1.Text = Xlsx
-        Using New User()
-            Frm.Button2.PerformClick()
-        End Using
+        ' Each sheet: a note, the overwrite warning, the saved message.
+        Dialogs.Answer(Sub() Frm.Button2.PerformClick(),
+            Enumerable.Repeat({Dialogs.Press(DialogResult.OK), Dialogs.Press(DialogResult.Yes), Dialogs.Press(DialogResult.OK)}, 5).SelectMany(Function(a) a).ToArray())
 
-        Assert.Equal(2, Count("SELECT COUNT(*) FROM FACILITY WHERE YEAR = 2019"))
+        Assert.Equal(2, TestDb.Count(EID.CDatabase, "FACILITY WHERE YEAR = 2019"))
         Assert.Equal("1,1,1,1,1", Rows(" WHERE FACID = 2001"))
     End Sub
-
-    ''' <summary>
-    ''' Answers the message boxes the program shows while a handler runs (Yes, else OK) and types
-    ''' FileName into a file dialog, as the user would.
-    ''' </summary>
-    Friend Class User
-        Implements IDisposable
-        Private WithEvents Clock As New Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
-        Public FileName As String
-
-        Private Sub Clock_Tick(sender As Object, e As EventArgs) Handles Clock.Tick
-            For Each F In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().Where(Function(x) x.Modal).ToList()
-                Dim Buttons = Controls(F).OfType(Of Windows.Forms.Button)()
-                Dim Open = Buttons.FirstOrDefault(Function(b) b.Text = "Open")
-                If Open IsNot Nothing Then
-                    Controls(F).OfType(Of Windows.Forms.ComboBox)().First(Function(c) c.DropDownStyle = Windows.Forms.ComboBoxStyle.DropDown).Text = FileName
-                    Open.PerformClick()
-                Else
-                    Dim Answer = If(Buttons.FirstOrDefault(Function(b) b.Text = "Yes"), Buttons.FirstOrDefault(Function(b) b.Text = "OK"))
-                    Answer.PerformClick()
-                End If
-            Next
-        End Sub
-
-        Private Function Controls(ByVal C As Windows.Forms.Control) As IEnumerable(Of Windows.Forms.Control)
-            Return C.Controls.Cast(Of Windows.Forms.Control)().SelectMany(Function(x) {x}.Concat(Controls(x)))
-        End Function
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Clock.Dispose()
-        End Sub
-    End Class
 End Class

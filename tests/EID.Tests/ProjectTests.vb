@@ -1,17 +1,4 @@
-Imports Mono.Data.Sqlite
-
 Public Class ProjectTests
-
-    ''' <summary>Runs SQL on a project database (an SQLite file here) to give a test its rows.</summary>
-    Private Shared Function Sql(ByVal db As String, ByVal text As String) As Object
-        Using c As New SqliteConnection("Data Source=" & db.Replace("\", "/"))
-            c.Open()
-            Using cmd = c.CreateCommand()
-                cmd.CommandText = text
-                Return cmd.ExecuteScalar()
-            End Using
-        End Using
-    End Function
 
     <Fact>
     Public Sub NewProjectLoadsItsDatabases()
@@ -38,15 +25,15 @@ Public Class ProjectTests
         Assert.Equal(EID.InstalledVersionCEIDARSTables, EID.INIRead(SiteFile, "EMISSION INVENTORY DATABASE", "CEIDARS", "?"))
         Assert.Equal("-1", EID.INIRead(SiteFile, "FACILITY", "CEIDARSOPT", ""))
         Assert.True(Directory.Exists(Path.Combine(Folder, "BackupData")))
-        Assert.Equal(EID.InstalledHealthTableVersion, Sql(Path.Combine(Folder, "Site.mdb"), "SELECT VALUE FROM VERSION_INFO WHERE PARAM='HealthTable'"))
+        Assert.Equal(EID.InstalledHealthTableVersion, TestDb.Sql(Path.Combine(Folder, "Site.mdb"), "SELECT VALUE FROM VERSION_INFO WHERE PARAM='HealthTable'"))
         Assert.Equal("Project: Site", EID.FMain.TreeViewProjectView.Nodes(0).Text)
     End Sub
 
     <Fact>
     Public Sub ReopenedProjectShowsItsCounts()
         Dim ProjectFile As String = TestProject.Create()
-        Sql(EID.CDatabase, "INSERT INTO FACILITY (CO, FACID, AB, DIS, YEAR) VALUES (1, 100, 'SF', 'BA', 2020)")
-        Sql(EID.CDatabase, "INSERT INTO PROCESS (CO, FACID, AB, DIS, DEV, PROID, YEAR) VALUES (1, 0, 'SF', 'BA', 0, 1, 2020)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO FACILITY (CO, FACID, AB, DIS, YEAR) VALUES (1, 100, 'SF', 'BA', 2020)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO PROCESS (CO, FACID, AB, DIS, DEV, PROID, YEAR) VALUES (1, 0, 'SF', 'BA', 0, 1, 2020)")
         EID.ProjectUnload()
         Assert.False(EID.LoadProjectFlag)
         EID.LoadProject(ProjectFile)
@@ -115,8 +102,8 @@ Public Class ProjectTests
     <Fact>
     Public Sub SqlViewerRunsASavedSelectIntoAResultWindow()
         TestProject.Create()
-        Sql(EID.CDatabase, "INSERT INTO FACILITY (CO, FACID, AB, DIS, YEAR) VALUES (1, 100, 'SF', 'BA', 2020), (1, 101, 'SF', 'BA', 2020)")
-        Sql(EID.CDatabase, "INSERT INTO QUERIES VALUES ('All', 'every facility', 'SELECT * FROM FACILITY', 0)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO FACILITY (CO, FACID, AB, DIS, YEAR) VALUES (1, 100, 'SF', 'BA', 2020), (1, 101, 'SF', 'BA', 2020)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO QUERIES VALUES ('All', 'every facility', 'SELECT * FROM FACILITY', 0)")
         Dim Viewer As New EID.SQLMDI
         Viewer.Show()
         Dim Browser = Viewer.MdiChildren.OfType(Of EID.SQLBrowser).Single()
@@ -133,9 +120,9 @@ Public Class ProjectTests
         TestProject.Create()
         Dim Tables As String = Path.Combine(Path.GetDirectoryName(EID.ProjectPath), "CEIDARSTABLES.mdb")
         File.Copy(EID.CCEIDARSUtilityTables.Replace("\", "/"), Tables)
-        Sql(Tables, "INSERT INTO CONVERSIONS VALUES (1111, 'CO', 42101)")
+        TestDb.Sql(Tables, "INSERT INTO CONVERSIONS VALUES (1111, 'CO', 42101)")
         EID.CCEIDARSUtilityTables = Tables
-        Sql(EID.CDatabase, "INSERT INTO EMISSION (CO, FACID, AB, DIS, DEV, PROID, POL, YEAR) VALUES (1, 100, 'SF', 'BA', 1, 1, 1111, 2020)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO EMISSION (CO, FACID, AB, DIS, DEV, PROID, POL, YEAR) VALUES (1, 100, 'SF', 'BA', 1, 1, 1111, 2020)")
         Assert.Equal(1, EID.CheckforOldPollutants(False))
         Dim f As New EID.OldPollutantCheck
         f.FormSettings(False)
@@ -143,7 +130,7 @@ Public Class ProjectTests
         Assert.Equal(1, f.DataGridView1.Rows.Count)
         f.UpdatePollutantsToolStripMenuItem.PerformClick()
         Assert.Equal(0, EID.CheckforOldPollutants(False))
-        Assert.Equal(42101.0, Sql(EID.CDatabase, "SELECT POL FROM EMISSION WHERE FACID = 100"))
+        Assert.Equal(42101.0, TestDb.Sql(EID.CDatabase, "SELECT POL FROM EMISSION WHERE FACID = 100"))
         f.Close()
     End Sub
 End Class

@@ -1,21 +1,11 @@
-Imports Mono.Data.Sqlite
-
 ''' <summary>
 ''' The query tab, prebuilt queries and facility lists built by radius, on a new project.
 ''' </summary>
 Public Class QueryListTests
 
     Private Sub AddFacility(ByVal FACID As Integer, ByVal Name As String, ByVal CoordSys As String, ByVal X As Double, ByVal Y As Double)
-        Using conn As New SqliteConnection("Data Source=" & EID.CDatabase.Replace("\", "/"))
-            Dim cmd As New SqliteCommand("INSERT INTO FACILITY (CO, FACID, AB, DIS, YEAR, FNAME, COORD_SYS, DATUM, X_USERCOORD, Y_USERCOORD) VALUES (19, ?, 'SC', 'SC', 2020, ?, ?, 'NAD83', ?, ?)", conn)
-            cmd.Parameters.Add(New SqliteParameter With {.Value = FACID})
-            cmd.Parameters.Add(New SqliteParameter With {.Value = Name})
-            cmd.Parameters.Add(New SqliteParameter With {.Value = CoordSys})
-            cmd.Parameters.Add(New SqliteParameter With {.Value = X})
-            cmd.Parameters.Add(New SqliteParameter With {.Value = Y})
-            conn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
+        TestDb.Sql(EID.CDatabase, "INSERT INTO FACILITY (CO, FACID, AB, DIS, YEAR, FNAME, COORD_SYS, DATUM, X_USERCOORD, Y_USERCOORD) VALUES (19, ?, 'SC', 'SC', 2020, ?, ?, 'NAD83', ?, ?)",
+                   FACID, Name, CoordSys, X, Y)
     End Sub
 
     <Fact>
@@ -42,14 +32,7 @@ Public Class QueryListTests
     <Fact>
     Public Sub PrebuiltQueryGoesIntoTheQueryTab()
         TestProject.Create()
-        Using conn As New SqliteConnection("Data Source=" & EID.CDatabase.Replace("\", "/"))
-            Dim cmd As New SqliteCommand("INSERT INTO QUERIES VALUES (?, ?, ?, 1)", conn)
-            cmd.Parameters.Add(New SqliteParameter With {.Value = "Pollutants"})
-            cmd.Parameters.Add(New SqliteParameter With {.Value = "Every pollutant"})
-            cmd.Parameters.Add(New SqliteParameter With {.Value = "SELECT * FROM POLLUTANT"})
-            conn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
+        TestDb.Sql(EID.CDatabase, "INSERT INTO QUERIES VALUES (?, ?, ?, 1)", "Pollutants", "Every pollutant", "SELECT * FROM POLLUTANT")
         Dim Query As New EID.QueryPage
         Query.SetNewQuery(True)
         Query.Show()

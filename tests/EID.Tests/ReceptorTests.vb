@@ -14,23 +14,11 @@ Public Class ReceptorTests
         Next
     End Sub
 
-    Private Function Sql(ByVal Text As String) As DataTable
-        ' The program's own database stand-in (its OleDb names clash with System.Data's here).
-        Using Conn As Data.Common.DbConnection = Activator.CreateInstance(GetType(EID.Main).Assembly.GetType("System.Data.OleDb.OleDbConnection"), "Data Source=" & EID.CDatabase)
-            Conn.Open()
-            Dim Cmd = Conn.CreateCommand()
-            Cmd.CommandText = Text
-            Dim Dt As New DataTable
-            Dt.Load(Cmd.ExecuteReader())
-            Return Dt
-        End Using
-    End Function
-
     ''' <summary>A new project with the given receptors (RECID, name) in CO 19/SC/SC, group SCHOOLS, and the explorer open.</summary>
     Private Function Explorer(ByVal ParamArray Receptors() As String) As EID.ReceptorExplorer
         TestProject.Create()
         For Each r In Receptors
-            Sql("INSERT INTO RECEP (RECID, CO, AB, DIS, RECGROUP, RECNAME) VALUES (" & r.Split("|"c)(0) & ", 19, 'SC', 'SC', 'SCHOOLS', '" & r.Split("|"c)(1) & "')")
+            TestDb.Sql(EID.CDatabase, "INSERT INTO RECEP (RECID, CO, AB, DIS, RECGROUP, RECNAME) VALUES (?, 19, 'SC', 'SC', 'SCHOOLS', ?)", r.Split("|"c)(0), r.Split("|"c)(1))
         Next
         Dim Frm As New EID.ReceptorExplorer
         Frm.Show()
@@ -77,7 +65,7 @@ Public Class ReceptorTests
                 End With
             End Sub)
 
-        Dim r = Sql("SELECT * FROM RECEP").Rows(0)
+        Dim r = TestDb.Query(EID.CDatabase, "SELECT * FROM RECEP").Rows(0)
         Assert.Equal({"1", "19", "SC", "SC", "SCHOOLS", "ELM SCHOOL", "DD", "WGS84", "11", "450"}, {r("RECID"), r("CO"), r("AB"), r("DIS"), r("RECGROUP"), r("RECNAME"), r("COORD_SYS"), r("DATUM"), r("UTMZONE"), r("POPRES")}.Select(Function(v) v.ToString))
         Assert.Equal(34.05, CDbl(r("LAT_WGS84")), 6)
         Assert.Equal(r("UE_NAD83"), r("XWORK"))
@@ -88,7 +76,7 @@ Public Class ReceptorTests
     <Fact>
     Public Sub NextFreeIdIsOneAboveTheHighestOfTheSameKeysAndGroup()
         Explorer("41|ELM", "7|OAK").Close()
-        Sql("INSERT INTO RECEP (RECID, CO, AB, DIS, RECGROUP) VALUES (77, 19, 'SC', 'SC', 'HOMES')")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO RECEP (RECID, CO, AB, DIS, RECGROUP) VALUES (77, 19, 'SC', 'SC', 'HOMES')")
         Dim Frm As New EID.rdeNewReceptor
         Frm.Show()
         Frm.txtCO.Text = "19" : Frm.txtAB.Text = "SC" : Frm.txtDIS.Text = "SC"
@@ -143,7 +131,7 @@ Public Class ReceptorTests
             End Sub,
             Dialogs.PickFile(FileName))
 
-        Dim r = Sql("SELECT * FROM RECEP").Rows(0)
+        Dim r = TestDb.Query(EID.CDatabase, "SELECT * FROM RECEP").Rows(0)
         Assert.Equal({"SCHOOL", "DD", "WGS84", "-118.2", "34.2", "90", "11"}, {r("RECTYPE"), r("COORD_SYS"), r("DATUM"), r("X_USERCOORD"), r("Y_USERCOORD"), r("ELEV"), r("UTMZONE")}.Select(Function(v) v.ToString))
         Assert.Equal(34.2, CDbl(r("LAT_NAD83")), 6)
     End Sub
@@ -170,7 +158,7 @@ Public Class ReceptorTests
                 End With
             End Sub)
 
-        Dim Rows = Sql("SELECT RECID, UTMZONE, UE_WGS84, LAT_NAD83 FROM RECEP ORDER BY RECID").Rows
+        Dim Rows = TestDb.Query(EID.CDatabase, "SELECT RECID, UTMZONE, UE_WGS84, LAT_NAD83 FROM RECEP ORDER BY RECID").Rows
         Assert.Equal({"3", "11"}, {Rows(0)(0), Rows(0)(1)}.Select(Function(v) v.ToString))
         Assert.Equal(385, CDbl(Rows(0)(2)), 6)
         Assert.Equal(Rows(0)(3).ToString, Latitude)
@@ -198,7 +186,7 @@ Public Class ReceptorTests
             Sub(f) CType(f, EID.rdeKmlImportViewEditRec).SaveToDatabaseToolStripMenuItem.PerformClick(),
             Dialogs.Press(DialogResult.OK))
 
-        Dim Rows = Sql("SELECT RECID, RECNAME, LON_WGS84, UE_NAD83 FROM RECEP ORDER BY RECID").Rows
+        Dim Rows = TestDb.Query(EID.CDatabase, "SELECT RECID, RECNAME, LON_WGS84, UE_NAD83 FROM RECEP ORDER BY RECID").Rows
         Assert.Equal({"1 ELM SCHOOL", "2 OAK SCHOOL", "3 PINE SCHOOL"}, Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)))
         Assert.InRange(CDbl(Rows(1)("UE_NAD83")), 379, 381)
     End Sub
@@ -227,7 +215,7 @@ Public Class ReceptorTests
             Dialogs.Press(DialogResult.OK),
             Dialogs.Press(DialogResult.OK))
 
-        Dim Rows = Sql("SELECT RECID, RECNAME, X_USERCOORD, ELEV FROM RECEP ORDER BY RECID").Rows
+        Dim Rows = TestDb.Query(EID.CDatabase, "SELECT RECID, RECNAME, X_USERCOORD, ELEV FROM RECEP ORDER BY RECID").Rows
         Assert.Equal({"1 ELM SCHOOL", "2 OAK SCHOOL -118.3 75", "3 PINE SCHOOL -118.2 90"}, Rows.Cast(Of DataRow).Select(Function(r) (r(0) & " " & r(1) & " " & r(2) & " " & r(3)).Trim()))
     End Sub
 
@@ -258,7 +246,7 @@ Public Class ReceptorTests
             Sub(f) CType(f, EID.rdeExcelImport).SaveToDatabaseToolStripMenuItem.PerformClick(),
             Dialogs.Press(DialogResult.OK))
 
-        Dim r = Sql("SELECT * FROM RECEP WHERE RECID = 5").Rows(0)
+        Dim r = TestDb.Query(EID.CDatabase, "SELECT * FROM RECEP WHERE RECID = 5").Rows(0)
         Assert.Equal({"HOMES", "BIRCH HOME", "DD"}, {r("RECGROUP"), r("RECNAME"), r("COORD_SYS")}.Select(Function(v) v.ToString))
         Assert.Equal(34.2, CDbl(r("LAT_NAD83")), 6)
         Assert.Equal(2, Frm.DataGridView1.Rows.Count)
@@ -267,7 +255,7 @@ Public Class ReceptorTests
     <Fact>
     Public Sub ExplorerSearchesShowsAllAndFilters()
         Dim Frm = Explorer("1|ELM SCHOOL", "2|OAK SCHOOL")
-        Sql("INSERT INTO RECEP (RECID, CO, AB, DIS, RECGROUP, RECNAME) VALUES (1, 30, 'SC', 'SC', 'SCHOOLS', 'ELM ACADEMY')")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO RECEP (RECID, CO, AB, DIS, RECGROUP, RECNAME) VALUES (1, 30, 'SC', 'SC', 'SCHOOLS', 'ELM ACADEMY')")
         Frm.ToolStripTextBox1.Text = "ELM"
         Frm.ToolStripButton5.PerformClick()
         Assert.Equal(2, Frm.DataGridView1.Rows.Count)
@@ -299,12 +287,12 @@ Public Class ReceptorTests
         Frm.DataGridView1.CurrentCell = Frm.DataGridView1.Rows(1).Cells(0)
         Frm.DataGridView1.Rows(1).Selected = True
         Dialogs.Answer(Sub() Frm.CopyASingleReceptorRecordToolStripMenuItem.PerformClick(), Sub(f) CType(f, EID.DuplicateReceptor).Button1.PerformClick())
-        Assert.Equal({"1 ELM SCHOOL", "2 OAK SCHOOL", "3 OAK SCHOOL"}, Sql("SELECT RECID, RECNAME FROM RECEP ORDER BY RECID").Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)))
+        Assert.Equal({"1 ELM SCHOOL", "2 OAK SCHOOL", "3 OAK SCHOOL"}, TestDb.Query(EID.CDatabase, "SELECT RECID, RECNAME FROM RECEP ORDER BY RECID").Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)))
 
         Frm.DataGridView1.ClearSelection()
         Frm.DataGridView1.Rows(0).Selected = True
         Dialogs.Answer(Sub() Frm.ToolStripButton3.PerformClick(), Dialogs.Press(DialogResult.Yes), Dialogs.Press(DialogResult.OK))
-        Assert.Equal({"2", "3"}, Sql("SELECT RECID FROM RECEP ORDER BY RECID").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
+        Assert.Equal({"2", "3"}, TestDb.Query(EID.CDatabase, "SELECT RECID FROM RECEP ORDER BY RECID").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
         Assert.Equal(2, Frm.DataGridView1.Rows.Count)
     End Sub
 End Class

@@ -1,5 +1,4 @@
 Imports System.Data
-Imports System.Data.Common
 Imports System.Drawing.Printing
 Imports System.Text.RegularExpressions
 Imports System.Windows.Forms
@@ -34,39 +33,16 @@ Public Module ReportData
     Public Function Create() As String
         Dim ProjectFile As String = TestProject.Create()
         For Each Sql As String In Rows
-            Query(Sql)
+            TestDb.Sql(EID.CDatabase, Sql)
         Next
         Return ProjectFile
     End Function
 
-    ' Runs SQL on the project database through the program's OleDb stand-in and gives the first
-    ' value. The stand-in's OleDbConnection is compiled into EID, and its name clashes here with
-    ' System.Data's.
-    Public Function Query(ByVal Sql As String) As Object
-        Dim ConnectionType As Type = GetType(EID.Main).Assembly.GetType("System.Data.OleDb.OleDbConnection")
-        Using cn As DbConnection = Activator.CreateInstance(ConnectionType, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & EID.CDatabase)
-            cn.Open()
-            Dim cmd As DbCommand = cn.CreateCommand()
-            cmd.CommandText = Sql
-            Dim Table As New DataTable
-            Table.Load(cmd.ExecuteReader())
-            Return If(Table.Rows.Count > 0 AndAlso Table.Columns.Count = 1, Table.Rows(0)(0), Table)
-        End Using
-    End Function
-
-    ' Answers every message box the program shows while a report runs (with No: "save the report
-    ' now?" is declined) and returns the report the run wrote to tempEMSrptFile as plain text.
+    ' Runs a report, declining its "save the report now?", and returns the report the run wrote to
+    ' tempEMSrptFile as plain text.
     Public Function Run(ByVal Button As Button) As String
-        Dim Answer As New Timer With {.Interval = 200}
-        AddHandler Answer.Tick, Sub()
-                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                        If f.GetType().Name = "MessageBoxForm" Then f.DialogResult = DialogResult.No
-                                    Next
-                                End Sub
         File.Delete(EID.tempEMSrptFile)
-        Answer.Start()
-        Button.PerformClick()
-        Answer.Stop()
+        Dialogs.Answer(Sub() Button.PerformClick(), Dialogs.Press(DialogResult.No))
         Using Report As New RichTextBox
             Report.LoadFile(EID.tempEMSrptFile)
             Return Report.Text
@@ -105,7 +81,7 @@ Public Class ReportTests
         Form.RadioButton1.Checked = True
         Form.ComboBox3.Text = "Hazardous Air Pollutants"
         Assert.False(Form.LoadPollistTable(EID.AppFilesPath() & "\Templates\Hazardous Air Pollutants.pol"))
-        Dim Rows As DataTable = ReportData.Query(Form.BuildCompareTwoYearsSQL())
+        Dim Rows As DataTable = TestDb.Query(EID.CDatabase, Form.BuildCompareTwoYearsSQL())
         ' NOX (not in the template list) is left out; each facility, pollutant and year is one row.
         Assert.Equal(6, Rows.Rows.Count)
         Assert.Equal(12.0, Rows.Select("facid = 101 AND pol = 71432 AND year = 2020")(0)("totalemission"))
@@ -130,7 +106,7 @@ Public Class ReportTests
     <Fact>
     Public Sub QualityAssuranceReportRunsEverySection()
         ReportData.Create()
-        ReportData.Query("INSERT INTO STACK (CO, FACID, AB, DIS, STK, YEAR, STKHT) VALUES (30, 103, 'SC', 'SC', 2, 2020, 5)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO STACK (CO, FACID, AB, DIS, STK, YEAR, STKHT) VALUES (30, 103, 'SC', 'SC', 2, 2020, 5)")
         EID.FQAReport = New EID.QAReport
         EID.FQAReport.Show()
         EID.FQAReport.ComboBox5.Text = "2020"
@@ -150,13 +126,13 @@ Public Class ReportTests
         Form.ComboBox5.Text = "2019"
         ' The proximity window writes Acme Refinery's operating hours back to FACILITY.
         Dim Factors As New EID.ProximityAndFactors
-        Form.sourceSchema.DataSource = ReportData.Query(Form.BuildFacilityFactorSQL())
+        Form.sourceSchema.DataSource = TestDb.Query(EID.CDatabase, Form.BuildFacilityFactorSQL())
         Factors.DataGridView1.DataSource = Form.sourceSchema
         Factors.Show()
         Form.Dtschema = Form.sourceSchema.DataSource
         Form.Dtschema.Select("[Facility ID] = 101")(0)("Annual Operating Hours") = 4000
         Factors.Button1.PerformClick()
-        Assert.Equal(4000.0, ReportData.Query("SELECT ANNUALOPHOUR FROM FACILITY WHERE FACID = 101 AND YEAR = 2019"))
+        Assert.Equal(4000.0, TestDb.Sql(EID.CDatabase, "SELECT ANNUALOPHOUR FROM FACILITY WHERE FACID = 101 AND YEAR = 2019"))
 
         Form.YEAR = 2019
         Assert.False(Form.LoadTempFacTable())
@@ -166,13 +142,13 @@ Public Class ReportTests
         Dim Cancer As Double = (10 * 0.000029 + 4 * 0.000006) * 0.04 * 7700
         Dim Acute As Double = (0.5 / 27 + 0.2 / 55) * 0.04 * 1500
         Dim Chronic As Double = (10 / 4000 / 3 + 4 / 4000 / 9) * 0.04 * 150
-        Dim Scores As DataTable = ReportData.Query("SELECT CANCEREPP, ACUTEEPP, CHRONICEPP, NONCANCEREPP, TS FROM FACILITY WHERE FACID = 101 AND YEAR = 2019")
+        Dim Scores As DataTable = TestDb.Query(EID.CDatabase, "SELECT CANCEREPP, ACUTEEPP, CHRONICEPP, NONCANCEREPP, TS FROM FACILITY WHERE FACID = 101 AND YEAR = 2019")
         Assert.Equal(Cancer, Scores.Rows(0)("CANCEREPP"), 9)
         Assert.Equal(Acute, Scores.Rows(0)("ACUTEEPP"), 9)
         Assert.Equal(Chronic, Scores.Rows(0)("CHRONICEPP"), 9)
         Assert.Equal(Acute, Scores.Rows(0)("TS"), 9)
         ' Bay Plating is within 100 m: factor 1.
-        Assert.Equal(2 * 0.000029 * 7700, ReportData.Query("SELECT CANCEREPP FROM FACILITY WHERE FACID = 102 AND YEAR = 2019"), 9)
+        Assert.Equal(2 * 0.000029 * 7700, TestDb.Sql(EID.CDatabase, "SELECT CANCEREPP FROM FACILITY WHERE FACID = 102 AND YEAR = 2019"), 9)
 
         Dim ByPollutant As New EID.PriScoreByPol
         ByPollutant.Show()

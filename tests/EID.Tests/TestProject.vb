@@ -1,3 +1,5 @@
+Imports System.Data.Common
+
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
@@ -39,5 +41,47 @@ Public Module StandInServer
         Server = Process.Start("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WebServer.exe") & """ """ & Folder & """ " & Port)
         Threading.Thread.Sleep(1500)
         Return "http://127.0.0.1:" & Port & "/"
+    End Function
+End Module
+
+''' <summary>
+''' Runs SQL on a database file (an SQLite file here) through the program's own database stand-in, the ? marks
+''' taking Values in order. The stand-in's OleDbConnection is compiled into EID, and can only be named here by
+''' reflection: System.Data declares a class of the same name.
+''' </summary>
+Public Module TestDb
+
+    ''' <summary>Runs a statement or a query; gives the first value of the first row (Nothing when there is none).</summary>
+    Public Function Sql(ByVal Db As String, ByVal Text As String, ParamArray Values() As Object) As Object
+        Return Run(Db, Text, Values, Function(Cmd) Cmd.ExecuteScalar())
+    End Function
+
+    ''' <summary>All the rows of a query.</summary>
+    Public Function Query(ByVal Db As String, ByVal Text As String, ParamArray Values() As Object) As DataTable
+        Return Run(Db, Text, Values, Function(Cmd)
+                                         Dim Rows As New DataTable
+                                         Rows.Load(Cmd.ExecuteReader())
+                                         Return Rows
+                                     End Function)
+    End Function
+
+    ''' <summary>The number of rows of From: a table, with a WHERE clause if wanted.</summary>
+    Public Function Count(ByVal Db As String, ByVal From As String) As Integer
+        Return CInt(Sql(Db, "SELECT COUNT(*) FROM " & From))
+    End Function
+
+    Private Function Run(Of T)(ByVal Db As String, ByVal Text As String, ByVal Values() As Object, ByVal Result As Func(Of DbCommand, T)) As T
+        Dim Provider As Type = GetType(EID.Main).Assembly.GetType("System.Data.OleDb.OleDbConnection")
+        Using Conn As DbConnection = Activator.CreateInstance(Provider, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Db)
+            Conn.Open()
+            Dim Cmd As DbCommand = Conn.CreateCommand()
+            Cmd.CommandText = Text
+            For Each V In Values
+                Dim P As DbParameter = Cmd.CreateParameter()
+                P.Value = V
+                Cmd.Parameters.Add(P)
+            Next
+            Return Result(Cmd)
+        End Using
     End Function
 End Module
