@@ -617,12 +617,155 @@ Partial Public Class FacDataEntry
         End If
     End Sub
 
-    Private Sub FacIDDataBind()
+    ''' <summary>
+    ''' Same designation mapping as CODESIG.
+    ''' </summary>
+    Private Sub PMDESIGFormat_Parse(sender As Object, e As ConvertEventArgs) Handles PMDESIGFormat.Parse, SO2DESIGFormat.Parse
+        CODESIGFormat_Parse(sender, e)
     End Sub
 
+    Private Sub SO2DESIGFormat_Format(sender As Object, e As ConvertEventArgs) Handles SO2DESIGFormat.Format
+        CODESIGFormat_Format(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' Binds the facility ID section. The key fields are read-only here; they change through
+    ''' fdeChangeKeyFieldsAll.
+    ''' </summary>
+    Private Sub FacIDDataBind()
+        txtFNAME.CharacterCasing = CharacterCasing.Upper
+        txtFRS_ID.CharacterCasing = CharacterCasing.Upper
+        txtGEOID.CharacterCasing = CharacterCasing.Upper
+        For Each c As Control In New Control() {txtFACID, txtFNAME, txtCO, txtAB, txtDIS, txtYear, txtFRS_ID, txtGEOID, txtFSIC, txtFNAICS, cbxFACSUBCO}
+            c.DataBindings.Clear()
+        Next
+        txtFACID.DataBindings.Add("Text", SourceFAC, "FACID")
+        txtFNAME.DataBindings.Add("Text", SourceFAC, "FNAME")
+        txtCO.DataBindings.Add("Text", SourceFAC, "CO")
+        txtAB.DataBindings.Add("Text", SourceFAC, "AB")
+        txtDIS.DataBindings.Add("Text", SourceFAC, "DIS")
+        txtYear.DataBindings.Add("Text", SourceFAC, "YEAR")
+        txtFRS_ID.DataBindings.Add("Text", SourceFAC, "FRS_ID")
+        txtGEOID.DataBindings.Add("Text", SourceFAC, "GEOID")
+        ' The SIC and NAICS pickers write these boxes from code, so they push on every change.
+        txtFSIC.DataBindings.Add("Text", SourceFAC, "FSIC", True, DataSourceUpdateMode.OnPropertyChanged, "")
+        txtFNAICS.DataBindings.Add("Text", SourceFAC, "FNAICS", True, DataSourceUpdateMode.OnPropertyChanged, "")
+        cbxFACSUBCO.DataBindings.Add("Text", SourceFAC, "FACSUBCO")
+    End Sub
+
+    ''' <summary>
+    ''' Binds the address and location section. The coordinate system, datum and spheroid go
+    ''' through the Binding fields so their Format and Parse handlers map codes to display text.
+    ''' </summary>
     Private Sub FacAddressDataBind()
+        txtFSTREET.CharacterCasing = CharacterCasing.Upper
+        txtFCITY.CharacterCasing = CharacterCasing.Upper
+        txtSpheroid.CharacterCasing = CharacterCasing.Upper
+        txtMethodCdata.CharacterCasing = CharacterCasing.Upper
+        For Each c As Control In New Control() {txtFSTREET, txtFCITY, txtFZIP, txtZIPEXT, ComboBox4, ComboBox1, txtSpheroid, ComboBox2, txtXEast, txtY_USERCOORD,
+                txtMethodCdata, TextBox13, TextBox14, TextBox15, TextBox16, TextBox17, TextBox18, TextBox21, TextBox22, TextBox23, TextBox24}
+            c.DataBindings.Clear()
+        Next
+        txtFSTREET.DataBindings.Add("Text", SourceFAC, "FSTREET")
+        txtFCITY.DataBindings.Add("Text", SourceFAC, "FCITY")
+        txtFZIP.DataBindings.Add("Text", SourceFAC, "FZIP")
+        txtZIPEXT.DataBindings.Add("Text", SourceFAC, "FZIPEXT")
+        ' The KML picker and the location method picker write these boxes from code, so they push
+        ' on every change.
+        CoordsysType = New Binding("Text", SourceFAC, "COORD_SYS", False, DataSourceUpdateMode.OnPropertyChanged)
+        ComboBox4.DataBindings.Add(CoordsysType)
+        DatumType = New Binding("Text", SourceFAC, "DATUM", False, DataSourceUpdateMode.OnPropertyChanged)
+        ComboBox1.DataBindings.Add(DatumType)
+        SpheroidType = New Binding("Text", SourceFAC, "SPHEROID")
+        txtSpheroid.DataBindings.Add(SpheroidType)
+        ComboBox2.DataBindings.Add("Text", SourceFAC, "UTMZONE", True, DataSourceUpdateMode.OnPropertyChanged, "")
+        txtXEast.DataBindings.Add("Text", SourceFAC, "X_USERCOORD", True, DataSourceUpdateMode.OnPropertyChanged, "")
+        txtY_USERCOORD.DataBindings.Add("Text", SourceFAC, "Y_USERCOORD", True, DataSourceUpdateMode.OnPropertyChanged, "")
+        txtMethodCdata.DataBindings.Add("Text", SourceFAC, "LOC_METH", True, DataSourceUpdateMode.OnPropertyChanged, "")
+        ' The converted values SaveFACData stores. NAD27 latitude and longitude (TextBox19/20) have
+        ' no column and are only shown.
+        TextBox13.DataBindings.Add("Text", SourceFAC, "UE_NAD27")
+        TextBox14.DataBindings.Add("Text", SourceFAC, "UN_NAD27")
+        TextBox15.DataBindings.Add("Text", SourceFAC, "UE_NAD83")
+        TextBox16.DataBindings.Add("Text", SourceFAC, "UN_NAD83")
+        TextBox17.DataBindings.Add("Text", SourceFAC, "LAT_NAD83")
+        TextBox18.DataBindings.Add("Text", SourceFAC, "LON_NAD83")
+        TextBox21.DataBindings.Add("Text", SourceFAC, "LON_WGS84")
+        TextBox22.DataBindings.Add("Text", SourceFAC, "LAT_WGS84")
+        TextBox23.DataBindings.Add("Text", SourceFAC, "UE_WGS84")
+        TextBox24.DataBindings.Add("Text", SourceFAC, "UN_WGS84")
     End Sub
 
     Private Sub FacContactDataBind()
+        For Each c As TextBox In New TextBox() {txtPCONTACT, txtMNAME, txtMCONTACT, txtMSTREET, txtMCITY, txtMSTATE}
+            c.CharacterCasing = CharacterCasing.Upper
+        Next
+        For Each c As TextBox In New TextBox() {txtPCONTACT, txtAREAC, txtPHONE, txtNumEmployees, txtMNAME, txtMCONTACT, txtMSTREET, txtMCITY, txtMSTATE, txtMZIP, txtMZIPEXT}
+            c.DataBindings.Clear()
+        Next
+        txtPCONTACT.DataBindings.Add("Text", SourceFAC, "PCONTACT")
+        txtAREAC.DataBindings.Add("Text", SourceFAC, "AREAC")
+        txtPHONE.DataBindings.Add("Text", SourceFAC, "PHONE")
+        txtNumEmployees.DataBindings.Add("Text", SourceFAC, "NEMP", True, DataSourceUpdateMode.OnValidation, "")
+        txtMNAME.DataBindings.Add("Text", SourceFAC, "MNAME")
+        txtMCONTACT.DataBindings.Add("Text", SourceFAC, "MCONTACT")
+        txtMSTREET.DataBindings.Add("Text", SourceFAC, "MSTREET")
+        txtMCITY.DataBindings.Add("Text", SourceFAC, "MCITY")
+        txtMSTATE.DataBindings.Add("Text", SourceFAC, "MSTATE")
+        txtMZIP.DataBindings.Add("Text", SourceFAC, "MZIP")
+        txtMZIPEXT.DataBindings.Add("Text", SourceFAC, "MZIPEXT")
+    End Sub
+
+    ''' <summary>
+    ''' COORD_SYS codes, for example "U11" shows as "UTM 11 (kilometers)". Other codes show raw and
+    ''' a null shows blank. The strings are the ones UpdateFacilityOriginWGS and Button6 test.
+    ''' </summary>
+    Private Sub CoordsysType_Format(sender As Object, e As ConvertEventArgs) Handles CoordsysType.Format
+        e.Value = CodeToText(e.Value, CoordsysCodes, CoordsysTexts)
+    End Sub
+    Private Sub CoordsysType_Parse(sender As Object, e As ConvertEventArgs) Handles CoordsysType.Parse
+        e.Value = CodeToText(e.Value, CoordsysTexts, CoordsysCodes)
+    End Sub
+    Private Sub DatumType_Format(sender As Object, e As ConvertEventArgs) Handles DatumType.Format
+        e.Value = CodeToText(e.Value, DatumCodes, DatumTexts)
+    End Sub
+    Private Sub DatumType_Parse(sender As Object, e As ConvertEventArgs) Handles DatumType.Parse
+        e.Value = CodeToText(e.Value, DatumTexts, DatumCodes)
+    End Sub
+    ''' <summary>
+    ''' No display names for spheroid codes exist, so the code is shown as stored; a null shows
+    ''' blank and blank is stored as "".
+    ''' </summary>
+    Private Sub SpheroidType_Format(sender As Object, e As ConvertEventArgs) Handles SpheroidType.Format, SpheroidType.Parse
+        e.Value = CodeToText(e.Value, New String() {}, New String() {})
+    End Sub
+
+    Private Shared ReadOnly CoordsysCodes As String() = {"DD", "U10", "U11"}
+    Private Shared ReadOnly CoordsysTexts As String() = {"Lat and Long (decimal degrees)", "UTM 10 (kilometers)", "UTM 11 (kilometers)"}
+    Private Shared ReadOnly DatumCodes As String() = {"NAD27", "NAD83", "WGS84"}
+    Private Shared ReadOnly DatumTexts As String() = {"NAD27 - North American Datum 1927", "NAD83 - North American Datum 1983", "WGS84 - World Geodetic System 1984"}
+
+    ''' <summary>
+    ''' Maps a value found in fromList to the entry at the same place in toList. Other values are
+    ''' kept, and DBNull becomes "".
+    ''' </summary>
+    Private Shared Function CodeToText(value As Object, fromList As String(), toList As String()) As Object
+        If IsDBNull(value) OrElse value Is Nothing Then Return ""
+        Dim i As Integer = Array.IndexOf(fromList, CStr(value))
+        Return If(i >= 0, toList(i), value)
+    End Function
+
+    ''' <summary>
+    ''' Same blank-allowed numeric rule as txtFSIC: blank passes, other text must be numeric.
+    ''' </summary>
+    Private Sub NumericField_Validating(sender As Object, e As CancelEventArgs) Handles TextBox1.Validating, txtAREAC.Validating, txtFZIP.Validating,
+            txtMZIP.Validating, txtMZIPEXT.Validating, txtNumEmployees.Validating, txtPHONE.Validating, txtZIPEXT.Validating
+        Dim box As TextBox = CType(sender, TextBox)
+        If box.Text <> "" AndAlso Not IsNumeric(box.Text) Then
+            MessageBox.Show("This field only accepts numeric values.", "Input Error")
+            box.SelectionStart = 0
+            box.SelectionLength = box.Text.Length
+            e.Cancel = True
+        End If
     End Sub
 End Class

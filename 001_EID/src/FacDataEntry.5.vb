@@ -706,12 +706,31 @@ Partial Public Class FacDataEntry
         mySettings.ShowDialog()
 
     End Sub
+    ''' <summary>
+    ''' Shows the county, air basin and district names of the current record.
+    ''' </summary>
     Private Sub updateFACSUB(ByVal CO As Integer)
+        txtCountyName.Text = GetCON(CO)
+        txtAirBasinName.Text = If(txtAB.Text <> "", GetABN(txtAB.Text), "")
+        txtDistrictName.Text = If(txtDIS.Text <> "", GetDISN(txtDIS.Text), "")
+    End Sub
+
+    ''' <summary>
+    ''' The key boxes follow the current record, so the names are refreshed on every move.
+    ''' </summary>
+    Private Sub txtCOABDIS_TextChanged(sender As Object, e As EventArgs) Handles txtCO.TextChanged, txtAB.TextChanged, txtDIS.TextChanged
+        If IsNumeric(txtCO.Text) Then updateFACSUB(CInt(txtCO.Text))
     End Sub
 
     Private Sub updateSIC()
+        If txtFSIC.Text <> "" Then
+            txtSICName.Text = GetSICN(txtFSIC.Text)
+        End If
     End Sub
 
     Private Sub updateNAICS()
+        If txtFNAICS.Text <> "" Then
+            txtNAICSName.Text = GetNAICSN(txtFNAICS.Text)
+        End If
     End Sub
 End Class
