@@ -647,9 +647,8 @@ Partial Public Class FacDataEntry
         txtYear.DataBindings.Add("Text", SourceFAC, "YEAR")
         txtFRS_ID.DataBindings.Add("Text", SourceFAC, "FRS_ID")
         txtGEOID.DataBindings.Add("Text", SourceFAC, "GEOID")
-        ' The SIC and NAICS pickers write these boxes from code, so they push on every change.
-        txtFSIC.DataBindings.Add("Text", SourceFAC, "FSIC", True, DataSourceUpdateMode.OnPropertyChanged, "")
-        txtFNAICS.DataBindings.Add("Text", SourceFAC, "FNAICS", True, DataSourceUpdateMode.OnPropertyChanged, "")
+        txtFSIC.DataBindings.Add("Text", SourceFAC, "FSIC", True, DataSourceUpdateMode.OnValidation, "")
+        txtFNAICS.DataBindings.Add("Text", SourceFAC, "FNAICS", True, DataSourceUpdateMode.OnValidation, "")
         cbxFACSUBCO.DataBindings.Add("Text", SourceFAC, "FACSUBCO")
     End Sub
 
@@ -670,18 +669,16 @@ Partial Public Class FacDataEntry
         txtFCITY.DataBindings.Add("Text", SourceFAC, "FCITY")
         txtFZIP.DataBindings.Add("Text", SourceFAC, "FZIP")
         txtZIPEXT.DataBindings.Add("Text", SourceFAC, "FZIPEXT")
-        ' The KML picker and the location method picker write these boxes from code, so they push
-        ' on every change.
-        CoordsysType = New Binding("Text", SourceFAC, "COORD_SYS", False, DataSourceUpdateMode.OnPropertyChanged)
+        CoordsysType = New Binding("Text", SourceFAC, "COORD_SYS")
         ComboBox4.DataBindings.Add(CoordsysType)
-        DatumType = New Binding("Text", SourceFAC, "DATUM", False, DataSourceUpdateMode.OnPropertyChanged)
+        DatumType = New Binding("Text", SourceFAC, "DATUM")
         ComboBox1.DataBindings.Add(DatumType)
         SpheroidType = New Binding("Text", SourceFAC, "SPHEROID")
         txtSpheroid.DataBindings.Add(SpheroidType)
-        ComboBox2.DataBindings.Add("Text", SourceFAC, "UTMZONE", True, DataSourceUpdateMode.OnPropertyChanged, "")
-        txtXEast.DataBindings.Add("Text", SourceFAC, "X_USERCOORD", True, DataSourceUpdateMode.OnPropertyChanged, "")
-        txtY_USERCOORD.DataBindings.Add("Text", SourceFAC, "Y_USERCOORD", True, DataSourceUpdateMode.OnPropertyChanged, "")
-        txtMethodCdata.DataBindings.Add("Text", SourceFAC, "LOC_METH", True, DataSourceUpdateMode.OnPropertyChanged, "")
+        ComboBox2.DataBindings.Add("Text", SourceFAC, "UTMZONE", True, DataSourceUpdateMode.OnValidation, "")
+        txtXEast.DataBindings.Add("Text", SourceFAC, "X_USERCOORD", True, DataSourceUpdateMode.OnValidation, "")
+        txtY_USERCOORD.DataBindings.Add("Text", SourceFAC, "Y_USERCOORD", True, DataSourceUpdateMode.OnValidation, "")
+        txtMethodCdata.DataBindings.Add("Text", SourceFAC, "LOC_METH")
         ' The converted values SaveFACData stores. NAD27 latitude and longitude (TextBox19/20) have
         ' no column and are only shown.
         TextBox13.DataBindings.Add("Text", SourceFAC, "UE_NAD27")
@@ -694,6 +691,8 @@ Partial Public Class FacDataEntry
         TextBox22.DataBindings.Add("Text", SourceFAC, "LAT_WGS84")
         TextBox23.DataBindings.Add("Text", SourceFAC, "UE_WGS84")
         TextBox24.DataBindings.Add("Text", SourceFAC, "UN_WGS84")
+        AddHandler txtFZIP.Validating, AddressOf NumericField_Validating
+        AddHandler txtZIPEXT.Validating, AddressOf NumericField_Validating
     End Sub
 
     Private Sub FacContactDataBind()
@@ -714,6 +713,9 @@ Partial Public Class FacDataEntry
         txtMSTATE.DataBindings.Add("Text", SourceFAC, "MSTATE")
         txtMZIP.DataBindings.Add("Text", SourceFAC, "MZIP")
         txtMZIPEXT.DataBindings.Add("Text", SourceFAC, "MZIPEXT")
+        For Each c As TextBox In New TextBox() {txtAREAC, txtPHONE, txtMZIP, txtMZIPEXT}
+            AddHandler c.Validating, AddressOf NumericField_Validating
+        Next
     End Sub
 
     ''' <summary>
@@ -756,10 +758,11 @@ Partial Public Class FacDataEntry
     End Function
 
     ''' <summary>
-    ''' Same blank-allowed numeric rule as txtFSIC: blank passes, other text must be numeric.
+    ''' Same blank-allowed numeric rule as txtFSIC: blank passes, other text must be numeric. The
+    ''' text-column boxes join in their DataBind after their binding: Mono's binding sets e.Cancel
+    ''' from its own push, so this handler must run after it to keep a refusal.
     ''' </summary>
-    Private Sub NumericField_Validating(sender As Object, e As CancelEventArgs) Handles TextBox1.Validating, txtAREAC.Validating, txtFZIP.Validating,
-            txtMZIP.Validating, txtMZIPEXT.Validating, txtNumEmployees.Validating, txtPHONE.Validating, txtZIPEXT.Validating
+    Private Sub NumericField_Validating(sender As Object, e As CancelEventArgs) Handles TextBox1.Validating, txtNumEmployees.Validating
         Dim box As TextBox = CType(sender, TextBox)
         If box.Text <> "" AndAlso Not IsNumeric(box.Text) Then
             MessageBox.Show("This field only accepts numeric values.", "Input Error")
@@ -767,5 +770,29 @@ Partial Public Class FacDataEntry
             box.SelectionLength = box.Text.Length
             e.Cancel = True
         End If
+    End Sub
+
+    Private WritingBack As Boolean
+    ''' <summary>
+    ''' Pickers (SelectForm, fdeKMLGetLocation, GetAddressInfo, Button9) write these boxes from
+    ''' code. Mono pushes a binding only when its control validates, so a value written while the
+    ''' box has no focus is pushed here. ReadValue shows what the record holds: if that differs,
+    ''' the text was written from code and goes to the record.
+    ''' </summary>
+    Private Sub WrittenBox_TextChanged(sender As Object, e As EventArgs) Handles txtFSIC.TextChanged, txtFNAICS.TextChanged, txtMethodCdata.TextChanged,
+            txtSIC_FEEREG.TextChanged, txtXEast.TextChanged, txtY_USERCOORD.TextChanged, ComboBox4.TextChanged, ComboBox1.TextChanged, ComboBox2.TextChanged,
+            txtMNAME.TextChanged, txtMSTREET.TextChanged, txtMCITY.TextChanged, txtMZIP.TextChanged, txtMZIPEXT.TextChanged, txtMCONTACT.TextChanged,
+            txtPROXIMITY.TextChanged, txtProximityMethod.TextChanged
+        Dim box As Control = CType(sender, Control)
+        Dim b As Binding = box.DataBindings("Text")
+        If WritingBack OrElse box.Focused OrElse b Is Nothing OrElse SourceFAC.Count = 0 Then Exit Sub
+        WritingBack = True
+        Dim written As String = box.Text
+        b.ReadValue()
+        If box.Text <> written Then
+            box.Text = written
+            b.WriteValue()
+        End If
+        WritingBack = False
     End Sub
 End Class

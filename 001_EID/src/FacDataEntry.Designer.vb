@@ -595,7 +595,7 @@ Partial Class FacDataEntry
         Me.GroupBox2.Controls.Add(Me.Label6)
         Me.GroupBox2.Location = New System.Drawing.Point(8, 8)
         Me.GroupBox2.Name = "GroupBox2"
-        Me.GroupBox2.Size = New System.Drawing.Size(600, 270)
+        Me.GroupBox2.Size = New System.Drawing.Size(600, 292)
         Me.GroupBox2.TabIndex = 0
         Me.GroupBox2.Text = "Facility"
         Me.lblFACID.AutoSize = True
@@ -692,7 +692,7 @@ Partial Class FacDataEntry
         Me.cbxFACSUBCO.Size = New System.Drawing.Size(80, 20)
         Me.cbxFACSUBCO.TabIndex = 20
         Me.Label6.AutoSize = True
-        Me.Label6.Location = New System.Drawing.Point(10, 248)
+        Me.Label6.Location = New System.Drawing.Point(10, 268)
         Me.Label6.Name = "Label6"
         Me.Label6.Text = "The key fields are changed under Edit > Change Facility Key Fields."
         Me.GroupBox1.Controls.Add(Me.Label2)
@@ -701,7 +701,7 @@ Partial Class FacDataEntry
         Me.GroupBox1.Controls.Add(Me.Button4)
         Me.GroupBox1.Controls.Add(Me.Label4)
         Me.GroupBox1.Controls.Add(Me.txtSICName)
-        Me.GroupBox1.Location = New System.Drawing.Point(8, 284)
+        Me.GroupBox1.Location = New System.Drawing.Point(8, 306)
         Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(600, 80)
         Me.GroupBox1.TabIndex = 1
@@ -740,7 +740,7 @@ Partial Class FacDataEntry
         Me.GroupBox3.Controls.Add(Me.Button3)
         Me.GroupBox3.Controls.Add(Me.Label5)
         Me.GroupBox3.Controls.Add(Me.txtNAICSName)
-        Me.GroupBox3.Location = New System.Drawing.Point(8, 370)
+        Me.GroupBox3.Location = New System.Drawing.Point(8, 392)
         Me.GroupBox3.Name = "GroupBox3"
         Me.GroupBox3.Size = New System.Drawing.Size(600, 80)
         Me.GroupBox3.TabIndex = 2
@@ -773,13 +773,13 @@ Partial Class FacDataEntry
         Me.txtNAICSName.ReadOnly = True
         Me.txtNAICSName.Size = New System.Drawing.Size(420, 20)
         Me.txtNAICSName.TabIndex = 5
-        Me.Button17.Location = New System.Drawing.Point(10, 462)
+        Me.Button17.Location = New System.Drawing.Point(10, 484)
         Me.Button17.Name = "Button17"
         Me.Button17.Size = New System.Drawing.Size(90, 23)
         Me.Button17.TabIndex = 3
         Me.Button17.Text = "Save"
         Me.LinkLabel1.AutoSize = True
-        Me.LinkLabel1.Location = New System.Drawing.Point(115, 467)
+        Me.LinkLabel1.Location = New System.Drawing.Point(115, 489)
         Me.LinkLabel1.Name = "LinkLabel1"
         Me.LinkLabel1.TabIndex = 4
         Me.LinkLabel1.Text = "Field descriptions"
