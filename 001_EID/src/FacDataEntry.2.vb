@@ -73,6 +73,7 @@ Partial Public Class FacDataEntry
         FacFeeReportDataBind()
         FacAddInfoDataBind()
         FacLastUpdatedDataBind()
+        AllowBlankNumbers()
         TreeView1.Select()
         ' This throws if LoadTreeview left the tree with no nodes.
         TreeView1.SelectedNode = TreeView1.Nodes(0)

@@ -772,6 +772,19 @@ Partial Public Class FacDataEntry
         End If
     End Sub
 
+    ''' <summary>
+    ''' Mono's binding cannot turn blank text into a number, so leaving an empty numeric box would
+    ''' fail validation and keep the focus there. Blank text is stored as a null instead.
+    ''' </summary>
+    Private Sub AllowBlankNumbers()
+        For Each b As Binding In BindingContext(SourceFAC).Bindings
+            AddHandler b.Parse, AddressOf BlankToNull
+        Next
+    End Sub
+    Private Shared Sub BlankToNull(sender As Object, e As ConvertEventArgs)
+        If e.DesiredType IsNot GetType(String) AndAlso TypeOf e.Value Is String AndAlso CStr(e.Value) = "" Then e.Value = DBNull.Value
+    End Sub
+
     Private WritingBack As Boolean
     ''' <summary>
     ''' Pickers (SelectForm, fdeKMLGetLocation, GetAddressInfo, Button9) write these boxes from
