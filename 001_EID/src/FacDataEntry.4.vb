@@ -794,18 +794,26 @@ Partial Public Class FacDataEntry
     ''' </summary>
     Private Sub WrittenBox_TextChanged(sender As Object, e As EventArgs) Handles txtFSIC.TextChanged, txtFNAICS.TextChanged, txtMethodCdata.TextChanged,
             txtSIC_FEEREG.TextChanged, txtXEast.TextChanged, txtY_USERCOORD.TextChanged, ComboBox4.TextChanged, ComboBox1.TextChanged, ComboBox2.TextChanged,
+            ComboBox4.SelectedIndexChanged, ComboBox1.SelectedIndexChanged, ComboBox2.SelectedIndexChanged,
             txtMNAME.TextChanged, txtMSTREET.TextChanged, txtMCITY.TextChanged, txtMZIP.TextChanged, txtMZIPEXT.TextChanged, txtMCONTACT.TextChanged,
             txtPROXIMITY.TextChanged, txtProximityMethod.TextChanged
         Dim box As Control = CType(sender, Control)
+        ' Mono's ComboBox keeps its selected item when its text is blanked and raises no event when
+        ' that item's text is set again, so the selection goes with the text; an item chosen from
+        ' code then shows as SelectedIndexChanged.
+        If TypeOf box Is ComboBox AndAlso box.Text = "" Then CType(box, ComboBox).SelectedIndex = -1
         Dim b As Binding = box.DataBindings("Text")
         If WritingBack OrElse box.Focused OrElse b Is Nothing OrElse SourceFAC.Count = 0 Then Exit Sub
         WritingBack = True
-        Dim written As String = box.Text
-        b.ReadValue()
-        If box.Text <> written Then
-            box.Text = written
-            b.WriteValue()
-        End If
-        WritingBack = False
+        Try
+            Dim written As String = box.Text
+            b.ReadValue()
+            If box.Text <> written Then
+                box.Text = written
+                b.WriteValue()
+            End If
+        Finally
+            WritingBack = False
+        End Try
     End Sub
 End Class
