@@ -633,6 +633,7 @@ Partial Public Class FacDataEntry
     ''' fdeChangeKeyFieldsAll.
     ''' </summary>
     Private Sub FacIDDataBind()
+        AddHandler DtFAC.RowChanged, AddressOf DtFAC_RowChanged
         txtFNAME.CharacterCasing = CharacterCasing.Upper
         txtFRS_ID.CharacterCasing = CharacterCasing.Upper
         txtGEOID.CharacterCasing = CharacterCasing.Upper
@@ -783,6 +784,20 @@ Partial Public Class FacDataEntry
     End Sub
     Private Shared Sub BlankToNull(sender As Object, e As ConvertEventArgs)
         If e.DesiredType IsNot GetType(String) AndAlso TypeOf e.Value Is String AndAlso CStr(e.Value) = "" Then e.Value = DBNull.Value
+    End Sub
+
+    ''' <summary>
+    ''' Mono's bindings write a box's value back whenever the box validates, changed or not, and
+    ''' that marks the record changed. A row whose values all equal its original ones (a null and
+    ''' "" counting as equal) is set back to unchanged, so no save question is asked for it.
+    ''' </summary>
+    Private Sub DtFAC_RowChanged(sender As Object, e As DataRowChangeEventArgs)
+        If e.Action <> DataRowAction.Change OrElse e.Row.RowState <> DataRowState.Modified Then Exit Sub
+        For Each c As DataColumn In DtFAC.Columns
+            Dim was As Object = e.Row(c, DataRowVersion.Original), now As Object = e.Row(c)
+            If Not was.Equals(now) AndAlso Not (IsDBNull(was) AndAlso now.Equals("")) Then Exit Sub
+        Next
+        e.Row.AcceptChanges()
     End Sub
 
     Private WritingBack As Boolean
