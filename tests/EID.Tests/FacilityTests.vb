@@ -1,0 +1,182 @@
+Imports System.Windows.Forms
+
+''' <summary>
+''' The facility record (FacDataEntry and its dialogs) and the Facility Explorer, driven through
+''' their own handlers on a new project. Values written from code stand for the pickers (SelectForm,
+''' the KML picker), which write the boxes the same way.
+''' </summary>
+Public Class FacilityTests
+
+    ''' <summary>Reads one value from the project database through the program's database classes.</summary>
+    Private Shared Function Scalar(Sql As String) As Object
+        Dim Asm = GetType(EID.FacDataEntry).Assembly
+        Dim Conn As Object = Activator.CreateInstance(Asm.GetType("System.Data.OleDb.OleDbConnection"), "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & EID.CDatabase)
+        Conn.Open()
+        Dim Result As Object = Activator.CreateInstance(Asm.GetType("System.Data.OleDb.OleDbCommand"), Sql, Conn).ExecuteScalar()
+        Conn.Close()
+        Return Result
+    End Function
+
+    ''' <summary>A new project with the explorer open and facility 1 (19/SC/SC, 2023) added through the New Facility dialog.</summary>
+    Private Shared Function NewProjectWithFacility() As EID.FacilityExplorer
+        TestProject.Create()
+        Dim Explorer As New EID.FacilityExplorer
+        Explorer.Show()
+        AddFacility("1", "ACME PLATING", "3471")
+        Return Explorer
+    End Function
+
+    Private Shared Sub AddFacility(FACID As String, FNAME As String, FSIC As String)
+        Dim Entry As New EID.FacDataEntry
+        EID.FDEFacDataEntry = Entry
+        Entry.SetAlphaRecord2("1", "", "19", "SC", "SC", "2023")
+        Entry.SetNewRecord(False)
+        Entry.LoadData()
+        Dim Dialog As New EID.fdeNewFacRecord
+        Dialog.Show()
+        Dialog.txtCO.Text = "19" : Dialog.txtAB.Text = "SC" : Dialog.txtDIS.Text = "SC"
+        Dialog.ComboBox1.Text = "2023"
+        Dialog.txtFACID.Text = FACID : Dialog.txtFNAME.Text = FNAME : Dialog.txtFSIC.Text = FSIC
+        Dialog.Button1.PerformClick()
+        Entry.Dispose()
+    End Sub
+
+    ''' <summary>Opens the record as Edit does and picks the section in the tree (0 ID, 1 address, 2 contact, 6 area designation).</summary>
+    Private Shared Function OpenFacility(FACID As String, Optional Section As Integer = 0) As EID.FacDataEntry
+        Dim Entry As New EID.FacDataEntry
+        Entry.SetAlphaRecord2(FACID, "", "19", "SC", "SC", "2023")
+        Entry.SetNewRecord(False)
+        Entry.Show()
+        Entry.TreeView1.SelectedNode = Entry.TreeView1.Nodes(Section)
+        Return Entry
+    End Function
+
+    <Fact>
+    Public Sub NewFacilityDialogAddsTheRecordWithProjectDefaults()
+        NewProjectWithFacility()
+        Assert.Equal("ACME PLATING", Scalar("SELECT FNAME FROM FACILITY WHERE FACID=1 AND CO=19 AND YEAR=2023"))
+        EID.fdeEnabledDV = "Y" : EID.fdeDVCO = "34" : EID.fdeDVAB = "SV" : EID.fdeDVDIS = "SAC" : EID.fdeDVYEAR = "2024"
+        Dim Dialog As New EID.fdeNewFacRecord
+        Dialog.Show()
+        Assert.Equal({"34", "SV", "SAC", "2024", "SACRAMENTO"}, {Dialog.txtCO.Text, Dialog.txtAB.Text, Dialog.txtDIS.Text, Dialog.ComboBox1.Text, Dialog.TextBox1.Text})
+        Dialog.btnID.PerformClick()
+        Assert.Equal("1", Dialog.txtFACID.Text)
+        EID.fdeEnabledDV = "N"
+        Dialog.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub AddressAndLocationSaveCodesAndConvertedCoordinates()
+        NewProjectWithFacility()
+        Dim Entry = OpenFacility("1", 1)
+        Assert.Equal("LOS ANGELES", Entry.txtCountyName.Text)
+        Assert.Equal("PLATING AND POLISHING", Entry.txtSICName.Text)
+        ' As the KML picker and the coordinate pickers write them.
+        Entry.ComboBox4.Text = "UTM 11 (kilometers)"
+        Entry.ComboBox1.Text = "NAD83 - North American Datum 1983"
+        Entry.ComboBox2.Text = "11"
+        Entry.txtXEast.Text = "385.512"
+        Entry.txtY_USERCOORD.Text = "3770.233"
+        Entry.SaveRecordToolStripMenuItem.PerformClick()
+        Assert.Equal("U11", Scalar("SELECT COORD_SYS FROM FACILITY WHERE FACID=1"))
+        Assert.Equal("NAD83", Scalar("SELECT DATUM FROM FACILITY WHERE FACID=1"))
+        Assert.InRange(CDbl(Scalar("SELECT LAT_WGS84 FROM FACILITY WHERE FACID=1")), 34.06, 34.07)
+        Assert.InRange(CDbl(Entry.TextBox18.Text), -118.25, -118.23)
+        Assert.Equal("UTM 11 (kilometers)", Entry.ComboBox4.Text)
+        Entry.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub AreaDesignationStoresCodesAndShowsTexts()
+        NewProjectWithFacility()
+        Dim Entry = OpenFacility("1", 6)
+        Entry.cbxPMDESIG.Text = "T - Non-attainment - Transitional"
+        Entry.cbxPMDESIG.DataBindings("Text").WriteValue()
+        Entry.cbxSO2DESIG.Text = "N - Non-attainment"
+        Entry.cbxSO2DESIG.DataBindings("Text").WriteValue()
+        Entry.SaveRecordToolStripMenuItem.PerformClick()
+        Assert.Equal("T", Scalar("SELECT PMDESIG FROM FACILITY WHERE FACID=1"))
+        Assert.Equal("N", Scalar("SELECT SO2DESIG FROM FACILITY WHERE FACID=1"))
+        Entry.cbxSO2DESIG.DataBindings("Text").ReadValue()
+        Assert.Equal("N - Non-attainment", Entry.cbxSO2DESIG.Text)
+        Entry.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ContactCopiesTheFacilityAddressToTheMailingAddress()
+        NewProjectWithFacility()
+        Dim Entry = OpenFacility("1", 1)
+        Entry.txtFSTREET.Text = "100 MAIN ST"
+        Entry.txtFSTREET.DataBindings("Text").WriteValue()
+        Entry.SaveRecordToolStripMenuItem.PerformClick()
+        Entry.TreeView1.SelectedNode = Entry.TreeView1.Nodes(2)
+        Entry.Button8.PerformClick()
+        Entry.SaveRecordToolStripMenuItem.PerformClick()
+        Assert.Equal("100 MAIN ST", Scalar("SELECT MSTREET FROM FACILITY WHERE FACID=1"))
+        Assert.Equal("ACME PLATING", Scalar("SELECT MNAME FROM FACILITY WHERE FACID=1"))
+        Entry.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub NumericBoxesRefuseLettersAndAcceptBlank()
+        NewProjectWithFacility()
+        Dim Entry = OpenFacility("1", 1)
+        Dim Check = Function(Box As TextBox, Text As String) As Boolean
+                        Box.Text = Text
+                        Dim e As New System.ComponentModel.CancelEventArgs
+                        ' Validating through the control, as leaving it does; a refusal shows a message.
+                        Dim Closer As New Timer With {.Interval = 300}
+                        AddHandler Closer.Tick, Sub()
+                                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                                        If f.Text = "Input Error" Then f.Close()
+                                                    Next
+                                                End Sub
+                        Closer.Start()
+                        GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Box, {e})
+                        Closer.Stop()
+                        Return e.Cancel
+                    End Function
+        Assert.True(Check(Entry.txtFZIP, "90A12"))
+        Assert.False(Check(Entry.txtFZIP, "90012"))
+        Assert.False(Check(Entry.txtZIPEXT, ""))
+        Entry.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub GoToNextAndKeyChangeMoveBetweenFacilities()
+        NewProjectWithFacility()
+        AddFacility("2", "BRIGHT CLEANERS", "7216")
+        Dim Entry = OpenFacility("1")
+        Entry.NextRecordToolStripMenuItem.PerformClick()
+        Assert.Equal("2", Entry.txtFACID.Text)
+        Dim GoTo1 As New EID.GotoList
+        GoTo1.Show()
+        GoTo1.ListBox1.SelectedIndex = 0
+        GoTo1.Button1.PerformClick()
+        Assert.Equal("1", Entry.txtFACID.Text)
+        Assert.Equal("ACME PLATING", Entry.txtFNAME.Text)
+        Dim Keys As New EID.fdeChangeKeyFieldsAll
+        Keys.Show()
+        Keys.txtFACIDNew.Text = "7"
+        Keys.Button1.PerformClick()
+        Assert.Equal("ACME PLATING", Scalar("SELECT FNAME FROM FACILITY WHERE FACID=7"))
+        Assert.Equal("7", Entry.txtFACID.Text)
+        Entry.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ExplorerSearchesAndWritesListAndCsv()
+        Dim Explorer = NewProjectWithFacility()
+        AddFacility("2", "BRIGHT CLEANERS", "7216")
+        Explorer.ToolStripTextBox1.Text = "BRIGHT"
+        Explorer.SearchDatabase()
+        Assert.Equal(1, Explorer.DataGridView1.Rows.Count)
+        Explorer.DataGridView1.SelectAll()
+        Dim ListFile As String = Path.Combine(Path.GetDirectoryName(EID.ProjectPath), "one.fac")
+        Explorer.SaveListFile(ListFile)
+        Assert.Equal("2|BRIGHT CLEANERS|19|SC|SC|2023", File.ReadAllLines(ListFile)(3))
+        Dim CsvFile As String = Path.ChangeExtension(ListFile, ".csv")
+        Explorer.SaveCSVFile(CsvFile)
+        Assert.Equal("2,""BRIGHT CLEANERS"",19,""SC"",""SC"",2023", File.ReadAllLines(CsvFile)(1))
+    End Sub
+End Class
