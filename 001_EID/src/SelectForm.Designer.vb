@@ -103,6 +103,8 @@ Partial Class SelectForm
         Me.ToolStripTextBox1.Font = New System.Drawing.Font("Segoe UI", 9.0!)
         Me.ToolStripTextBox1.Name = "ToolStripTextBox1"
         Me.ToolStripTextBox1.Size = New System.Drawing.Size(224, 34)
+        ' Mono sizes a tool strip text box to its text; the minimum keeps the empty search box visible.
+        Me.ToolStripTextBox1.TextBox.MinimumSize = New System.Drawing.Size(224, 0)
         '
         'ToolStripButton2
         '
