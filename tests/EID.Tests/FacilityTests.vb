@@ -7,16 +7,6 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Class FacilityTests
 
-    ''' <summary>Reads one value from the project database through the program's database classes.</summary>
-    Private Shared Function Scalar(Sql As String) As Object
-        Dim Asm = GetType(EID.FacDataEntry).Assembly
-        Dim Conn As Object = Activator.CreateInstance(Asm.GetType("System.Data.OleDb.OleDbConnection"), "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & EID.CDatabase)
-        Conn.Open()
-        Dim Result As Object = Activator.CreateInstance(Asm.GetType("System.Data.OleDb.OleDbCommand"), Sql, Conn).ExecuteScalar()
-        Conn.Close()
-        Return Result
-    End Function
-
     ''' <summary>A new project with the explorer open and facility 1 (19/SC/SC, 2023) added through the New Facility dialog.</summary>
     Private Shared Function NewProjectWithFacility() As EID.FacilityExplorer
         TestProject.Create()
@@ -54,7 +44,7 @@ Public Class FacilityTests
     <Fact>
     Public Sub NewFacilityDialogAddsTheRecordWithProjectDefaults()
         NewProjectWithFacility()
-        Assert.Equal("ACME PLATING", Scalar("SELECT FNAME FROM FACILITY WHERE FACID=1 AND CO=19 AND YEAR=2023"))
+        Assert.Equal("ACME PLATING", TestDb.Sql(EID.CDatabase, "SELECT FNAME FROM FACILITY WHERE FACID=1 AND CO=19 AND YEAR=2023"))
         EID.fdeEnabledDV = "Y" : EID.fdeDVCO = "34" : EID.fdeDVAB = "SV" : EID.fdeDVDIS = "SAC" : EID.fdeDVYEAR = "2024"
         Dim Dialog As New EID.fdeNewFacRecord
         Dialog.Show()
@@ -78,9 +68,9 @@ Public Class FacilityTests
         Entry.txtXEast.Text = "385.512"
         Entry.txtY_USERCOORD.Text = "3770.233"
         Entry.SaveRecordToolStripMenuItem.PerformClick()
-        Assert.Equal("U11", Scalar("SELECT COORD_SYS FROM FACILITY WHERE FACID=1"))
-        Assert.Equal("NAD83", Scalar("SELECT DATUM FROM FACILITY WHERE FACID=1"))
-        Assert.InRange(CDbl(Scalar("SELECT LAT_WGS84 FROM FACILITY WHERE FACID=1")), 34.06, 34.07)
+        Assert.Equal("U11", TestDb.Sql(EID.CDatabase, "SELECT COORD_SYS FROM FACILITY WHERE FACID=1"))
+        Assert.Equal("NAD83", TestDb.Sql(EID.CDatabase, "SELECT DATUM FROM FACILITY WHERE FACID=1"))
+        Assert.InRange(CDbl(TestDb.Sql(EID.CDatabase, "SELECT LAT_WGS84 FROM FACILITY WHERE FACID=1")), 34.06, 34.07)
         Assert.InRange(CDbl(Entry.TextBox18.Text), -118.25, -118.23)
         Assert.Equal("UTM 11 (kilometers)", Entry.ComboBox4.Text)
         Entry.Dispose()
@@ -95,8 +85,8 @@ Public Class FacilityTests
         Entry.cbxSO2DESIG.Text = "N - Non-attainment"
         Entry.cbxSO2DESIG.DataBindings("Text").WriteValue()
         Entry.SaveRecordToolStripMenuItem.PerformClick()
-        Assert.Equal("T", Scalar("SELECT PMDESIG FROM FACILITY WHERE FACID=1"))
-        Assert.Equal("N", Scalar("SELECT SO2DESIG FROM FACILITY WHERE FACID=1"))
+        Assert.Equal("T", TestDb.Sql(EID.CDatabase, "SELECT PMDESIG FROM FACILITY WHERE FACID=1"))
+        Assert.Equal("N", TestDb.Sql(EID.CDatabase, "SELECT SO2DESIG FROM FACILITY WHERE FACID=1"))
         Entry.cbxSO2DESIG.DataBindings("Text").ReadValue()
         Assert.Equal("N - Non-attainment", Entry.cbxSO2DESIG.Text)
         Entry.Dispose()
@@ -112,8 +102,8 @@ Public Class FacilityTests
         Entry.TreeView1.SelectedNode = Entry.TreeView1.Nodes(2)
         Entry.Button8.PerformClick()
         Entry.SaveRecordToolStripMenuItem.PerformClick()
-        Assert.Equal("100 MAIN ST", Scalar("SELECT MSTREET FROM FACILITY WHERE FACID=1"))
-        Assert.Equal("ACME PLATING", Scalar("SELECT MNAME FROM FACILITY WHERE FACID=1"))
+        Assert.Equal("100 MAIN ST", TestDb.Sql(EID.CDatabase, "SELECT MSTREET FROM FACILITY WHERE FACID=1"))
+        Assert.Equal("ACME PLATING", TestDb.Sql(EID.CDatabase, "SELECT MNAME FROM FACILITY WHERE FACID=1"))
         Entry.Dispose()
     End Sub
 
@@ -159,7 +149,7 @@ Public Class FacilityTests
         Keys.Show()
         Keys.txtFACIDNew.Text = "7"
         Keys.Button1.PerformClick()
-        Assert.Equal("ACME PLATING", Scalar("SELECT FNAME FROM FACILITY WHERE FACID=7"))
+        Assert.Equal("ACME PLATING", TestDb.Sql(EID.CDatabase, "SELECT FNAME FROM FACILITY WHERE FACID=7"))
         Assert.Equal("7", Entry.txtFACID.Text)
         Entry.Dispose()
     End Sub
