@@ -112,6 +112,10 @@ Partial Public Class fdeEmissionsSub
     Public Function CheckIfRecordsChanged() As Boolean
         Dim err As Boolean
         SourceEMISSION.EndEdit()
+        ' A row the bound boxes only wrote its own values back into has not changed.
+        For Each r As DataRow In DtEMISSION.Rows
+            If r.RowState = DataRowState.Modified AndAlso DtEMISSION.Columns.Cast(Of DataColumn).All(Function(c) r(c, DataRowVersion.Original).ToString = r(c).ToString) Then r.AcceptChanges()
+        Next
         If IsNothing(DtEMISSION.GetChanges) Then
             err = False
         Else
@@ -503,6 +507,8 @@ Partial Public Class fdeEmissionsSub
     ''' </summary>
     Private Sub fdeEmissionsSub_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim eButtonSelected As MsgBoxResult
+        ' Mono validates every bound box on close and fails on the empty numeric ones.
+        e.Cancel = False
 
         If txtEMS.Text = "" Then
             MsgBox("Annual emissions must be submitted before saving. Please submit a value of 0 or more.", MsgBoxStyle.Exclamation, "Annual emissions")

@@ -68,6 +68,10 @@ Public Class fdeProcessSub
         ' EndEdit commits the current row's pending edit into DtPROCESS so GetChanges can see it.
         ' GetChanges returns Nothing when no row is added, modified or deleted.
         SourcePROCESS.EndEdit()
+        ' A row the bound boxes only wrote its own values back into has not changed.
+        For Each r As DataRow In DtPROCESS.Rows
+            If r.RowState = DataRowState.Modified AndAlso DtPROCESS.Columns.Cast(Of DataColumn).All(Function(c) r(c, DataRowVersion.Original).ToString = r(c).ToString) Then r.AcceptChanges()
+        Next
 
         If IsNothing(DtPROCESS.GetChanges) Then
             CheckIfRecordsChanged = False
@@ -279,6 +283,8 @@ Public Class fdeProcessSub
     End Sub
 
     Private Sub fdeProcessSub_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' Mono validates every bound box on close and fails on the empty numeric ones.
+        e.Cancel = False
 
         ' Cancel is set, but the method still goes on to the save prompt. SavePROCESSData also
         ' refuses an empty SIC or SCC, so the form cannot close while either is empty.
