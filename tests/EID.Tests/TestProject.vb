@@ -14,7 +14,7 @@ Public Module TestProject
             ' Loading a project rewrites STARTUP.INI (recent projects, user); it is put back at the end.
             Dim StartupIni As String = EID.AppFilesPath() & "/STARTUP.INI"
             Dim Original As String = File.ReadAllText(StartupIni)
-            AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() File.WriteAllText(StartupIni, Original)
+            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() File.WriteAllText(StartupIni, Original)
         End If
         ' A fresh main window, with no tabs or facility window left from another test; it is not shown, since its Load
         ' would read the test host's command line.
