@@ -67,6 +67,19 @@ Public Class ExportTests
         End Using
         ' Two of each facility record, the areawide process and emission with them, one receptor.
         Assert.Equal("FAC FAC RSK RSK STK STK DEV DEV PRO PRO PRO EMS EMS EMS EXC EXC SUP SUP BLD BLD BLP BLP PRT PRT PRP PRP RCP", String.Join(" ", Kinds))
+
+        ' Imported into a new project, the file gives back the same rows.
+        Dim Exported As String = Tra & ".copy"
+        File.Copy(Tra, Exported)
+        TestProject.Create("Reimport")
+        Dim Import As New EID.ImportData
+        Import.Show()
+        Import.TextBox1.Text = Exported
+        Import.ComboBox1.Text = "2020"
+        Import.CheckBox1.Checked = False
+        Import.Button2.PerformClick()
+        Import.Close()
+        Assert.Equal({2, 2, 2, 3, 3, 2, 1}, {"FACILITY", "STACK", "DEVICE", "PROCESS", "EMISSION", "EXCESS", "RECEP"}.Select(Function(t) TestDb.Count(EID.CDatabase, t)).ToArray())
     End Sub
 
     <Fact>
