@@ -802,8 +802,8 @@ Partial Public Class FacDataEntry
 
     Private WritingBack As Boolean
     ''' <summary>
-    ''' Pickers (SelectForm, fdeKMLGetLocation, GetAddressInfo, Button9) write these boxes from
-    ''' code. Mono pushes a binding only when its control validates, so a value written while the
+    ''' Pickers (SelectForm, fdeKMLGetLocation, GetAddressInfo, Button9) and CalculateScores write
+    ''' these boxes from code. Mono pushes a binding only when its control validates, so a value written while the
     ''' box has no focus is pushed here. ReadValue shows what the record holds: if that differs,
     ''' the text was written from code and goes to the record.
     ''' </summary>
@@ -811,7 +811,8 @@ Partial Public Class FacDataEntry
             txtSIC_FEEREG.TextChanged, txtXEast.TextChanged, txtY_USERCOORD.TextChanged, ComboBox4.TextChanged, ComboBox1.TextChanged, ComboBox2.TextChanged,
             ComboBox4.SelectedIndexChanged, ComboBox1.SelectedIndexChanged, ComboBox2.SelectedIndexChanged,
             txtMNAME.TextChanged, txtMSTREET.TextChanged, txtMCITY.TextChanged, txtMZIP.TextChanged, txtMZIPEXT.TextChanged, txtMCONTACT.TextChanged,
-            txtPROXIMITY.TextChanged, txtProximityMethod.TextChanged
+            txtPROXIMITY.TextChanged, txtProximityMethod.TextChanged, txtCANCEREPP.TextChanged, txtNONCANCEREPP.TextChanged, txtACUTEEPP.TextChanged,
+            txtCHRONICEPP.TextChanged, txtCANCERDAP.TextChanged, txtNONCANCERDAP.TextChanged, txtACUTEDAP.TextChanged, txtCHRONICDAP.TextChanged, txtTS.TextChanged, txtMEMO_FAC.TextChanged
         Dim box As Control = CType(sender, Control)
         ' Mono's ComboBox keeps its selected item when its text is blanked and raises no event when
         ' that item's text is set again, so the selection goes with the text; an item chosen from
