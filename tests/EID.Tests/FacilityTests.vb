@@ -77,6 +77,18 @@ Public Class FacilityTests
     End Sub
 
     <Fact>
+    Public Sub SicTypedIntoAFacilityWithoutOneIsSaved()
+        NewProjectWithFacility()
+        TestDb.Sql(EID.CDatabase, "UPDATE FACILITY SET FSIC=NULL")
+        Dim Entry = OpenFacility("1")
+        Entry.txtFSIC.Text = "2911"
+        ' Without the SIC the save stops at a message box.
+        Entry.SaveRecordToolStripMenuItem.PerformClick()
+        Assert.Equal("2911", TestDb.Sql(EID.CDatabase, "SELECT FSIC FROM FACILITY WHERE FACID=1"))
+        Entry.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub AreaDesignationStoresCodesAndShowsTexts()
         NewProjectWithFacility()
         Dim Entry = OpenFacility("1", 6)
