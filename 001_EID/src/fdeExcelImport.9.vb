@@ -61,7 +61,7 @@ Partial Public Class fdeExcelImport
                 MsgBox("You have made changes directly to the facility table.  " &
                        "You will need to restart the Facility Data Entry window.  " &
                        "Click OK to close the form.", vbInformation, "Closing Facility Data Entry")
-                FDEFacDataEntry.Close()
+                FDEFacDataEntry.DialogResult = DialogResult.Cancel ' Mono ignores Close() on a form behind an open modal dialog; this ends its ShowDialog.
             Case 1
                 FDEFacDataEntry.UpdateTreeView1()
                 FDEFacDataEntry.ReleaseDataBind()
@@ -722,6 +722,11 @@ Partial Public Class fdeExcelImport
 
         ' Staging rows with no DEVICE row of the same key are deleted from TempPROCESS itself.
         ' They are neither inserted below nor counted by PROCESSRecordsCount.
+        ' They are listed first (before they are deleted); the list stays open after the import.
+        Dim Orphans As New fdeExcelOrphanRecords
+        Orphans.FormSettings(fdeExcelOrphanRecords.TrgtCntrl.Process)
+        Orphans.Show()
+        If fdeExcelOrphanRecords.SourceTEMP.Count = 0 Then Orphans.Close()
         processCommand.CommandText = "DELETE * FROM TempPROCESS WHERE NOT EXISTS " &
             "(SELECT * FROM DEVICE WHERE " &
             "(DEVICE.FACID = TempPROCESS.FACID) AND " &
