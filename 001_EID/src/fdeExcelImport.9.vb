@@ -722,11 +722,6 @@ Partial Public Class fdeExcelImport
 
         ' Staging rows with no DEVICE row of the same key are deleted from TempPROCESS itself.
         ' They are neither inserted below nor counted by PROCESSRecordsCount.
-        ' They are listed first (before they are deleted); the list stays open after the import.
-        Dim Orphans As New fdeExcelOrphanRecords
-        Orphans.FormSettings(fdeExcelOrphanRecords.TrgtCntrl.Process)
-        Orphans.Show()
-        If fdeExcelOrphanRecords.SourceTEMP.Count = 0 Then Orphans.Close()
         processCommand.CommandText = "DELETE * FROM TempPROCESS WHERE NOT EXISTS " &
             "(SELECT * FROM DEVICE WHERE " &
             "(DEVICE.FACID = TempPROCESS.FACID) AND " &

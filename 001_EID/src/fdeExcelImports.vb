@@ -31,11 +31,6 @@ Partial Public Class fdeExcelImport
         'Deletes existing rows in EMISSION that match the new (TempEMISSION)
         SQLCmd.CommandText = selectCommandText
         SQLCmd.ExecuteNonQuery()
-        ' The orphans are listed before they are deleted; the list stays open after the import.
-        Dim Orphans As New fdeExcelOrphanRecords
-        Orphans.FormSettings(fdeExcelOrphanRecords.TrgtCntrl.Emission)
-        Orphans.Show()
-        If fdeExcelOrphanRecords.SourceTEMP.Count = 0 Then Orphans.Close()
         selectCommandText = "DELETE * FROM TempEMISSION WHERE NOT EXISTS (SELECT * FROM PROCESS WHERE (PROCESS.FACID = TempEMISSION.FACID) AND (PROCESS.CO = TempEMISSION.CO) AND (PROCESS.AB = TempEMISSION.AB) AND (PROCESS.DIS = TempEMISSION.DIS) AND (PROCESS.YEAR = TempEMISSION.YEAR) AND (PROCESS.DEV = TempEMISSION.DEV) AND (PROCESS.PROID = TempEMISSION.PROID))"
         'Deletes rows in TempEMISSION that don't have a matching process.
         SQLCmd.CommandText = selectCommandText

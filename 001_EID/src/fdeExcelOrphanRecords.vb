@@ -1,7 +1,6 @@
 Imports System.Data.OleDb
 ''' <summary>
-''' This form lists the rows of a temp import table whose parent record is missing (Process: no DEVICE,
-''' Emission: no PROCESS), which the import leaves out.
+''' This form lists records from a stored table that have no counterpart in its temp import table.
 ''' The table is chosen through FormSettings.
 ''' </summary>
 Public Class fdeExcelOrphanRecords
@@ -44,9 +43,9 @@ Public Class fdeExcelOrphanRecords
             Case 1
                 StrSelectCommandText = "SELECT * FROM DEVICE WHERE NOT EXISTS (SELECT * FROM TempDEVICE WHERE (FACILITY.FACID = TempDEVICE.FACID) AND (FACILITY.CO = TempDEVICE.CO) AND (FACILITY.AB = TempDEVICE.AB) AND (FACILITY.DIS = TempDEVICE.DIS) AND (FACILITY.YEAR = TempDEVICE.YEAR))"
             Case 2
-                StrSelectCommandText = "SELECT * FROM TempPROCESS WHERE NOT EXISTS (SELECT * FROM DEVICE WHERE (DEVICE.FACID = TempPROCESS.FACID) AND (DEVICE.CO = TempPROCESS.CO) AND (DEVICE.AB = TempPROCESS.AB) AND (DEVICE.DIS = TempPROCESS.DIS) AND (DEVICE.YEAR = TempPROCESS.YEAR) AND (DEVICE.DEV = TempPROCESS.DEV))"
+                StrSelectCommandText = "SELECT * FROM PROCESS WHERE NOT EXISTS (SELECT * FROM TempPROCESS WHERE (DEVICE.FACID = TempPROCESS.FACID) AND (DEVICE.CO = TempPROCESS.CO) AND (DEVICE.AB = TempPROCESS.AB) AND (DEVICE.DIS = TempPROCESS.DIS) AND (DEVICE.YEAR = TempPROCESS.YEAR) AND (DEVICE.DEV = TempPROCESS.DEV))"
             Case 3
-                StrSelectCommandText = "SELECT * FROM TempEMISSION WHERE NOT EXISTS (SELECT * FROM PROCESS WHERE (PROCESS.FACID = TempEMISSION.FACID) AND (PROCESS.CO = TempEMISSION.CO) AND (PROCESS.AB = TempEMISSION.AB) AND (PROCESS.DIS = TempEMISSION.DIS) AND (PROCESS.YEAR = TempEMISSION.YEAR) AND (PROCESS.DEV = TempEMISSION.DEV) AND (PROCESS.PROID = TempEMISSION.PROID))"
+                StrSelectCommandText = "SELECT * FROM EMISSION WHERE NOT EXISTS (SELECT * FROM TempEMISSION WHERE (PROCESS.FACID = TempEMISSION.FACID) AND (PROCESS.CO = TempEMISSION.CO) AND (PROCESS.AB = TempEMISSION.AB) AND (PROCESS.DIS = TempEMISSION.DIS) AND (PROCESS.YEAR = TempEMISSION.YEAR) AND (PROCESS.DEV = TempEMISSION.DEV) AND (PROCESS.PROID = TempEMISSION.PROID))"
         End Select
 
 

@@ -64,16 +64,12 @@ Public Class TableImportTests
     End Sub
 
     <Fact>
-    Public Sub AProcessWithoutItsDeviceIsListedAsAnOrphanAndLeftOut()
+    Public Sub AProcessWithoutItsDeviceIsLeftOut()
         Facility()
         Import(EID.fdeExcelImport.TrgtCntrl.Process, Workbook("Process", False, {"DEV", "PROID", "SCC"}, {"1", "1", "10200602"}, {"9", "1", "10200601"}))
 
-        Dim Orphans = Application.OpenForms.OfType(Of EID.fdeExcelOrphanRecords).Single()
-        Assert.Equal(1, EID.fdeExcelOrphanRecords.SourceTEMP.Count)
-        Assert.Equal("9", Orphans.DataGridView1("DEV", 0).Value.ToString)
         Assert.Equal(1, TestDb.Count(EID.CDatabase, "PROCESS"))
         Assert.Equal(1, TestDb.Count(EID.CDatabase, "PROCESS WHERE DEV = 1 AND PROID = 1 AND SCC = 10200602"))
-        Orphans.Close()
     End Sub
 
     <Fact>
@@ -83,8 +79,6 @@ Public Class TableImportTests
         Import(EID.fdeExcelImport.TrgtCntrl.Process, Workbook("Process", False, {"DEV", "PROID", "SCC"}, {"1", "1", "10200603"}, {"1", "2", "10200604"}))
 
         Assert.Equal("10200603|10200604", String.Join("|", TestDb.Query(EID.CDatabase, "SELECT SCC FROM PROCESS ORDER BY PROID").Rows.Cast(Of DataRow).Select(Function(r) r(0))))
-        ' With no orphans no list is left open.
-        Assert.Empty(Application.OpenForms.OfType(Of EID.fdeExcelOrphanRecords))
     End Sub
 
     <Fact>
