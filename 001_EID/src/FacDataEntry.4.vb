@@ -793,6 +793,10 @@ Partial Public Class FacDataEntry
     ''' </summary>
     Private Sub DtFAC_RowChanged(sender As Object, e As DataRowChangeEventArgs)
         If e.Action <> DataRowAction.Change OrElse e.Row.RowState <> DataRowState.Modified Then Exit Sub
+        ' Mono's bindings do not re-read a row changed from code or through another box: the hidden boxes (FSIC, WGS84 origin, zone) read it here.
+        For Each b As Control In Panel1.Controls
+            If b.DataBindings("Text") IsNot Nothing Then b.DataBindings("Text").ReadValue()
+        Next
         For Each c As DataColumn In DtFAC.Columns
             Dim was As Object = e.Row(c, DataRowVersion.Original), now As Object = e.Row(c)
             If Not was.Equals(now) AndAlso Not (IsDBNull(was) AndAlso now.Equals("")) Then Exit Sub

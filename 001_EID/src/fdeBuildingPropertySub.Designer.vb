@@ -310,12 +310,12 @@ Partial Class fdeBuildingPropertySub
         'LinkLabel1
         '
         Me.LinkLabel1.AutoSize = True
-        Me.LinkLabel1.Enabled = False
-        Me.LinkLabel1.Location = New System.Drawing.Point(32, 191)
+        Me.LinkLabel1.Location = New System.Drawing.Point(487, 254)
         Me.LinkLabel1.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.LinkLabel1.Name = "LinkLabel1"
         Me.LinkLabel1.Size = New System.Drawing.Size(0, 20)
         Me.LinkLabel1.TabIndex = 4
+        Me.LinkLabel1.Text = "Import KML File"
         '
         'Label3
         '

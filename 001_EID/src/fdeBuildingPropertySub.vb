@@ -96,6 +96,8 @@ Public Class fdeBuildingPropertySub
 
     Public Sub SavePROPData()
 
+        ' Mono's EndEdit does not push a box written from code (the number of points).
+        For Each b As Binding In SourcePROP.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
         SourcePROP.EndEdit()
 
         ' The builder derives its commands from the adapter's SELECT *. The brackets quote column
@@ -120,6 +122,7 @@ Public Class fdeBuildingPropertySub
 
     Public Sub SaveBLDGData()
 
+        For Each b As Binding In SourceBLDG.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
         SourceBLDG.EndEdit()
 
         Dim cb1 As New OleDbCommandBuilder(DaBLDG)
@@ -959,6 +962,9 @@ Public Class fdeBuildingPropertySub
             ' same number and a new point starts with plot order equal to its point number.
             drv(7) = GetNextPointID().ToString
             drv(8) = GetNextPointID().ToString
+            ' Mono's EndEdit on the source leaves an added row out of the table, and its grid shows a blank row for each earlier one until the list is reset.
+            drv.EndEdit()
+            SourceBLDGPNTS.ResetBindings(False)
 
             ' Keeps NPTS in step with the number of points added.
             TextBox1.Text = Val(TextBox1.Text) + 1
@@ -974,6 +980,8 @@ Public Class fdeBuildingPropertySub
             drv(5) = ID
             drv(6) = GetNextPointID().ToString
             drv(7) = GetNextPointID().ToString
+            drv.EndEdit()
+            SourcePROPPNTS.ResetBindings(False)
 
             TextBox1.Text = Val(TextBox1.Text) + 1
 
@@ -1001,6 +1009,8 @@ Public Class fdeBuildingPropertySub
         drv(8) = GetNextPointID().ToString
         drv(9) = x
         drv(10) = y
+        drv.EndEdit()
+        SourceBLDGPNTS.ResetBindings(False)
 
         TextBox1.Text = Val(TextBox1.Text) + 1
 
@@ -1024,6 +1034,8 @@ Public Class fdeBuildingPropertySub
         drv(9) = y
         ' The third CSV field goes to the elevation column of property points.
         drv(10) = z
+        drv.EndEdit()
+        SourcePROPPNTS.ResetBindings(False)
 
         TextBox1.Text = Val(TextBox1.Text) + 1
 
@@ -1137,6 +1149,12 @@ Public Class fdeBuildingPropertySub
 
         End Try
 
+    End Sub
+
+    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
+        Dim KML As New fdeKMLGetPolygon
+        KML.FormSettings(If(xType, fdeKMLGetPolygon.TrgtCntrl.BLDGPNTS, fdeKMLGetPolygon.TrgtCntrl.PROPNTS))
+        KML.ShowDialog()
     End Sub
 
     Private Sub DataGridView1_CellEndEdit1(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellEndEdit
