@@ -189,9 +189,25 @@ Namespace NPlot.Windows
         ' Prints the plot on one page; with preview True it opens a print preview first.
         Public Sub Print(preview As Boolean)
             Using doc As New PrintDocument()
-                AddHandler doc.PrintPage, Sub(s, e) Draw(e.Graphics, e.MarginBounds)
+                ' Mono's printer graphics place text at another scale than lines: the page gets the plot as a picture.
+                AddHandler doc.PrintPage, Sub(s, e)
+                                              Using bmp As New Bitmap(e.MarginBounds.Width * 3, e.MarginBounds.Height * 3), g = Graphics.FromImage(bmp)
+                                                  g.Clear(Color.White) : g.ScaleTransform(3, 3)
+                                                  Draw(g, New Rectangle(0, 0, e.MarginBounds.Width, e.MarginBounds.Height))
+                                                  e.Graphics.DrawImage(bmp, e.MarginBounds)
+                                              End Using
+                                          End Sub
                 If preview Then
                     Using dlg As New PrintPreviewDialog With {.Document = doc}
+                        ' Mono's preview print button does nothing and leaves the preview's controller on the document: the first toolbar button prints here.
+                        For Each tb In dlg.Controls.OfType(Of ToolBar)()
+                            AddHandler tb.ButtonClick, Sub(s, e)
+                                                           If tb.Buttons.IndexOf(e.Button) <> 0 Then Exit Sub
+                                                           doc.PrintController = New StandardPrintController()
+                                                           doc.Print()
+                                                           dlg.Close()
+                                                       End Sub
+                        Next
                         dlg.ShowDialog()
                     End Using
                 Else
