@@ -1,6 +1,6 @@
 ' Stands in for the NPlot charting library (NPlot.dll): the plot types the code builds, and a
 ' PlotSurface2D control that draws their line and point data scaled to the control (equal scales
-' under an AspectRatio constraint) with grid, title and axis labels, and prints it.
+' under an AspectRatio constraint) with grid, title and axis labels, pans and zooms with the mouse, and prints it.
 Imports System.Drawing.Drawing2D
 Imports System.Drawing.Printing
 
@@ -171,7 +171,7 @@ Namespace NPlot.Windows
         End Property
 
         Public Sub Clear()
-            Drawables.Clear() : Constraints.Clear() : X1 = Nothing : Y1 = Nothing
+            Drawables.Clear() : Constraints.Clear() : X1 = Nothing : Y1 = Nothing : View = Nothing
         End Sub
         Public Sub Add(p As Object)
             Drawables.Add(p)
@@ -219,6 +219,44 @@ Namespace NPlot.Windows
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             MyBase.OnPaint(e)
             Draw(e.Graphics, ClientRectangle)
+            If Not Band.IsEmpty Then
+                Using p As New Pen(Color.Gray) With {.DashStyle = DashStyle.Dash} : e.Graphics.DrawRectangle(p, Band) : End Using
+            End If
+        End Sub
+
+        ' The interactions added: pan (drag), zoom to a dragged rectangle, axis zoom (drag right or up). The view they
+        ' choose (world x0, x1, y0, y1) holds until Clear; Shown and ShownArea are the last drawing's world and pixels.
+        Private View() As Double, Shown() As Double = {0, 1, 0, 1}, ShownArea As New Rectangle(0, 0, 1, 1), DragFrom As Point?, Band As Rectangle
+        Private Function Has(Of T)() As Boolean
+            Return ActiveInteractions.OfType(Of T)().Any()
+        End Function
+        Private Function World(p As Point) As Double()
+            Return {Shown(0) + (p.X - ShownArea.Left) * (Shown(1) - Shown(0)) / ShownArea.Width, Shown(2) + (ShownArea.Bottom - p.Y) * (Shown(3) - Shown(2)) / ShownArea.Height}
+        End Function
+        Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
+            MyBase.OnMouseDown(e) : DragFrom = e.Location
+        End Sub
+        Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
+            MyBase.OnMouseMove(e)
+            If DragFrom Is Nothing OrElse ActiveInteractions.Count = 0 Then Exit Sub
+            Dim a = World(DragFrom.Value), b = World(e.Location), f = Math.Exp((e.X - DragFrom.Value.X - e.Y + DragFrom.Value.Y) / 200.0)
+            If View Is Nothing Then View = CType(Shown.Clone(), Double())
+            If Has(Of Interactions.RubberBandSelection)() Then
+                Band = Rectangle.FromLTRB(Math.Min(e.X, DragFrom.Value.X), Math.Min(e.Y, DragFrom.Value.Y), Math.Max(e.X, DragFrom.Value.X), Math.Max(e.Y, DragFrom.Value.Y))
+                Invalidate() : Exit Sub
+            End If
+            If Has(Of Interactions.HorizontalDrag)() Then View(0) -= b(0) - a(0) : View(1) -= b(0) - a(0)
+            If Has(Of Interactions.VerticalDrag)() Then View(2) -= b(1) - a(1) : View(3) -= b(1) - a(1)
+            If Has(Of Interactions.AxisDrag)() Then View = {(View(0) + View(1)) / 2 - (View(1) - View(0)) / 2 / f, (View(0) + View(1)) / 2 + (View(1) - View(0)) / 2 / f, (View(2) + View(3)) / 2 - (View(3) - View(2)) / 2 / f, (View(2) + View(3)) / 2 + (View(3) - View(2)) / 2 / f}
+            DragFrom = e.Location : Invalidate()
+        End Sub
+        Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
+            MyBase.OnMouseUp(e)
+            If Band.Width > 4 AndAlso Band.Height > 4 Then
+                Dim a = World(New Point(Band.Left, Band.Bottom)), b = World(New Point(Band.Right, Band.Top))
+                View = {a(0), b(0), a(1), b(1)}
+            End If
+            DragFrom = Nothing : Band = Rectangle.Empty : Invalidate()
         End Sub
 
         Private Shared Function NiceStep(range As Double) As Double
@@ -242,6 +280,7 @@ Namespace NPlot.Windows
             End If
             If x1 - x0 < 0.000001 Then x0 -= 1 : x1 += 1
             If y1 - y0 < 0.000001 Then y0 -= 1 : y1 += 1
+            If View IsNot Nothing Then x0 = View(0) : x1 = View(1) : y0 = View(2) : y1 = View(3)
             Dim sx = area.Width / (x1 - x0), sy = area.Height / (y1 - y0)
             For Each c In Constraints.OfType(Of AxesConstraint.AspectRatio)()
                 Dim s = Math.Min(sx * c.Ratio, sy)
@@ -250,6 +289,7 @@ Namespace NPlot.Windows
             Dim cx = (x0 + x1) / 2, cy = (y0 + y1) / 2
             x0 = cx - area.Width / sx / 2 : x1 = cx + area.Width / sx / 2
             y0 = cy - area.Height / sy / 2 : y1 = cy + area.Height / sy / 2
+            Shown = {x0, x1, y0, y1} : ShownArea = area
             Dim toScreen = Function(p As PointF) New PointF(CSng(area.Left + (p.X - x0) * sx), CSng(area.Bottom - (p.Y - y0) * sy))
             Dim fmt = Function(v As Double, a As Axis) v.ToString(If(a.NumberFormat Is Nothing, "g6", a.NumberFormat.Trim("{"c, "}"c)))
             Dim grids = Drawables.OfType(Of Grid)()
