@@ -255,8 +255,6 @@ Partial Public Class FacDataEntry
         Dim ExtendedZone As Boolean = False
 
         SourceFAC.EndEdit()
-        ' Mono does not refresh the hidden FSIC box when txtFSIC writes the same column.
-        TextBox11.DataBindings("Text").ReadValue()
 
         If TextBox11.Text <> "" Then
 
