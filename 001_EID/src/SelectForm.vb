@@ -1510,22 +1510,27 @@ Public Class SelectForm
                     Dim i3 As Integer
                     i3 = DataGridView1.CurrentRow.Index
                     GlobalForms.FDEFacEmissionSub.txtCNTL1.Text = DataGridView1.Item(0, i3).Value
+                    GlobalForms.FDEFacEmissionSub.txtCNTL1.DataBindings("Text").WriteValue() ' Mono pushes a binding only when its box validates.
                 Case TrgtCntrl.fdeEmsToxicsCNTL2Sub
                     Dim i3 As Integer
                     i3 = DataGridView1.CurrentRow.Index
                     GlobalForms.FDEFacEmissionSub.txtCNTL2.Text = DataGridView1.Item(0, i3).Value
+                    GlobalForms.FDEFacEmissionSub.txtCNTL2.DataBindings("Text").WriteValue() ' Mono pushes a binding only when its box validates.
                 Case TrgtCntrl.fdeEmsToxicsVEMSSub
                     Dim i3 As Integer
                     i3 = DataGridView1.CurrentRow.Index
                     GlobalForms.FDEFacEmissionSub.txtREASCH.Text = DataGridView1.Item(0, i3).Value
+                    GlobalForms.FDEFacEmissionSub.txtREASCH.DataBindings("Text").WriteValue() ' Mono pushes a binding only when its box validates.
                 Case TrgtCntrl.fdeEmsToxicsEOrigSub
                     Dim i3 As Integer
                     i3 = DataGridView1.CurrentRow.Index
                     GlobalForms.FDEFacEmissionSub.txtEMORIG.Text = DataGridView1.Item(0, i3).Value
+                    GlobalForms.FDEFacEmissionSub.txtEMORIG.DataBindings("Text").WriteValue() ' Mono pushes a binding only when its box validates.
                 Case TrgtCntrl.fdeEmsToxicsECalcSub
                     Dim i3 As Integer
                     i3 = DataGridView1.CurrentRow.Index
                     GlobalForms.FDEFacEmissionSub.TextBox9.Text = DataGridView1.Item(0, i3).Value
+                    GlobalForms.FDEFacEmissionSub.TextBox9.DataBindings("Text").WriteValue() ' Mono pushes a binding only when its box validates.
                 Case TrgtCntrl.fdeEmsCriteriaCNTL1Sub
                     Dim i3 As Integer
                     i3 = DataGridView1.CurrentRow.Index
@@ -1545,6 +1550,7 @@ Public Class SelectForm
                     Dim i3 As Integer
                     i3 = DataGridView1.CurrentRow.Index
                     GlobalForms.FDEFacExcess.txtEXTYPE.Text = DataGridView1.Item(0, i3).Value
+                    GlobalForms.FDEFacExcess.txtEXTYPE.DataBindings("Text").WriteValue() ' Mono pushes a binding only when its box validates.
                 Case TrgtCntrl.adeEmsVEMS
                     Dim i3 As Integer
                     i3 = DataGridView1.CurrentRow.Index

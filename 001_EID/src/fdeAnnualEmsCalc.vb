@@ -409,8 +409,10 @@ Public Class fdeAnnualEmsCalc
       Select Case CALCTYPE
         Case "ANNUAL"
           FDEFacEmissionSub.txtEMS.Text = TextBox5.Text
+          FDEFacEmissionSub.txtEMS.DataBindings("Text").WriteValue() ' Mono pushes a binding only when its box validates.
         Case "MAXHR"
           FDEFacEmissionSub.txtHRMAXEMS.Text = TextBox5.Text
+          FDEFacEmissionSub.txtHRMAXEMS.DataBindings("Text").WriteValue() ' Mono pushes a binding only when its box validates.
       End Select
     End If
   End Sub

@@ -143,6 +143,7 @@ Partial Public Class fdeEmissionsSub
         If EMSType = "U" Then
             NewRow.Item(35) = "THIS POLLUTANT IS NOT OFFICIALLY LISTED AS A TOXICS OR CRITERIA POLLUTANT"
         End If
+        SourceEMISSION.MoveLast() ' Mono's AddNew leaves Position where it was, so the save would not commit the new row.
         initialSaveEMISSIONData()
         SourceEMISSION.MoveLast()
         GlobalForms.FDEFacDataEntry.EmsDataBind()
@@ -592,19 +593,13 @@ Partial Public Class fdeEmissionsSub
     End Sub
 
     ''' <summary>
-    ''' The pending edits are saved before the excess dialog opens. The dialog opens even when the
-    ''' save was refused for an empty EMS.
+    ''' The pending edits are saved before the excess dialog opens, and the record shown stays the
+    ''' current one. The dialog opens even when the save was refused for an empty EMS.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        If EMSType = "Toxics" Then
-            Dim rePosition As Integer = fdeEmissionsToxics.SourceEMISSION.Position
-            SaveEMISSIONData()
-            SourceEMISSION.Position = rePosition
-        Else
-            Dim rePosition As Integer = fdeEmissionsCriteria.SourceEMISSION.Position
-            SaveEMISSIONData()
-            SourceEMISSION.Position = rePosition
-        End If
+        Dim rePosition As Integer = SourceEMISSION.Position
+        SaveEMISSIONData()
+        SourceEMISSION.Position = rePosition
 
         Dim EXC As New fdeExcess
         EXC.SetDEVPROPOL(txtDIV.Text, TextBox2.Text, txtPOL.Text)

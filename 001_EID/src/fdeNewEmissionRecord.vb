@@ -268,7 +268,7 @@ Public Class fdeNewEmissionRecord
         Cm.Parameters.AddWithValue("PROID", PROID)
         Cm.Connection = Cn
         Cm.Connection.Open()
-        Dim devName As String = CStr(Cm.ExecuteScalar)
+        Dim devName As String = Cm.ExecuteScalar & ""
         Cn.Close()
         Return devName
     End Function

@@ -120,6 +120,8 @@ Public Class fdeSupplementalSub
         ' These bindings need SourceSUP to already have S_UP's columns, so GetS_UPTable must run
         ' first.
         txtS_UPU.DataBindings.Add("Text", SourceSUP, "S_UPU")
+        ' Mono writes a blank date box back as 0001-01-01; blank stays null.
+        AddHandler txtS_UPU.DataBindings("Text").Parse, Sub(b, p) If CStr(p.Value) = "" Then p.Value = DBNull.Value
         txtPOL.DataBindings.Add("Text", SourceSUP, "POL")
         USEDFormat = New Binding("Text", SourceSUP, "USED")
         cbxUSED.DataBindings.Add(USEDFormat)
