@@ -1,0 +1,93 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+
+''' <summary>
+''' The grids of FacDataEntry on facility 1 / 19 / SC / SC / 2019: criteria emissions with their
+''' excess records, changing emission and process keys, and the edit forms the grids open.
+''' </summary>
+Public Class FacilityGridTests
+
+    Private Const Keys As String = "FACID=1 AND CO=19 AND AB='SC' AND DIS='SC' AND YEAR=2019"
+
+    ''' <summary>The facility window of FacilitySubRecordTests, with device 5, process 1 (rate 100) and its CO and NOx.</summary>
+    Private Shared Function Facility() As EID.FacDataEntry
+        Dim fde = CType(GetType(FacilitySubRecordTests).GetMethod("Facility", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing), EID.FacDataEntry)
+        TestDb.Sql(EID.CDatabase, "INSERT INTO DEVICE (CO, FACID, AB, DIS, YEAR, DEV) VALUES (19, 1, 'SC', 'SC', 2019, 5)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO PROCESS (CO, FACID, AB, DIS, YEAR, DEV, PROID, SCC, PR) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 10200401, 100)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO EMISSION (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL, EMS) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 42101, 5)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO EMISSION (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL, EMS) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 42603, 7)")
+        Return fde
+    End Function
+
+    <Fact>
+    Public Sub CriteriaEmissionIsAddedEstimatedAndGetsItsExcessRecord()
+        Dim fde = Facility()
+        ' Saves take the facility keys back from the record boxes (SetCRecord).
+        fde.TextBox1.Text = "1" : fde.TextBox3.Text = "19" : fde.TextBox4.Text = "SC" : fde.TextBox5.Text = "SC" : fde.TextBox6.Text = "2019"
+        ' The Criteria node of the tree, as the user opens it before Add Emission.
+        fde.TreeView1.SelectedNode = fde.TreeView1.Nodes(5).Nodes(0).Nodes(0).Nodes(1)
+        Dim nr As New EID.fdeNewEmissionRecord
+        nr.SetPolFormType("C", False)
+        nr.SetAlphaRecord("1", "19", "SC", "SC", "2019", "", "")
+        nr.Show()
+        nr.TextBox1.Text = "85101"
+        nr.ComboBox2.SelectedIndex = 1
+        Dim Excess = Sub(f As Form)
+                         Dim ex = CType(f, EID.fdeExcess)
+                         ex.AddRecordToolStripMenuItem.PerformClick()
+                         ex.txtEXTYPE.Text = "BRK" : ex.cbxEXQTR.SelectedIndex = 1 : ex.TextBox10.Text = "2019" : ex.txtEXCESS.Text = "0.004"
+                         ex.ValidateChildren()
+                         ex.Close()
+                     End Sub
+        Dim Edit = Sub(f As Form)
+                       Dim es = CType(f, EID.fdeEmissionsSub)
+                       ' The new row is in the database before anything is typed.
+                       Assert.Equal(3, TestDb.Count(EID.CDatabase, "EMISSION"))
+                       es.txtEMFACT.Text = "0.2"
+                       es.ValidateChildren()
+                       Dim calc As New EID.fdeAnnualEmsCalc
+                       calc.SetAlphaRecord("1", "19", "SC", "SC", "2019", "5", "1", "85101", "0.2", "ANNUAL")
+                       calc.Show()
+                       calc.Button1.PerformClick()
+                       calc.Close()
+                       es.Button1.PerformClick()
+                       es.Close()
+                   End Sub
+        Dialogs.Answer(Sub() nr.Button1.PerformClick(), Edit, Excess)
+        ' PR x EF / 2000 = 100 x 0.2 / 2000 tons.
+        Assert.Equal(0.01, CDbl(TestDb.Sql(EID.CDatabase, "SELECT EMS FROM EMISSION WHERE POL=85101")), 6)
+        Assert.Equal("85101|BRK|0.004", TestDb.Sql(EID.CDatabase, "SELECT POL & '|' & EXTYPE & '|' & EXCESS FROM EXCESS WHERE " & Keys & " AND DEV=5 AND PROID=1"))
+    End Sub
+
+    <Fact>
+    Public Sub EmissionAndProcessReKeysTakeTheirExcessRows()
+        Dim fde = Facility()
+        TestDb.Sql(EID.CDatabase, "INSERT INTO EXCESS (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL, EXCESS) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 42101, 1)")
+        ' Change Device and/or Process ID of one emission: only that pollutant moves.
+        fde.UpdateEmissionandChildRecKeys(5, 5, 1, 2, 42101)
+        Assert.Equal("2|2|1", TestDb.Sql(EID.CDatabase, "SELECT (SELECT PROID FROM EMISSION WHERE POL=42101) & '|' & (SELECT PROID FROM EXCESS) & '|' & (SELECT PROID FROM EMISSION WHERE POL=42603)"))
+        ' fdeChangeProcessID moves the process with all its emissions and excess rows.
+        Dim cp As New EID.fdeChangeProcessID
+        cp.UpdateProcessandChildRecKeys(5, 6, 1, 3)
+        Assert.Equal("6|3|6|3|5|2", TestDb.Sql(EID.CDatabase, "SELECT (SELECT DEV FROM PROCESS) & '|' & (SELECT PROID FROM PROCESS) & '|' & (SELECT DEV FROM EMISSION WHERE POL=42603) & '|' & (SELECT PROID FROM EMISSION WHERE POL=42603) & '|' & (SELECT DEV FROM EXCESS) & '|' & (SELECT PROID FROM EXCESS)"))
+    End Sub
+
+    <Fact>
+    Public Sub EditFormsOpenedByDoubleClickHaveNothingToSaveWhenUnchanged()
+        Facility()
+        TestDb.Sql(EID.CDatabase, "INSERT INTO STACK (CO, FACID, AB, DIS, YEAR, STK) VALUES (19, 1, 'SC', 'SC', 2019, 1)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO S_UP (CO, FACID, AB, DIS, YEAR, POL, USED) VALUES (19, 1, 'SC', 'SC', 2019, 71432, 'Y')")
+        Dim rel As New EID.fdeReleaseSub
+        rel.SetAlphaRecord("1", "19", "SC", "SC", "2019", "1")
+        Dim dev As New EID.fdeDeviceSub
+        dev.SetAlphaRecord("1", "19", "SC", "SC", "2019", "5")
+        Dim sup As New EID.fdeSupplementalSub
+        sup.SetAlphaRecord("1", "19", "SC", "SC", "2019", "71432")
+        ' Closing validates every box, which writes each one back into its record.
+        rel.Show() : rel.ValidateChildren()
+        dev.Show() : dev.ValidateChildren()
+        sup.Show() : sup.ValidateChildren()
+        Assert.False(rel.CheckIfRecordsChanged() OrElse dev.CheckIfRecordsChanged() OrElse sup.CheckIfRecordsChanged())
+        rel.Dispose() : dev.Dispose() : sup.Dispose()
+    End Sub
+End Class
