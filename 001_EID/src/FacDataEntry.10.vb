@@ -564,9 +564,9 @@ Partial Public Class FacDataEntry
             For col = 0 To DT.Tables(0).Columns.Count - 1 Step 1
                 If DT.Tables(0).Columns(col).ColumnName.ToString = "STK" Then
                     rsl(col) = newRslID
-                ElseIf DT.Tables(0).Columns(col).ColumnName.ToUpper = "STKU_D" Then
+                ElseIf DT.Tables(0).Columns(col).ColumnName.ToString = "stku_d" Then
                     rsl(col) = dtNow
-                ElseIf DT.Tables(0).Columns(col).ColumnName.ToUpper = "GEOID_STK" Then
+                ElseIf DT.Tables(0).Columns(col).ColumnName.ToString = "GEOID_stk" Then
                     ' x is 5 minus the length of YEAR, so it is 1 for "2019" and -1 for a
                     ' quarterly "2019-3". In the quarterly case the padding goes after the dash.
                     Dim x As Integer = 5 - Len(YEAR)

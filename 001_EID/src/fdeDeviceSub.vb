@@ -79,8 +79,8 @@ Public Class fdeDeviceSub
         rowView("YEAR") = YEAR
         rowView("DEVNM") = "NEW DEVICE"
         rowView("GEOID") = FacDataEntry.GEOID
-        SaveDEVICEData()
         SourceDEVICE.MoveLast()
+        SaveDEVICEData()
         UPDATEStatusbar()
     End Sub
 

@@ -108,6 +108,7 @@ Public Class fdeProcessSub
         ' The new row is written at once through the save path that has no SIC/SCC check, so it
         ' exists in the database before those codes are entered. AddNew appended it at the end, so
         ' MoveLast then selects it.
+        SourcePROCESS.MoveLast() ' Mono's AddNew leaves Position where it was, so the save would not commit the new row.
         initialSavePROCESSData()
         SourcePROCESS.MoveLast()
         GlobalForms.FDEFacDataEntry.DeviceDataBind()

@@ -106,8 +106,8 @@ Public Class fdeReleaseSub
         rowView("YEAR") = YEAR
         rowView("STACKNAME") = "NEW RELEASE"
         rowView("GEOID") = FacDataEntry.GEOID
-        SaveSTACKData()
         SourceSTACK.MoveLast()
+        SaveSTACKData()
         UPDATEStatusbar()
     End Sub
 

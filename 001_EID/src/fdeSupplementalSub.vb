@@ -159,6 +159,7 @@ Public Class fdeSupplementalSub
 
         ' The new row is written at once, so it stays in the database even if the dialog is closed
         ' without saving.
+        SourceSUP.MoveLast() ' Mono's AddNew leaves Position where it was, so the save would not commit the new row.
         SaveSUPData()
         SourceSUP.MoveLast()
         GlobalForms.FDEFacDataEntry.SupDataBind()

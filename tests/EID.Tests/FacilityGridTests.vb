@@ -73,6 +73,24 @@ Public Class FacilityGridTests
     End Sub
 
     <Fact>
+    Public Sub ADuplicatedReleaseGetsItsOwnGeoidAndTime()
+        Facility()
+        TestDb.Sql(EID.CDatabase, "INSERT INTO STACK (CO, FACID, AB, DIS, YEAR, STK, STACKNAME, GEOID_stk, stku_d) VALUES (19, 1, 'SC', 'SC', 2019, 1, 'Boiler', '2019_19_SC_SC_1_1', #2001-01-01#)")
+        Dim Explorer As New EID.FacilityExplorer
+        Explorer.Show()
+        Dim fde As New EID.FacDataEntry
+        fde.SetAlphaRecord2("1", "", "19", "SC", "SC", "2019")
+        fde.SetNewRecord(False)
+        fde.Show()
+        fde.ReleaseDataBind()
+        fde.DataGridView1.Rows(0).Selected = True
+        fde.DuplicateRelease(1, 2)
+        Assert.Equal("Boiler|2019_19_SC_SC_1_2", TestDb.Sql(EID.CDatabase, "SELECT STACKNAME & '|' & GEOID_stk FROM STACK WHERE " & Keys & " AND STK=2"))
+        Assert.Equal(1, TestDb.Count(EID.CDatabase, "STACK WHERE STK=2 AND stku_d > #2001-01-01#"))
+        fde.Dispose() : Explorer.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub EditFormsOpenedByDoubleClickHaveNothingToSaveWhenUnchanged()
         Facility()
         TestDb.Sql(EID.CDatabase, "INSERT INTO STACK (CO, FACID, AB, DIS, YEAR, STK) VALUES (19, 1, 'SC', 'SC', 2019, 1)")

@@ -40,6 +40,7 @@ Public Class FacilitySubRecordTests
     <Fact>
     Public Sub ReleaseIsAddedEditedAndItsLocationConverted()
         Facility()
+        TestDb.Sql(EID.CDatabase, "INSERT INTO STACK (CO, FACID, AB, DIS, YEAR, STK) VALUES (19, 1, 'SC', 'SC', 2019, 1)")
         Dim sub1 As New EID.fdeReleaseSub
         sub1.SetAlphaRecord("1", "19", "SC", "SC", "2019", "")
         sub1.Show()
@@ -69,6 +70,7 @@ Public Class FacilitySubRecordTests
     <Fact>
     Public Sub DeviceIsAddedAndEdited()
         Facility()
+        TestDb.Sql(EID.CDatabase, "INSERT INTO DEVICE (CO, FACID, AB, DIS, YEAR, DEV) VALUES (19, 1, 'SC', 'SC', 2019, 1)")
         Dim sub1 As New EID.fdeDeviceSub
         sub1.SetAlphaRecord("1", "19", "SC", "SC", "2019", "")
         sub1.Show()
@@ -78,7 +80,8 @@ Public Class FacilitySubRecordTests
         nd.Show()
         nd.TextBox1.Text = "5"
         nd.Button1.PerformClick()
-        Assert.Equal("Record 1 of 1", sub1.StatusLabel1.Text)
+        Assert.Equal("Record 2 of 2", sub1.StatusLabel1.Text)
+        Assert.Equal("NEW DEVICE", TestDb.Sql(EID.CDatabase, "SELECT DEVNM FROM DEVICE WHERE " & Keys & " AND DEV=5"))
         sub1.txtDEVNM.Text = "Boiler"
         sub1.txtEQUNITC.Text = "MMBTU/HR"
         sub1.SaveDEVICEData()
