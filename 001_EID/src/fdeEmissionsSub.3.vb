@@ -340,6 +340,8 @@ Partial Public Class fdeEmissionsSub
     ''' that has only key fields.
     ''' </summary>
     Public Sub initialSaveEMISSIONData()
+        ' Mono pushes a binding only when its box validates; the form and its pickers write boxes from code.
+        For Each b As Binding In SourceEMISSION.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
         SourceEMISSION.EndEdit()
         Dim DateCr As DateTime = DateTime.Now
 
@@ -366,6 +368,8 @@ Partial Public Class fdeEmissionsSub
         GlobalForms.FDEFacDataEntry.SetCRecord()
     End Sub
     Public Sub SaveEMISSIONData()
+        ' Mono pushes a binding only when its box validates; the form and its pickers write boxes from code.
+        For Each b As Binding In SourceEMISSION.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
         SourceEMISSION.EndEdit()
         ' Only the current record's EMS box is checked. A value of 0 passes the check.
         If txtEMS.Text = "" Then

@@ -216,6 +216,8 @@ Public Class fdeProcessSub
     ''' </summary>
     Public Sub initialSavePROCESSData()
 
+        ' Mono pushes a binding only when its box validates; the pickers write the boxes from code.
+        For Each b As Binding In SourcePROCESS.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
         SourcePROCESS.EndEdit()
         Dim CurrentTime As DateTime = DateTime.Now
         Dim changedRecord As DataRow
@@ -248,6 +250,8 @@ Public Class fdeProcessSub
         descriptionSCC.Clear()
     End Sub
     Public Sub SavePROCESSData()
+        ' Mono pushes a binding only when its box validates; the pickers write the boxes from code.
+        For Each b As Binding In SourcePROCESS.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
         SourcePROCESS.EndEdit()
         Dim CurrentTime As DateTime = DateTime.Now
         Dim changedRecord As DataRow

@@ -119,6 +119,19 @@ Public Class FacilitySubRecordTests
     End Sub
 
     <Fact>
+    Public Sub ValuesThePickersWriteIntoAProcessAreSaved()
+        Facility()
+        TestDb.Sql(EID.CDatabase, "INSERT INTO PROCESS (CO, FACID, AB, DIS, YEAR, DEV, PROID) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1)")
+        Dim ps As New EID.fdeProcessSub
+        ps.SetAlphaRecord("1", "19", "SC", "SC", "2019", "5", "1")
+        ps.Show()
+        ps.txtHPDY.Text = "12" : ps.txtSCC.Text = "10200401"
+        ps.initialSavePROCESSData()
+        Assert.Equal("12|10200401", TestDb.Sql(EID.CDatabase, "SELECT HPDY & '|' & SCC FROM PROCESS"))
+        ps.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub ToxicsPanelListsAndSavesToxicEmissions()
         Facility()
         TestDb.Sql(EID.CDatabase, "INSERT INTO EMISSION (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL, TempName, TempCategory, EMS) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 71432, 'Benzene', 'Toxics', 1)")
