@@ -201,6 +201,7 @@ Partial Public Class fdeEmissionsSub
 
         ' AddNew leaves the last row pending. Without EndEdit, that row would not be committed and
         ' would be skipped by Update.
+        biEMDestination.MoveLast() ' Mono's AddNew leaves Position where it was, so EndEdit would not commit the new row.
         biEMDestination.EndEdit()
         Dim emcbDESTINATION As OleDbCommandBuilder = New OleDbCommandBuilder(daEMDestination)
         ' Bracket quoting makes the generated commands quote column names such as YEAR, which Jet
@@ -286,6 +287,7 @@ Partial Public Class fdeEmissionsSub
             Next a
         End If
 
+        biEMDestination.MoveLast() ' Mono's AddNew leaves Position where it was, so EndEdit would not commit the new row.
         biEMDestination.EndEdit()
         Dim emcbDESTINATION As OleDbCommandBuilder = New OleDbCommandBuilder(daEMDestination)
         emcbDESTINATION.QuotePrefix = "["
@@ -370,6 +372,7 @@ Partial Public Class fdeEmissionsSub
             Next a
         End If
 
+        biEMDestination.MoveLast() ' Mono's AddNew leaves Position where it was, so EndEdit would not commit the new row.
         biEMDestination.EndEdit()
         Dim emcbDESTINATION As OleDbCommandBuilder = New OleDbCommandBuilder(daEMDestination)
         emcbDESTINATION.QuotePrefix = "["
@@ -454,6 +457,7 @@ Partial Public Class fdeEmissionsSub
             Next a
         End If
 
+        biEMDestination.MoveLast() ' Mono's AddNew leaves Position where it was, so EndEdit would not commit the new row.
         biEMDestination.EndEdit()
         Dim emcbDESTINATION As OleDbCommandBuilder = New OleDbCommandBuilder(daEMDestination)
         emcbDESTINATION.QuotePrefix = "["

@@ -60,6 +60,19 @@ Public Class FacilityGridTests
     End Sub
 
     <Fact>
+    Public Sub TheCorrespondingLeadToxicsRecordIsMadeOnceInPounds()
+        Facility()
+        TestDb.Sql(EID.CDatabase, "INSERT INTO EMISSION (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL, EMS, HRMAXEMS) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 12128, 0.5, 1)")
+        Dim es As New EID.fdeEmissionsSub
+        es.SetAlphaRecord("1", "19", "SC", "SC", "2019", "5", "1", "12128")
+        Dialogs.Answer(Sub() es.AutocompleteLeadToxicsRecord("5", "1", "12128", True), Dialogs.Press(DialogResult.OK))
+        Assert.Equal("1000|", TestDb.Sql(EID.CDatabase, "SELECT EMS & '|' & HRMAXEMS FROM EMISSION WHERE POL=7439921"))
+        ' The toxics record exists now, so a second copy is refused.
+        Dialogs.Answer(Sub() es.AutocompleteLeadToxicsRecord("5", "1", "12128", True), Dialogs.Press(DialogResult.OK))
+        Assert.Equal(4, TestDb.Count(EID.CDatabase, "EMISSION"))
+    End Sub
+
+    <Fact>
     Public Sub EmissionAndProcessReKeysTakeTheirExcessRows()
         Dim fde = Facility()
         TestDb.Sql(EID.CDatabase, "INSERT INTO EXCESS (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL, EXCESS) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 42101, 1)")
