@@ -290,7 +290,7 @@ Public Class AreaDataEntry
     Public Sub SavePROCESSData()
         ' Pushes the edit still open in the bound text boxes into the DataTable. Without this, the
         ' row state checked below would miss the last edit.
-        For Each b As Binding In SourcePROCESS.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
+        PushBoundValues(SourcePROCESS)
         SourcePROCESS.EndEdit()
         ' Every row saved in one call gets the same time value.
         Dim timeStamp As Date = Date.Now

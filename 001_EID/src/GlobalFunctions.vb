@@ -3882,4 +3882,23 @@ Module GlobalFunctions
 
     End Function
 
+    ''' <summary>
+    ''' Writes every box bound to Source into its record. Mono pushes a binding only when its box
+    ''' validates, so values written to the boxes from code (pickers, calculations) need this
+    ''' before EndEdit.
+    ''' </summary>
+    Public Sub PushBoundValues(ByVal Source As BindingSource)
+        For Each b As Binding In Source.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
+    End Sub
+
+    ''' <summary>
+    ''' Accepts the modified rows of Table whose values equal their original ones: the bound boxes
+    ''' only wrote their own values back into them, so they have not changed.
+    ''' </summary>
+    Public Sub AcceptUnchangedRows(ByVal Table As DataTable)
+        For Each r As DataRow In Table.Rows
+            If r.RowState = DataRowState.Modified AndAlso Table.Columns.Cast(Of DataColumn).All(Function(c) r(c, DataRowVersion.Original).ToString = r(c).ToString) Then r.AcceptChanges()
+        Next
+    End Sub
+
 End Module

@@ -107,9 +107,7 @@ Public Class RecDataEntry
         SourceREC.EndEdit()
         ' A row the bound boxes only wrote its own values back into, as shown (they do as the
         ' position moves), has not changed.
-        For Each r As DataRow In DtREC.Rows
-            If r.RowState = DataRowState.Modified AndAlso DtREC.Columns.Cast(Of DataColumn).All(Function(c) r(c, DataRowVersion.Original).ToString = r(c).ToString) Then r.AcceptChanges()
-        Next
+        AcceptUnchangedRows(DtREC)
         Return Not IsNothing(DtREC.GetChanges)
     End Function
 

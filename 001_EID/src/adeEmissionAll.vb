@@ -123,7 +123,7 @@ Public Class adeEmissionAll
         Dim dt As DateTime
         ' EndEdit commits the pending edit on the current row first, so its RowState is Added or
         ' Modified when the loop checks it.
-        For Each b As Binding In SourceEMISSION.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
+        PushBoundValues(SourceEMISSION)
         SourceEMISSION.EndEdit()
         dt = DateTime.Now
         Dim row As DataRow

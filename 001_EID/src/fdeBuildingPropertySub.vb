@@ -97,7 +97,7 @@ Public Class fdeBuildingPropertySub
     Public Sub SavePROPData()
 
         ' Mono's EndEdit does not push a box written from code (the number of points).
-        For Each b As Binding In SourcePROP.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
+        PushBoundValues(SourcePROP)
         SourcePROP.EndEdit()
 
         ' The builder derives its commands from the adapter's SELECT *. The brackets quote column
@@ -122,7 +122,7 @@ Public Class fdeBuildingPropertySub
 
     Public Sub SaveBLDGData()
 
-        For Each b As Binding In SourceBLDG.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
+        PushBoundValues(SourceBLDG)
         SourceBLDG.EndEdit()
 
         Dim cb1 As New OleDbCommandBuilder(DaBLDG)

@@ -87,9 +87,7 @@ Public Class fdeDeviceSub
     Public Function CheckIfRecordsChanged() As Boolean
         SourceDEVICE.EndEdit()
         ' A row the bound boxes only wrote its own values back into has not changed.
-        For Each r As DataRow In DtDEVICE.Rows
-            If r.RowState = DataRowState.Modified AndAlso DtDEVICE.Columns.Cast(Of DataColumn).All(Function(c) r(c, DataRowVersion.Original).ToString = r(c).ToString) Then r.AcceptChanges()
-        Next
+        AcceptUnchangedRows(DtDEVICE)
         Return DtDEVICE.GetChanges IsNot Nothing
     End Function
 

@@ -113,9 +113,7 @@ Partial Public Class fdeEmissionsSub
         Dim err As Boolean
         SourceEMISSION.EndEdit()
         ' A row the bound boxes only wrote its own values back into has not changed.
-        For Each r As DataRow In DtEMISSION.Rows
-            If r.RowState = DataRowState.Modified AndAlso DtEMISSION.Columns.Cast(Of DataColumn).All(Function(c) r(c, DataRowVersion.Original).ToString = r(c).ToString) Then r.AcceptChanges()
-        Next
+        AcceptUnchangedRows(DtEMISSION)
         If IsNothing(DtEMISSION.GetChanges) Then
             err = False
         Else
@@ -341,7 +339,7 @@ Partial Public Class fdeEmissionsSub
     ''' </summary>
     Public Sub initialSaveEMISSIONData()
         ' Mono pushes a binding only when its box validates; the form and its pickers write boxes from code.
-        For Each b As Binding In SourceEMISSION.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
+        PushBoundValues(SourceEMISSION)
         SourceEMISSION.EndEdit()
         Dim DateCr As DateTime = DateTime.Now
 
@@ -369,7 +367,7 @@ Partial Public Class fdeEmissionsSub
     End Sub
     Public Sub SaveEMISSIONData()
         ' Mono pushes a binding only when its box validates; the form and its pickers write boxes from code.
-        For Each b As Binding In SourceEMISSION.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
+        PushBoundValues(SourceEMISSION)
         SourceEMISSION.EndEdit()
         ' Only the current record's EMS box is checked. A value of 0 passes the check.
         If txtEMS.Text = "" Then

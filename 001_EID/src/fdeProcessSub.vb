@@ -69,9 +69,7 @@ Public Class fdeProcessSub
         ' GetChanges returns Nothing when no row is added, modified or deleted.
         SourcePROCESS.EndEdit()
         ' A row the bound boxes only wrote its own values back into has not changed.
-        For Each r As DataRow In DtPROCESS.Rows
-            If r.RowState = DataRowState.Modified AndAlso DtPROCESS.Columns.Cast(Of DataColumn).All(Function(c) r(c, DataRowVersion.Original).ToString = r(c).ToString) Then r.AcceptChanges()
-        Next
+        AcceptUnchangedRows(DtPROCESS)
 
         If IsNothing(DtPROCESS.GetChanges) Then
             CheckIfRecordsChanged = False
@@ -217,7 +215,7 @@ Public Class fdeProcessSub
     Public Sub initialSavePROCESSData()
 
         ' Mono pushes a binding only when its box validates; the pickers write the boxes from code.
-        For Each b As Binding In SourcePROCESS.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
+        PushBoundValues(SourcePROCESS)
         SourcePROCESS.EndEdit()
         Dim CurrentTime As DateTime = DateTime.Now
         Dim changedRecord As DataRow
@@ -251,7 +249,7 @@ Public Class fdeProcessSub
     End Sub
     Public Sub SavePROCESSData()
         ' Mono pushes a binding only when its box validates; the pickers write the boxes from code.
-        For Each b As Binding In SourcePROCESS.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
+        PushBoundValues(SourcePROCESS)
         SourcePROCESS.EndEdit()
         Dim CurrentTime As DateTime = DateTime.Now
         Dim changedRecord As DataRow

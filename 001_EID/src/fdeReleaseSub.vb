@@ -114,9 +114,7 @@ Public Class fdeReleaseSub
     Public Function CheckIfRecordsChanged() As Boolean
         SourceSTACK.EndEdit()
         ' A row the bound boxes only wrote its own values back into has not changed.
-        For Each r As DataRow In DtSTACK.Rows
-            If r.RowState = DataRowState.Modified AndAlso DtSTACK.Columns.Cast(Of DataColumn).All(Function(c) r(c, DataRowVersion.Original).ToString = r(c).ToString) Then r.AcceptChanges()
-        Next
+        AcceptUnchangedRows(DtSTACK)
         Return DtSTACK.GetChanges IsNot Nothing
     End Function
 

@@ -48,9 +48,7 @@ Public Class fdeSupplementalSub
         ' EndEdit first, so an edit still open in the current row counts as a change.
         SourceSUP.EndEdit()
         ' A row the bound boxes only wrote its own values back into has not changed.
-        For Each r As DataRow In DtSUP.Rows
-            If r.RowState = DataRowState.Modified AndAlso DtSUP.Columns.Cast(Of DataColumn).All(Function(c) r(c, DataRowVersion.Original).ToString = r(c).ToString) Then r.AcceptChanges()
-        Next
+        AcceptUnchangedRows(DtSUP)
         If IsNothing(DtSUP.GetChanges) Then
             CheckIfRecordsChanged = False
         Else

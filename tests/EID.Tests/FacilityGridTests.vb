@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports System.Windows.Forms
 
 ''' <summary>
@@ -11,7 +10,7 @@ Public Class FacilityGridTests
 
     ''' <summary>The facility window of FacilitySubRecordTests, with device 5, process 1 (rate 100) and its CO and NOx.</summary>
     Private Shared Function Facility() As EID.FacDataEntry
-        Dim fde = CType(GetType(FacilitySubRecordTests).GetMethod("Facility", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing), EID.FacDataEntry)
+        Dim fde = FacilitySubRecordTests.Facility()
         TestDb.Sql(EID.CDatabase, "INSERT INTO DEVICE (CO, FACID, AB, DIS, YEAR, DEV) VALUES (19, 1, 'SC', 'SC', 2019, 5)")
         TestDb.Sql(EID.CDatabase, "INSERT INTO PROCESS (CO, FACID, AB, DIS, YEAR, DEV, PROID, SCC, PR) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 10200401, 100)")
         TestDb.Sql(EID.CDatabase, "INSERT INTO EMISSION (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL, EMS) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 42101, 5)")

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports System.Windows.Forms
 
 ''' <summary>
@@ -9,29 +8,13 @@ Public Class FacilitySubRecordTests
 
     Private Const Keys As String = "FACID=1 AND CO=19 AND AB='SC' AND DIS='SC' AND YEAR=2019"
 
-    ''' <summary>
-    ''' A new project with one facility, and the facility window (not shown) as FDEFacDataEntry, as
-    ''' the sub-record forms expect. Controls its layout does not make yet are made here, so its
-    ''' list refreshes run.
-    ''' </summary>
-    Private Shared Function Facility() As EID.FacDataEntry
+    ''' <summary>A new project with one facility, and the facility window (not shown) as FDEFacDataEntry, as the sub-record forms expect.</summary>
+    Friend Shared Function Facility() As EID.FacDataEntry
         TestProject.Create()
         TestDb.Sql(EID.CDatabase, "INSERT INTO FACILITY (CO, FACID, AB, DIS, YEAR, FNAME, GEOID, PROXIMITY) VALUES (19, 1, 'SC', 'SC', 2019, 'Plant', '2019_19_SC_SC_1', 300)")
         EID.FacDataEntry.FACID = "1" : EID.FacDataEntry.CO = "19" : EID.FacDataEntry.AB = "SC"
         EID.FacDataEntry.DIS = "SC" : EID.FacDataEntry.YEAR = "2019" : EID.FacDataEntry.GEOID = "2019_19_SC_SC_1"
-        Dim fde As EID.FacDataEntry
-        Try
-            fde = New EID.FacDataEntry
-        Catch ex As NullReferenceException
-            ' Its layout is not written yet: the controls the code uses are made below.
-            fde = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(EID.FacDataEntry)), EID.FacDataEntry)
-        End Try
-        For Each f As FieldInfo In GetType(EID.FacDataEntry).GetFields(BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly)
-            Dim t As Type = f.FieldType
-            If (GetType(System.ComponentModel.Component).IsAssignableFrom(t) OrElse t Is GetType(DataTable)) AndAlso Not t.IsAbstract AndAlso t.GetConstructor(Type.EmptyTypes) IsNot Nothing AndAlso f.GetValue(fde) Is Nothing Then
-                f.SetValue(fde, Activator.CreateInstance(t))
-            End If
-        Next
+        Dim fde As New EID.FacDataEntry
         fde.LoadTreeview()
         EID.GlobalForms.FDEFacDataEntry = fde
         Return fde
