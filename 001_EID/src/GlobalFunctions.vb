@@ -318,8 +318,7 @@ Module GlobalFunctions
                 Cursor.Current = Cursors.WaitCursor
                 ' The archiver gets the add command, zip format, target and the quoted list file.
                 ' Shell with Wait False returns as soon as the process starts.
-                ' 7-Zip is a native program: under Mono the "\" of the list's paths must reach it as "/".
-                File.WriteAllText(AppFilesPath() & "\HARPEIDzlist.txt", File.ReadAllText(AppFilesPath() & "\HARPEIDzlist.txt").Replace("\", Path.DirectorySeparatorChar))
+                ' 7-Zip is a native program: under Mono the list file's own path must reach it with "/".
                 Shell(zipFileName & " a -tzip " & target & " @" & """" & (AppFilesPath() & "\HARPEIDzlist.txt").Replace("\", Path.DirectorySeparatorChar) & """", _
                     vbHide, False)
                 Cursor.Current = Cursors.Default
@@ -518,6 +517,9 @@ Module GlobalFunctions
             Next
         End If
         swList.Close()
+        ' The paths are listed with this system's separator, as the file dialogs give the paths the
+        ' duplicate checks compare with them, and as 7-Zip (a native program under Mono) reads them.
+        File.WriteAllText(AppFilesPath() & "\HARPEIDzlist.txt", File.ReadAllText(AppFilesPath() & "\HARPEIDzlist.txt").Replace("\", Path.DirectorySeparatorChar))
     End Sub
 
     ''' <summary>

@@ -80,7 +80,7 @@ Public Class SQLWindow
             Exit Sub
         End If
 
-        ' Overwriting an existing file only rewrites it; the project node, ListFile and tab text
+        ' Overwriting an existing file only rewrites it; the project node, ListFile and window text
         ' change only for a new file.
         If System.IO.File.Exists(sfd.FileName) Then
             Kill(sfd.FileName)
@@ -91,9 +91,8 @@ Public Class SQLWindow
             Project.AddNodeSaveAs("QUERYOUT", sfd.FileName, False)
             GlobalVariables.ListFile = sfd.FileName
 
-            'Set the tab text to the file name
-            GlobalForms.FMain.TabControl1.TabPages(GlobalForms.FMain.TabControl1.SelectedIndex).Text = IO.Path.GetFileName(sfd.FileName)
-            GlobalFunctions.UpdateTabList("CHANGE", IO.Path.GetFileName(sfd.FileName))
+            'Set the results window's text to the file name
+            Me.Text = IO.Path.GetFileName(sfd.FileName)
         End If
     End Sub
 

@@ -49,7 +49,7 @@ Public Class TableFieldViewer
                 TreeView1.Nodes(0).Nodes(3).Nodes.Add("BLDGPNTS")
                 TreeView1.Nodes(0).Nodes(3).Expand()
                 TreeView1.Nodes(0).Nodes.Add("PROP")
-                TreeView1.Nodes(0).Nodes(4).Nodes.Add("BLDGPNTS")
+                TreeView1.Nodes(0).Nodes(4).Nodes.Add("PROPPNTS")
                 TreeView1.Nodes(0).Nodes(4).Expand()
                 TreeView1.Nodes.Add("RECEP")
                 TreeView1.Nodes(0).Expand()

@@ -80,6 +80,22 @@ Public Class ProjectTests
     End Sub
 
     <Fact>
+    Public Sub QueryAlreadyInTheProjectIsRefused()
+        Dim ProjectFile As String = TestProject.Create()
+        Dim Query As String = Path.Combine(Path.GetDirectoryName(ProjectFile), "q1.qry")
+        File.WriteAllText(Query, "SELECT * FROM FACILITY")
+        Dialogs.Answer(Sub() EID.AddNode("QUERY"), PickFile(Query))
+        Dim Refusal As String = Nothing
+        Dialogs.Answer(Sub() EID.AddNode("QUERY"), PickFile(Query), Sub(f)
+                                                                        Refusal = f.Text
+                                                                        f.DialogResult = DialogResult.OK
+                                                                    End Sub)
+        Assert.Equal("Duplicate Filename Detected", Refusal)
+        Assert.Equal("q1.qry", EID.INIRead(ProjectFile, "EMISSION INVENTORY DATABASE", "Queries", ""))
+        Assert.Equal(1, EID.FMain.TreeViewProjectView.Nodes(2).Nodes.Count)
+    End Sub
+
+    <Fact>
     Public Sub CloseAllTabsEmptiesTheTabs()
         TestProject.Create()
         EID.AddStartTab("Start Page")
@@ -112,6 +128,13 @@ Public Class ProjectTests
         Browser.ToolStripButton3.PerformClick()
         Dim Result = Viewer.MdiChildren.OfType(Of EID.SQLWindow).Single()
         Assert.Equal(2, Result.DataGridView1.RowCount)
+        ' Export to CSV names the results window, not the main window's tab.
+        Dim Tabs As String = String.Join(",", EID.FMain.TabControl1.TabPages.Cast(Of TabPage).Select(Function(t) t.Text))
+        Dim Csv As String = Path.Combine(Path.GetDirectoryName(EID.ProjectPath), "all.csv")
+        Dialogs.Answer(Sub() Result.ToolStripButton1.PerformClick(), PickFile(Csv))
+        Assert.Equal(3, File.ReadAllLines(Csv).Length)
+        Assert.Equal("all.csv", Result.Text)
+        Assert.Equal(Tabs, String.Join(",", EID.FMain.TabControl1.TabPages.Cast(Of TabPage).Select(Function(t) t.Text)))
         Viewer.Close()
     End Sub
 

@@ -72,4 +72,13 @@ Public Class QueryListTests
         List.SaveListFile(ListFile)
         Assert.Equal({"FACILITY", "note about this facility list", "facid|fname|co|ab|dis|year", "1|Plant A|19|SC|SC|2020", "2|Plant B|19|SC|SC|2020"}, File.ReadAllLines(ListFile))
     End Sub
+    <Fact>
+    Public Sub FieldNamesOfEachTableAreListed()
+        TestProject.Create()
+        Dim f As New EID.TableFieldViewer
+        f.Show()
+        f.TreeView1.SelectedNode = f.TreeView1.Nodes(0).Nodes(4).Nodes(0)
+        Assert.Contains("ELEVATION", f.ListBox1.Items.Cast(Of String))
+        f.Close()
+    End Sub
 End Class
