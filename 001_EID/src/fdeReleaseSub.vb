@@ -107,6 +107,7 @@ Public Class fdeReleaseSub
         rowView("STACKNAME") = "NEW RELEASE"
         rowView("GEOID") = FacDataEntry.GEOID
         SourceSTACK.MoveLast()
+        TextBox8.Text = "" : TextBox9.Text = ""
         SaveSTACKData()
         UPDATEStatusbar()
     End Sub
@@ -139,7 +140,8 @@ Public Class fdeReleaseSub
 
     ''' <summary>
     ''' Saves, then fills the WGS84 columns from the entered system and datum (the import's
-    ''' conversion, UpdateRELEASERecords) and the NAD27/NAD83 values from WGS84 as a KML pick does.
+    ''' conversion, UpdateRELEASERecords), the Teale Albers NAD83 columns from them as the import
+    ''' does, and the NAD27/NAD83 values from WGS84 as a KML pick does.
     ''' </summary>
     Public Sub SaveAndConvert()
         SaveSTACKData()
@@ -148,6 +150,17 @@ Public Class fdeReleaseSub
         UpdateRELEASERecords(CDatabase, False)
         GetSTACKTable()
         GetRecordPosition()
+        Dim Row As DataRowView = SourceSTACK.Current
+        Dim XSTK_TA83, YSTK_TA83 As Double
+        GeoInitialize()
+        SetDatumInputOutput(Row("DATUM"), "NAD83")
+        If Row("COORD_SYS") = "DD" Then
+            ConvertGeodeticToAlbers(Row("Y_USERCOORD"), Row("X_USERCOORD"), XSTK_TA83, YSTK_TA83)
+        Else
+            ConvertUTMToAlbers(Row("X_USERCOORD") * 1000, Row("Y_USERCOORD") * 1000, Mid(Row("COORD_SYS"), 2), XSTK_TA83, YSTK_TA83)
+        End If
+        Row("XSTK_TA83") = XSTK_TA83
+        Row("YSTK_TA83") = YSTK_TA83
         If TextBox10.Text <> "" Then
             Dim KML As New fdeKMLGetLocation
             KML.TextBox1.Text = TextBox10.Text
@@ -186,11 +199,13 @@ Public Class fdeReleaseSub
 
     Private Sub PreviousToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PreviousToolStripMenuItem.Click
         SourceSTACK.MovePrevious()
+        TextBox8.Text = "" : TextBox9.Text = ""
         UPDATEStatusbar()
     End Sub
 
     Private Sub NextToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NextToolStripMenuItem.Click
         SourceSTACK.MoveNext()
+        TextBox8.Text = "" : TextBox9.Text = ""
         UPDATEStatusbar()
     End Sub
 

@@ -47,6 +47,12 @@ Public Class FacilitySubRecordTests
         ' -118.25 is in UTM zone 11, about 385 km east.
         Assert.InRange(CDbl(TestDb.Sql(EID.CDatabase, "SELECT SUTME_NAD83 FROM STACK WHERE " & Keys & " AND STK=3")), 384, 386)
         Assert.InRange(CDbl(sub1.TextBox8.Text), 34.04, 34.06)
+        ' Teale Albers NAD83 metres, as an import stores them (Find Nearest Receptor reads them).
+        Dim TA83 As DataRow = TestDb.Query(EID.CDatabase, "SELECT XSTK_TA83, YSTK_TA83 FROM STACK WHERE " & Keys & " AND STK=3").Rows(0)
+        Assert.Equal({161562.0, -439130.0}, {Math.Round(CDbl(TA83(0))), Math.Round(CDbl(TA83(1)))})
+        ' The NAD27 boxes are stored nowhere: the other record shows none.
+        sub1.PreviousToolStripMenuItem.PerformClick()
+        Assert.Equal("", sub1.TextBox8.Text)
         sub1.Dispose()
     End Sub
 

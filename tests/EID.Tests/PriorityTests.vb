@@ -33,4 +33,37 @@ Public Class PriorityTests
         Assert.Equal({2.0, 1.7864, 1.7864}, {CDbl(Fac(0)), CDbl(Fac(1)), CDbl(Fac(2))})
         fde.Dispose() : Explorer.Dispose()
     End Sub
+
+    <Fact>
+    Public Sub NearestReceptorIsFoundFromAStackSavedInTheReleaseWindow()
+        TestProject.Create()
+        ' The facility's origin is at 34.05 N, 118.25 W (Teale Albers NAD83 metres), its property a square 100 m each
+        ' way around it (metres from the origin), a receptor 300 m east of the origin.
+        TestDb.Sql(EID.CDatabase, "INSERT INTO FACILITY (CO, FACID, AB, DIS, YEAR, FNAME, X_TA83, Y_TA83, UTMZONE) VALUES (19, 1, 'SC', 'SC', 2019, 'Plant', 161561.83, -439129.58, 11)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO PROP (YEAR, CO, FACID, AB, DIS, ID, NPTS) VALUES (2019, 19, 1, 'SC', 'SC', 1, 4)")
+        For i = 0 To 3
+            TestDb.Sql(EID.CDatabase, "INSERT INTO PROPPNTS (YEAR, CO, FACID, AB, DIS, ID, POINTID, PLOTORDER, UTME, UTMN) VALUES (2019, 19, 1, 'SC', 'SC', 1, ?, ?, ?, ?)", i + 1, i + 1, {-100, 100, 100, -100}(i), {-100, -100, 100, 100}(i))
+        Next
+        TestDb.Sql(EID.CDatabase, "INSERT INTO RECEP (RECID, CO, AB, DIS, RECNAME, X_TA83, Y_TA83) VALUES (7, 19, 'SC', 'SC', 'School', 161861.83, -439129.58)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO STACK (CO, FACID, AB, DIS, YEAR, STK) VALUES (19, 1, 'SC', 'SC', 2019, 1)")
+        Dim Explorer As New EID.FacilityExplorer
+        Explorer.Show()
+        Dim fde As New EID.FacDataEntry
+        fde.SetAlphaRecord2("1", "", "19", "SC", "SC", "2019")
+        fde.SetNewRecord(False)
+        fde.Show()
+        ' The stack at the origin, entered in the release window as NAD83 latitude and longitude.
+        Dim Release As New EID.fdeReleaseSub
+        Release.SetAlphaRecord("1", "19", "SC", "SC", "2019", "1")
+        Release.Show()
+        Release.ComboBox4.SelectedIndex = 0 : Release.ComboBox1.SelectedIndex = 1 : Release.ComboBox2.Text = "11"
+        Release.txtX_USERCOORD.Text = "-118.25" : Release.txtY_USERCOORD.Text = "34.05"
+        Release.SaveToolStripMenuItem.PerformClick()
+        Release.Dispose()
+        fde.TreeView1.SelectedNode = fde.TreeView1.Nodes(8)
+        fde.Button9.PerformClick()
+        ' 100 m from the stack to the property line, and 200 m from there to the receptor.
+        Assert.InRange(CDbl(fde.txtPROXIMITY.Text), 299.9, 300.1)
+        fde.Dispose() : Explorer.Dispose()
+    End Sub
 End Class
