@@ -601,6 +601,7 @@ start_export_kml:
 
             If MsgBox("The filename " & Path.GetFileName(SaveHARPKMLFile.FileName) & " already exists in the project.  Do you want to replace the existing file?", vbYesNo, "Overwrite Warning") = vbYes Then
 
+                CreateKMLFile(SaveHARPKMLFile.FileName)
                 If Not GlobalFunctions.ChckIfFileSavedtoProjectDirectory(SaveHARPKMLFile.FileName) Then
                     Project.FileCopyToProjectFolder(SaveHARPKMLFile.FileName)
                 End If
@@ -609,6 +610,7 @@ start_export_kml:
                 GoTo start_export_kml
             End If
         Else
+            CreateKMLFile(SaveHARPKMLFile.FileName)
             If Not GlobalFunctions.ChckIfFileSavedtoProjectDirectory(SaveHARPKMLFile.FileName) Then
                 Project.FileCopyToProjectFolder(SaveHARPKMLFile.FileName)
             End If
@@ -616,8 +618,6 @@ start_export_kml:
             Project.AddNodeSaveAs("OUTPUT", SaveHARPKMLFile.FileName, False)
 
         End If
-
-        CreateKMLFile(SaveHARPKMLFile.FileName)
 
     End Sub
     Private Sub PrintChartToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintChartToolStripMenuItem.Click
