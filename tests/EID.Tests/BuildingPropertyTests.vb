@@ -43,10 +43,11 @@ Public Class BuildingPropertyTests
         Assert.Equal("0|0 30|0 30|20 0|20", String.Join(" ", TestDb.Query(EID.CDatabase, "SELECT UTME & '|' & UTMN FROM BLDGPNTS WHERE FACID=4 AND ID=1 AND TIER=1 ORDER BY PLOTORDER").Rows.Cast(Of DataRow).Select(Function(r) r(0))))
         Assert.Equal(4.0, CDbl(TestDb.Sql(EID.CDatabase, "SELECT NPTS FROM BLDG WHERE FACID=4 AND ID=1")))
 
-        ' Saved over an earlier file outside the project folder: the chart written is copied into it.
+        ' Saved over an earlier file outside the project folder (the file dialog asks to overwrite it): the project
+        ' folder gets a copy of the chart written, not of the earlier file.
         Dim Kml As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".kml")
         File.WriteAllText(Kml, "<kml/>")
-        Dialogs.Answer(Sub() Entry.ExportChartToAKMLFileToolStripMenuItem.PerformClick(), PickFile(Kml), Press(DialogResult.Yes), Press(DialogResult.OK), Press(DialogResult.OK))
+        Dialogs.Answer(Sub() Entry.ExportChartToAKMLFileToolStripMenuItem.PerformClick(), PickFile(Kml), Press(DialogResult.OK), Press(DialogResult.OK), Press(DialogResult.OK))
         Dim Building = XDocument.Load(Path.Combine(Path.GetDirectoryName(EID.ProjectPath), Path.GetFileName(Kml))).Descendants.First(Function(x) x.Name.LocalName = "Placemark" AndAlso x.Elements.First.Value = "New Building")
         Dim Corners = Building.Descendants.First(Function(x) x.Name.LocalName = "coordinates").Value.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
         ' Four corners and the first again to close the ring; the first corner is the origin.
