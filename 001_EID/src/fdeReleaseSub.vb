@@ -152,15 +152,18 @@ Public Class fdeReleaseSub
         GetRecordPosition()
         Dim Row As DataRowView = SourceSTACK.Current
         Dim XSTK_TA83, YSTK_TA83 As Double
-        GeoInitialize()
-        SetDatumInputOutput(Row("DATUM"), "NAD83")
-        If Row("COORD_SYS") = "DD" Then
-            ConvertGeodeticToAlbers(Row("Y_USERCOORD"), Row("X_USERCOORD"), XSTK_TA83, YSTK_TA83)
-        Else
-            ConvertUTMToAlbers(Row("X_USERCOORD") * 1000, Row("Y_USERCOORD") * 1000, Mid(Row("COORD_SYS"), 2), XSTK_TA83, YSTK_TA83)
+        ' As in the import, only a row whose location, system and datum are all stored is converted.
+        If Not IsDBNull(Row("X_USERCOORD")) And Not IsDBNull(Row("Y_USERCOORD")) And Not IsDBNull(Row("COORD_SYS")) And Not IsDBNull(Row("DATUM")) Then
+            GeoInitialize()
+            SetDatumInputOutput(Row("DATUM"), "NAD83")
+            If Row("COORD_SYS") = "DD" Then
+                ConvertGeodeticToAlbers(Row("Y_USERCOORD"), Row("X_USERCOORD"), XSTK_TA83, YSTK_TA83)
+            Else
+                ConvertUTMToAlbers(Row("X_USERCOORD") * 1000, Row("Y_USERCOORD") * 1000, Mid(Row("COORD_SYS"), 2), XSTK_TA83, YSTK_TA83)
+            End If
+            Row("XSTK_TA83") = XSTK_TA83
+            Row("YSTK_TA83") = YSTK_TA83
         End If
-        Row("XSTK_TA83") = XSTK_TA83
-        Row("YSTK_TA83") = YSTK_TA83
         If TextBox10.Text <> "" Then
             Dim KML As New fdeKMLGetLocation
             KML.TextBox1.Text = TextBox10.Text
