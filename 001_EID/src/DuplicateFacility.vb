@@ -105,7 +105,7 @@ Public Class DuplicateFacility
     Private Sub DuplicateFacility_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' The form opens collapsed, with Panel2 hidden and only the copy mode and buttons shown.
         Me.Height = Me.Height - 271
-        Panel2.Height = 0
+        Panel2.Visible = False
         ' CheckBox1 is unchecked at load, so this ID comes from the source row's year.
         TextBox2.Text = GetNextID.ToString
         PopulateYears()
@@ -142,14 +142,15 @@ Public Class DuplicateFacility
     ' Purpose: Expands or collapses the form
     '------------------------------------------------------------------------
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        ' Panel2 at height 0 means collapsed, and each click grows or shrinks the form by the same
-        ' 300.
-        If Panel2.Height = 0 Then
+        ' Panel2 hidden means collapsed, and each click grows or shrinks the form by the same 300.
+        ' (Under Mono, Panel2 set to height 0 gets its height back on layout, so it is hidden instead.)
+        If Panel2.Visible = False Then
             Me.Height = Me.Height + 300
             Panel2.Height = 300
+            Panel2.Visible = True
         Else
             Me.Height = Me.Height - 300
-            Panel2.Height = 0
+            Panel2.Visible = False
         End If
     End Sub
 

@@ -26,7 +26,7 @@ Partial Public Class FacDataEntry
             AddFacilityKeyParameters(DaS.SelectCommand)
             DtS.Clear()
             DaS.Fill(DtS)
-            DtS.Rows.Clear()
+            Array.ForEach(DtS.Select(), Sub(r) r.Delete())
             Dim VDb As New OleDb.OleDbCommandBuilder(DaS)
             VDb.QuotePrefix = "["
             VDb.QuoteSuffix = "]"
@@ -44,7 +44,7 @@ Partial Public Class FacDataEntry
             AddFacilityKeyParameters(DaDv.SelectCommand)
             DtDv.Clear()
             DaDv.Fill(DtDv)
-            DtDv.Rows.Clear()
+            Array.ForEach(DtDv.Select(), Sub(r) r.Delete())
             Dim VDbD As New OleDb.OleDbCommandBuilder(DaDv)
             VDbD.QuotePrefix = "["
             VDbD.QuoteSuffix = "]"
@@ -61,8 +61,8 @@ Partial Public Class FacDataEntry
             Dim DaSt As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(Criteria, fdeConnection)
             AddFacilityKeyParameters(DaSt.SelectCommand)
             DtSt.Clear()
-            DaSt.Fill(DtDv)
-            DtSt.Rows.Clear()
+            DaSt.Fill(DtSt)
+            Array.ForEach(DtSt.Select(), Sub(r) r.Delete())
             Dim VDbS As New OleDb.OleDbCommandBuilder(DaSt)
             VDbS.QuotePrefix = "["
             VDbS.QuoteSuffix = "]"
@@ -80,7 +80,7 @@ Partial Public Class FacDataEntry
             AddFacilityKeyParameters(DaPr.SelectCommand)
             DtPr.Clear()
             DaPr.Fill(DtPr)
-            DtPr.Rows.Clear()
+            Array.ForEach(DtPr.Select(), Sub(r) r.Delete())
             Dim VDbP As New OleDb.OleDbCommandBuilder(DaPr)
             VDbP.QuotePrefix = "["
             VDbP.QuoteSuffix = "]"
@@ -98,7 +98,7 @@ Partial Public Class FacDataEntry
             AddFacilityKeyParameters(DaEm.SelectCommand)
             DtEm.Clear()
             DaEm.Fill(DtEm)
-            DtEm.Rows.Clear()
+            Array.ForEach(DtEm.Select(), Sub(r) r.Delete())
             Dim VDbEm As New OleDb.OleDbCommandBuilder(DaEm)
             VDbEm.QuotePrefix = "["
             VDbEm.QuoteSuffix = "]"
@@ -117,7 +117,7 @@ Partial Public Class FacDataEntry
             AddFacilityKeyParameters(DaB.SelectCommand)
             DtB.Clear()
             DaB.Fill(DtB)
-            DtB.Rows.Clear()
+            Array.ForEach(DtB.Select(), Sub(r) r.Delete())
             Dim VDbB As New OleDb.OleDbCommandBuilder(DaB)
             VDbB.QuotePrefix = "["
             VDbB.QuoteSuffix = "]"
@@ -136,7 +136,7 @@ Partial Public Class FacDataEntry
             AddFacilityKeyParameters(DaBp.SelectCommand)
             DtBp.Clear()
             DaBp.Fill(DtBp)
-            DtBp.Rows.Clear()
+            Array.ForEach(DtBp.Select(), Sub(r) r.Delete())
             Dim VDbBp As New OleDb.OleDbCommandBuilder(DaBp)
             VDbBp.QuotePrefix = "["
             VDbBp.QuoteSuffix = "]"
@@ -155,7 +155,7 @@ Partial Public Class FacDataEntry
             AddFacilityKeyParameters(DaP.SelectCommand)
             DtP.Clear()
             DaP.Fill(DtP)
-            DtP.Rows.Clear()
+            Array.ForEach(DtP.Select(), Sub(r) r.Delete())
             Dim VDbP2 As New OleDb.OleDbCommandBuilder(DaP)
             VDbP2.QuotePrefix = "["
             VDbP2.QuoteSuffix = "]"
@@ -173,7 +173,7 @@ Partial Public Class FacDataEntry
             AddFacilityKeyParameters(DaPp.SelectCommand)
             DtPp.Clear()
             DaPp.Fill(DtPp)
-            DtPp.Rows.Clear()
+            Array.ForEach(DtPp.Select(), Sub(r) r.Delete())
             Dim VDbPp As New OleDb.OleDbCommandBuilder(DaPp)
             VDbPp.QuotePrefix = "["
             VDbPp.QuoteSuffix = "]"
@@ -191,8 +191,8 @@ Partial Public Class FacDataEntry
             Dim DaEx As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter(Criteria, fdeConnection)
             AddFacilityKeyParameters(DaEx.SelectCommand)
             DtEx.Clear()
-            DaEx.Fill(DtPp)
-            DtEx.Rows.Clear()
+            DaEx.Fill(DtEx)
+            Array.ForEach(DtEx.Select(), Sub(r) r.Delete())
             Dim VDbEx As New OleDb.OleDbCommandBuilder(DaEx)
             VDbEx.QuotePrefix = "["
             VDbEx.QuoteSuffix = "]"

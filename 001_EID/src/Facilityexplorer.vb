@@ -443,10 +443,10 @@ Public Class FacilityExplorer
         GlobalForms.GProgress.ProgressBar1.Minimum = 0
         GlobalForms.GProgress.ProgressBar1.Value = 0
         GProgress.Refresh()
-        ' Each pass removes SelectedRows(x) from the grid, and SelectedRows shrinks with it.
-        ' Walking from the end keeps the lower indices valid. With 3 rows selected, x takes 2, 1,
-        ' 0, and each index still points at a row that has not yet been removed.
-        For x = DataGridView1.SelectedRows.Count - 1 To 0 Step -1
+        ' Each pass removes its row from the grid, and removing a row changes the selection, so
+        ' the selected rows are taken into a list first and each pass reads its row from there.
+        Dim Selected As New List(Of DataGridViewRow)(DataGridView1.SelectedRows.Cast(Of DataGridViewRow))
+        For x = Selected.Count - 1 To 0 Step -1
 
             ProgressUpdate(0, "Deleting " & cnt & " of " & total & " Records")
 
@@ -456,11 +456,11 @@ Public Class FacilityExplorer
             MyCommand.Parameters.Clear()
             ' Cells 0, 2, 3, 4 and 5 are FACID, CO, AB, DIS and Year in the order of the short
             ' grid query. Cell 1, the name, is not part of the key.
-            MyCommand.Parameters.AddWithValue("@FACID", DataGridView1.SelectedRows(x).Cells(0).Value)
-            MyCommand.Parameters.AddWithValue("@CO", DataGridView1.SelectedRows(x).Cells(2).Value)
-            MyCommand.Parameters.AddWithValue("@AB", DataGridView1.SelectedRows(x).Cells(3).Value)
-            MyCommand.Parameters.AddWithValue("@DIS", DataGridView1.SelectedRows(x).Cells(4).Value)
-            MyCommand.Parameters.AddWithValue("@YEAR", DataGridView1.SelectedRows(x).Cells(5).Value)
+            MyCommand.Parameters.AddWithValue("@FACID", Selected(x).Cells(0).Value)
+            MyCommand.Parameters.AddWithValue("@CO", Selected(x).Cells(2).Value)
+            MyCommand.Parameters.AddWithValue("@AB", Selected(x).Cells(3).Value)
+            MyCommand.Parameters.AddWithValue("@DIS", Selected(x).Cells(4).Value)
+            MyCommand.Parameters.AddWithValue("@YEAR", Selected(x).Cells(5).Value)
 
             sqlStr = ""
 
@@ -618,8 +618,9 @@ Public Class FacilityExplorer
             ProgressUpdate(110, "Deleting " & cnt & " of " & total & " Records")
 
             ' The deleted row leaves the grid here, so the grid stays in step without requerying
-            ' the database.
-            DataGridView1.Rows.Remove(DataGridView1.SelectedRows(x))
+            ' the database. Its data item is deleted, which the grid follows: under Mono,
+            ' Rows.Remove on a bound grid leaves the data as it is and the rows shift onto others.
+            CType(Selected(x).DataBoundItem, DataRowView).Delete()
             cnt += 1
 
         Next

@@ -81,7 +81,9 @@ Public Class FacilityTests
         NewProjectWithFacility()
         TestDb.Sql(EID.CDatabase, "UPDATE FACILITY SET FSIC=NULL")
         Dim Entry = OpenFacility("1")
-        Entry.txtFSIC.Text = "2911"
+        ' Picked through the NAICS to SIC bridge.
+        Entry.txtFNAICS.Text = "324110"
+        Dialogs.Answer(Sub() Entry.Button4.PerformClick(), Sub(f) CType(f, EID.SelectForm).Button2.PerformClick())
         ' Without the SIC the save stops at a message box.
         Entry.SaveRecordToolStripMenuItem.PerformClick()
         Assert.Equal("2911", TestDb.Sql(EID.CDatabase, "SELECT FSIC FROM FACILITY WHERE FACID=1"))
@@ -180,5 +182,70 @@ Public Class FacilityTests
         Dim CsvFile As String = Path.ChangeExtension(ListFile, ".csv")
         Explorer.SaveCSVFile(CsvFile)
         Assert.Equal("2,""BRIGHT CLEANERS"",19,""SC"",""SC"",2023", File.ReadAllLines(CsvFile)(1))
+    End Sub
+
+    ''' <summary>The child tables of a facility, each with the rest of its key.</summary>
+    Private Shared ReadOnly Children As String() = {"STACK STK", "DEVICE DEV", "PROCESS DEV PROID", "EMISSION DEV PROID POL", "EXCESS DEV PROID POL", "S_UP POL", "BLDG ID TIER", "BLDGPNTS ID TIER POINTID", "PROP ID", "PROPPNTS ID POINTID"}
+    Private Shared ReadOnly Tables As String() = {"FACILITY"}.Concat(Children.Select(Function(c) c.Split(" "c)(0))).ToArray()
+
+    ''' <summary>Facilities 1 to 6 in the explorer, each with a row in every child table.</summary>
+    Private Shared Function SixFacilities() As EID.FacilityExplorer
+        Dim Explorer = NewProjectWithFacility()
+        For f = 2 To 6
+            TestDb.Sql(EID.CDatabase, "INSERT INTO FACILITY (CO, FACID, AB, DIS, YEAR, FNAME) VALUES (19, ?, 'SC', 'SC', 2023, 'PLANT')", f)
+        Next
+        For Each c In Children.Select(Function(k) k.Split(" "c))
+            TestDb.Sql(EID.CDatabase, "INSERT INTO " & c(0) & " (CO, FACID, AB, DIS, YEAR" & String.Concat(c.Skip(1).Select(Function(k) ", " & k)) & ") SELECT CO, FACID, AB, DIS, YEAR" & String.Concat(c.Skip(1).Select(Function(k) ", 1")) & " FROM FACILITY")
+        Next
+        Explorer.GetAllRecords()
+        Return Explorer
+    End Function
+
+    <Fact>
+    Public Sub ExplorerDeletesEverySelectedFacilityWithItsChildRows()
+        Dim Explorer = SixFacilities()
+        Explorer.DataGridView1.ClearSelection()
+        For r = 1 To 3
+            Explorer.DataGridView1.Rows(r).Selected = True
+        Next
+        Dialogs.Answer(Sub() Explorer.ToolStripButton3.PerformClick(), Dialogs.Press(DialogResult.Yes), Dialogs.Press(DialogResult.OK))
+        For Each t In Tables
+            Assert.Equal("1 5 6", String.Join(" ", TestDb.Query(EID.CDatabase, "SELECT FACID FROM " & t & " ORDER BY FACID").Rows.Cast(Of DataRow).Select(Function(r) r(0))))
+        Next
+        Assert.Equal({"1", "5", "6"}, Explorer.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value.ToString))
+    End Sub
+
+    <Fact>
+    Public Sub DataEntryDeleteRemovesTheFacilityFromEveryTable()
+        SixFacilities()
+        Dim Entry = OpenFacility("2")
+        Dialogs.Answer(Sub() Entry.DeleteRecordToolStripMenuItem.PerformClick(), Dialogs.Press(DialogResult.Yes))
+        For Each t In Tables
+            Assert.Equal(5, TestDb.Count(EID.CDatabase, t))
+            Assert.Equal(0, TestDb.Count(EID.CDatabase, t & " WHERE FACID=2"))
+        Next
+        Entry.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub CopyWithMoreOptionsLeavesOutUncheckedProcesses()
+        Dim Explorer = SixFacilities()
+        Explorer.DataGridView1.CurrentCell = Explorer.DataGridView1.Rows(0).Cells(0)
+        Dialogs.Answer(Sub() Explorer.DuplicateASingleFacilityRecordToolStripMenuItem.PerformClick(),
+                       Sub(f)
+                           Dim Copy = CType(f, EID.DuplicateFacility)
+                           Dim Collapsed As Integer = Copy.Height
+                           ' More Options shows the child-table options and hides them again.
+                           Copy.Button3.PerformClick()
+                           Application.DoEvents()
+                           Assert.True(Copy.Panel2.Visible AndAlso Copy.Height = Collapsed + 300)
+                           Copy.Button3.PerformClick()
+                           Application.DoEvents()
+                           Assert.Equal(Collapsed, Copy.Height)
+                           Copy.Button3.PerformClick()
+                           Copy.CheckBox4.Checked = False
+                           Copy.Button1.PerformClick()
+                       End Sub)
+        Assert.Equal({1, 1, 0, 0}, {"FACILITY", "DEVICE", "PROCESS", "EMISSION"}.Select(Function(t) TestDb.Count(EID.CDatabase, t & " WHERE FACID=7")))
     End Sub
 End Class
