@@ -77,7 +77,7 @@ Public Class FacilityTests
     End Sub
 
     <Fact>
-    Public Sub SicTypedIntoAFacilityWithoutOneIsSaved()
+    Public Sub SicPickedForAFacilityWithoutOneIsSaved()
         NewProjectWithFacility()
         TestDb.Sql(EID.CDatabase, "UPDATE FACILITY SET FSIC=NULL")
         Dim Entry = OpenFacility("1")
