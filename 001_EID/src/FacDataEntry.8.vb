@@ -321,6 +321,9 @@ Partial Public Class FacDataEntry
                                 GeoTrans.SetDatumInputOutput(PZONE, "WGS84")
                                 GeoTrans.ConvertGeodeticToGeodetic(PY, PX, LATWGS84, LONGWGS84)
                             End If
+                            'Teale Albers NAD83 (X_TA83, Y_TA83), in meters as the imports store it
+                            GeoTrans.SetDatumInputOutput(PZONE, "NAD83")
+                            GeoTrans.ConvertGeodeticToAlbers(PY, PX, PXd83, PYd83)
                         ElseIf PDATUM = "U10" OrElse PDATUM = "U11" Then
 
                             If PDATUM = "U10" Then UZONE = 10 Else UZONE = 11
@@ -377,6 +380,8 @@ Partial Public Class FacDataEntry
                             GeoTrans.SetDatumInputOutput(PZONE, "WGS84")
                             GeoTrans.ConvertUTMToGeodetic(PX * 1000, PY * 1000, UZONE, LATWGS84, _
                                         LONGWGS84)
+                            GeoTrans.SetDatumInputOutput(PZONE, "NAD83")
+                            GeoTrans.ConvertUTMToAlbers(PX * 1000, PY * 1000, UZONE, PXd83, PYd83)
                         End If
 
 

@@ -71,6 +71,8 @@ Public Class FacilityTests
         Assert.Equal("U11", TestDb.Sql(EID.CDatabase, "SELECT COORD_SYS FROM FACILITY WHERE FACID=1"))
         Assert.Equal("NAD83", TestDb.Sql(EID.CDatabase, "SELECT DATUM FROM FACILITY WHERE FACID=1"))
         Assert.InRange(CDbl(TestDb.Sql(EID.CDatabase, "SELECT LAT_WGS84 FROM FACILITY WHERE FACID=1")), 34.06, 34.07)
+        ' Teale Albers NAD83, in metres, as Find Nearest Receptor reads it.
+        Assert.Equal("162388|-437274", TestDb.Sql(EID.CDatabase, "SELECT ROUND(X_TA83) & '|' & ROUND(Y_TA83) FROM FACILITY WHERE FACID=1"))
         Assert.InRange(CDbl(Entry.TextBox18.Text), -118.25, -118.23)
         Assert.Equal("UTM 11 (kilometers)", Entry.ComboBox4.Text)
         Entry.Dispose()
