@@ -261,7 +261,9 @@ Step1:  FilePathSelect = New SaveFileDialog
                 GlobalForms.GProgress.ProgressBar1.Value = 0
                 GProgress.Refresh()
 
-                For count As Integer = DataGridView1.SelectedRows.Count - 1 To 0 Step -1
+                ' Removing a row changes the selection, so the selected rows are taken into a list first.
+                Dim Selected As New List(Of DataGridViewRow)(DataGridView1.SelectedRows.Cast(Of DataGridViewRow))
+                For count As Integer = Selected.Count - 1 To 0 Step -1
                     ProgressUpdate(0, "Deleting " & CurrentDelRecordCnt & " of " & NumberOfDelRecords & " Records")
 
                     SQLString = ""
@@ -273,7 +275,7 @@ Step1:  FilePathSelect = New SaveFileDialog
                     SQLString = SQLString & " AND YEAR=?"
 
                     myCommand.CommandText = SQLString
-                    SetDeleteParameters(myCommand, DataGridView1.SelectedRows(count))
+                    SetDeleteParameters(myCommand, Selected(count))
                     myCommand.ExecuteNonQuery()
 
                     ProgressUpdate(50, "Deleting " & CurrentDelRecordCnt & " of " & NumberOfDelRecords & " Records")
@@ -287,12 +289,14 @@ Step1:  FilePathSelect = New SaveFileDialog
                     SQLString = SQLString & " AND YEAR=?"
 
                     myCommand.CommandText = SQLString
-                    SetDeleteParameters(myCommand, DataGridView1.SelectedRows(count))
+                    SetDeleteParameters(myCommand, Selected(count))
                     myCommand.ExecuteNonQuery()
 
                     ProgressUpdate(100, "Deleting " & CurrentDelRecordCnt & " of " & NumberOfDelRecords & " Records")
 
-                    Me.DataGridView1.Rows.Remove(DataGridView1.SelectedRows(count))
+                    ' Its data item is deleted, which the grid follows: under Mono, Rows.Remove on a
+                    ' bound grid leaves the data as it is and the rows shift onto others.
+                    CType(Selected(count).DataBoundItem, DataRowView).Delete()
 
                     CurrentDelRecordCnt = CurrentDelRecordCnt + 1
                 Next

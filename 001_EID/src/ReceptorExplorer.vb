@@ -317,10 +317,10 @@ generr:
             GProgress.ProgressBar1.Value = 0
             ProgressForm.Refresh()
 
-            ' Loop from the last selected row down. Each pass removes SelectedRows(j) from the
-            ' grid, which shrinks SelectedRows, so counting downward keeps the lower indices
-            ' pointing at rows that have not been handled yet.
-            For j = DataGridView1.SelectedRows.Count - 1 To 0 Step -1
+            ' Each pass removes its row from the grid, and removing a row changes the selection, so
+            ' the selected rows are taken into a list first and each pass reads its row from there.
+            Dim Selected As New List(Of DataGridViewRow)(DataGridView1.SelectedRows.Cast(Of DataGridViewRow))
+            For j = Selected.Count - 1 To 0 Step -1
 
                 ProgressUpdate(0, "Deleting " & counter & " of " & i & " Records")
 
@@ -344,16 +344,18 @@ generr:
                 ' Cell indices follow the column order of the grid query: 0 RECID, 1 RECNAME, 2
                 ' RECTYPE, 3 RECGROUP, 4 CO, 5 AB, 6 DIS, 7 XWORK, 8 YWORK. Reordering that SELECT
                 ' changes what every Cells(n) here and in the exports reads.
-                ldtbCommand.Parameters.AddWithValue("RECID", DataGridView1.SelectedRows(j).Cells(0).Value)
-                ldtbCommand.Parameters.AddWithValue("RECGROUP", DataGridView1.SelectedRows(j).Cells(3).Value)
-                ldtbCommand.Parameters.AddWithValue("CO", DataGridView1.SelectedRows(j).Cells(4).Value)
-                ldtbCommand.Parameters.AddWithValue("AB", DataGridView1.SelectedRows(j).Cells(5).Value)
-                ldtbCommand.Parameters.AddWithValue("DIS", DataGridView1.SelectedRows(j).Cells(6).Value)
+                ldtbCommand.Parameters.AddWithValue("RECID", Selected(j).Cells(0).Value)
+                ldtbCommand.Parameters.AddWithValue("RECGROUP", Selected(j).Cells(3).Value)
+                ldtbCommand.Parameters.AddWithValue("CO", Selected(j).Cells(4).Value)
+                ldtbCommand.Parameters.AddWithValue("AB", Selected(j).Cells(5).Value)
+                ldtbCommand.Parameters.AddWithValue("DIS", Selected(j).Cells(6).Value)
                 ldtbCommand.ExecuteNonQuery()
 
                 ProgressUpdate(100, "Deleting " & counter & " of " & i & " Records")
 
-                DataGridView1.Rows.Remove(DataGridView1.SelectedRows(j))
+                ' Its data item is deleted, which the grid follows: under Mono, Rows.Remove on a
+                ' bound grid leaves the data as it is and the rows shift onto others.
+                CType(Selected(j).DataBoundItem, DataRowView).Delete()
 
                 counter = counter + 1
 

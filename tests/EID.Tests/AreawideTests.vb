@@ -82,13 +82,16 @@ Public Class AreawideTests
     <Fact>
     Public Sub ExplorerDeleteRemovesTheSourceAndItsEmissionsOnly()
         Dim Explorer As EID.AreawideExplorer = NewExplorer()
+        TestDb.Sql(EID.CDatabase, "INSERT INTO PROCESS (CO,FACID,AB,DIS,DEV,PROID,YEAR,PRDESC,GEOID) VALUES (30,0,'SC','SC',0,52040012000000,2019,'DEGREASING','2019_30_SC_SC_0')")
+        Explorer.GetAllRecords()
         Explorer.DataGridView1.ClearSelection()
         Explorer.DataGridView1.Rows(0).Selected = True
+        Explorer.DataGridView1.Rows(1).Selected = True
         Dialogs.Answer(Sub() Explorer.ToolStripButton3.PerformClick(), Dialogs.Press(Windows.Forms.DialogResult.Yes), Dialogs.Press(Windows.Forms.DialogResult.OK))
         Assert.Equal(0L, TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM PROCESS WHERE PROID=52040012000000"))
         Assert.Equal(0L, TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM EMISSION WHERE PROID=52040012000000"))
         Assert.Equal(1L, TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM EMISSION WHERE PROID=61060024000000"))
-        Assert.Equal(1, Explorer.DataGridView1.Rows.Count)
+        Assert.Equal({"61060024000000"}, Explorer.DataGridView1.Rows.Cast(Of Windows.Forms.DataGridViewRow).Select(Function(r) r.Cells(0).Value.ToString))
     End Sub
 
     <Fact>

@@ -291,8 +291,9 @@ Public Class ReceptorTests
 
         Frm.DataGridView1.ClearSelection()
         Frm.DataGridView1.Rows(0).Selected = True
+        Frm.DataGridView1.Rows(1).Selected = True
         Dialogs.Answer(Sub() Frm.ToolStripButton3.PerformClick(), Dialogs.Press(DialogResult.Yes), Dialogs.Press(DialogResult.OK))
-        Assert.Equal({"2", "3"}, TestDb.Query(EID.CDatabase, "SELECT RECID FROM RECEP ORDER BY RECID").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
-        Assert.Equal(2, Frm.DataGridView1.Rows.Count)
+        Assert.Equal({"3"}, TestDb.Query(EID.CDatabase, "SELECT RECID FROM RECEP ORDER BY RECID").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
+        Assert.Equal({"3"}, Frm.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value.ToString))
     End Sub
 End Class
