@@ -243,7 +243,7 @@ Public Class DuplicateFacility
                 CopyRecord("FACILITY", newfacid, NewRYear)
                 If CheckBox2.Checked = True Then
                     ProgressUpdate(10, "Copying " & CStr(i + 1) & " of " & TextBox1.Text & " Records")
-                    CopyRecord("RELEASE", newfacid, NewRYear)
+                    CopyRecord("STACK", newfacid, NewRYear)
                 End If
                 ' Checked alone is not enough, because DeviceChildChecks disables a box without
                 ' unchecking it.

@@ -250,4 +250,18 @@ Public Class FacilityTests
                        End Sub)
         Assert.Equal({1, 1, 0, 0}, {"FACILITY", "DEVICE", "PROCESS", "EMISSION"}.Select(Function(t) TestDb.Count(EID.CDatabase, t & " WHERE FACID=7")))
     End Sub
+
+    <Fact>
+    Public Sub MultipleDuplicatesTakeTheNextIdsWithTheirReleases()
+        Dim Explorer = SixFacilities()
+        Explorer.DataGridView1.CurrentCell = Explorer.DataGridView1.Rows(0).Cells(0)
+        Dialogs.Answer(Sub() Explorer.DuplicateASingleFacilityRecordToolStripMenuItem.PerformClick(),
+                       Sub(f)
+                           Dim Copy = CType(f, EID.DuplicateFacility)
+                           Copy.CheckBox1.Checked = True
+                           Copy.TextBox1.Text = "2"
+                           Copy.Button1.PerformClick()
+                       End Sub)
+        Assert.Equal({"7 7", "8 8"}, TestDb.Query(EID.CDatabase, "SELECT FACILITY.FACID & ' ' & STACK.FACID FROM FACILITY LEFT JOIN STACK ON STACK.FACID = FACILITY.FACID WHERE FACILITY.FACID > 6 ORDER BY 1").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
+    End Sub
 End Class
