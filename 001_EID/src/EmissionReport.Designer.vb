@@ -141,7 +141,7 @@ Partial Class EmissionReport
         '
         'ComboBox1
         '
-        Me.ComboBox1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDown
         Me.ComboBox1.Enabled = False
         Me.ComboBox1.FormattingEnabled = True
         Me.ComboBox1.Location = New System.Drawing.Point(33, 116)

@@ -514,6 +514,7 @@ Partial Class ExportDataToCEIDARSTraFile
         'RadioButton1
         '
         Me.RadioButton1.AutoSize = True
+        Me.RadioButton1.Checked = True
         Me.RadioButton1.Location = New System.Drawing.Point(15, 22)
         Me.RadioButton1.Name = "RadioButton1"
         Me.RadioButton1.Size = New System.Drawing.Size(158, 17)
@@ -608,7 +609,6 @@ Partial Class ExportDataToCEIDARSTraFile
         'RadioButton4
         '
         Me.RadioButton4.AutoSize = True
-        Me.RadioButton4.Checked = True
         Me.RadioButton4.Location = New System.Drawing.Point(15, 124)
         Me.RadioButton4.Name = "RadioButton4"
         Me.RadioButton4.Size = New System.Drawing.Size(104, 17)
@@ -620,6 +620,7 @@ Partial Class ExportDataToCEIDARSTraFile
         'ComboBox3
         '
         Me.ComboBox3.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox3.Enabled = False
         Me.ComboBox3.FormattingEnabled = True
         Me.ComboBox3.Location = New System.Drawing.Point(245, 122)
         Me.ComboBox3.Name = "ComboBox3"

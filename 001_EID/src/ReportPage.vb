@@ -86,6 +86,8 @@ Public Class ReportPage
 
     Private Sub PrintToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PrintToolStripMenuItem.Click
         If PrintDialog1.ShowDialog() = DialogResult.OK Then
+            ' Mono's Print Preview leaves its preview controller on the document.
+            PrintDocument1.PrintController = New Printing.StandardPrintController
             PrintDocument1.Print()
         End If
     End Sub

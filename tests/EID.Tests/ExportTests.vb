@@ -83,6 +83,20 @@ Public Class ExportTests
     End Sub
 
     <Fact>
+    Public Sub ProjectWithoutReceptorsExportsWithoutAskingForThem()
+        TestProject.Create()
+        AddRows()
+        TestDb.Sql(EID.CDatabase, "DELETE FROM RECEP")
+        Dim Frm As New EID.ExportDataToCEIDARSTraFile
+        Frm.Show()
+        ' A receptor group chosen in the greyed box would stop the export with a message.
+        Assert.True(Frm.RadioButton1.Checked)
+        Dim Tra As String = Path.ChangeExtension(EID.ProjectPath, ".tra")
+        Dialogs.Answer(Sub() Frm.Button3.PerformClick(), Dialogs.PickFile(Tra), Dialogs.Press(DialogResult.OK))
+        Assert.Contains("""FAC""", File.ReadAllText(Tra))
+    End Sub
+
+    <Fact>
     Public Sub HarpDatabaseGetsTheChosenRows()
         TestProject.Create()
         AddRows()

@@ -161,6 +161,19 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub FacilityListChosenFirstFillsItsYears()
+        ReportData.Create()
+        File.WriteAllLines(Path.Combine(Path.GetDirectoryName(EID.ProjectPath), "one.fac"), {"FACILITY", "", "", "102|Bay Plating|19|SC|SC|2020"})
+        EID.CLists = "one.fac,"
+        Dim Form As New EID.EmissionReport
+        EID.FEmissionReport = Form
+        Form.Show()
+        Form.RadioButton15.Checked = True
+        Form.ComboBox1.SelectedIndex = 1
+        Assert.Equal({"2020"}, Form.CheckedListBox1.Items.Cast(Of Object).Select(Function(y) y.ToString()))
+    End Sub
+
+    <Fact>
     Public Sub ReportTabFindsAFacilityAndPrintsItsPages()
         ReportData.Create()
         Dim Form As New EID.EmissionReport
@@ -183,16 +196,35 @@ Public Class ReportTests
         ' No printer is installed here (Print Preview needs one), so the tab's page handler draws the
         ' pages on bitmaps, as a preview would.
         Dim PrintPage As Reflection.MethodInfo = GetType(EID.ReportPage).GetMethod("PrintDocument1_PrintPage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        Dim Pages As Integer = 0, More As Boolean = True
-        While More AndAlso Pages < 20
-            Using Sheet As New Drawing.Bitmap(1100, 850), Canvas As Drawing.Graphics = Drawing.Graphics.FromImage(Sheet)
-                Dim e As New PrintPageEventArgs(Canvas, New Drawing.Rectangle(100, 100, 900, 300), New Drawing.Rectangle(0, 0, 1100, 850), New PageSettings())
-                PrintPage.Invoke(Page, {Page.PrintDocument1, e})
-                More = e.HasMorePages
-                Pages += 1
-                If Pages = 1 Then Sheet.Save(Path.Combine(Path.GetTempPath(), "eid_report_page1.png"))
-            End Using
-        End While
-        Assert.InRange(Pages, 2, 19)
+        Dim PrintPages = Function() As Integer
+                             Dim Pages As Integer = 0, More As Boolean = True
+                             GetType(EID.ReportPage).GetMethod("PrintDocument1_BeginPrint", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Page, {Nothing, Nothing})
+                             While More AndAlso Pages < 20
+                                 Using Sheet As New Drawing.Bitmap(1100, 850), Canvas As Drawing.Graphics = Drawing.Graphics.FromImage(Sheet)
+                                     Dim e As New PrintPageEventArgs(Canvas, New Drawing.Rectangle(100, 100, 500, 300), New Drawing.Rectangle(0, 0, 1100, 850), New PageSettings())
+                                     PrintPage.Invoke(Page, {Page.PrintDocument1, e})
+                                     More = e.HasMorePages
+                                     Pages += 1
+                                     If Pages = 1 Then Sheet.Save(Path.Combine(Path.GetTempPath(), "eid_report_page1.png"))
+                                 End Using
+                             End While
+                             Return Pages
+                         End Function
+        Dim Printed As Integer = PrintPages()
+        Assert.InRange(Printed, 2, 19)
+
+        ' Zoom In shows the text larger and Normal view gives back its size; neither changes the
+        ' pages, and the lines are laid out to the page width with Word Wrap off too.
+        Dim FontSize = Function() As Single
+                           Page.RichTextBoxPrintCtrl1.Select(300, 1)
+                           Return Page.RichTextBoxPrintCtrl1.SelectionFont.Size
+                       End Function
+        Dim Normal As Single = FontSize()
+        Page.ToolStripButton1.PerformClick()
+        Assert.True(FontSize() > Normal)
+        Page.WordToolStripMenuItem.PerformClick()
+        Assert.Equal(Printed, PrintPages())
+        Page.ToolStripButton3.PerformClick()
+        Assert.Equal(Normal, FontSize())
     End Sub
 End Class
