@@ -14,8 +14,9 @@ Namespace RichTextBoxPrintCtrl.RichTextBoxPrintCtrl
         Private zoom As Single = 1
         Private normalRtf, normalText As String
 
-        ' The zoom scales every font size of the RTF (\fsN, in half points). The RTF at zoom 1 is
-        ' kept while the text stays the same, so that Normal view gives back its sizes exactly.
+        ' The zoom scales every font size of the RTF (\fsN, in half points; Mono reads whole points).
+        ' The RTF at zoom 1 is kept while the text stays the same, so that Normal view gives back its
+        ' sizes exactly.
         Public Shadows Property ZoomFactor As Single
             Get
                 Return zoom
@@ -33,7 +34,7 @@ Namespace RichTextBoxPrintCtrl.RichTextBoxPrintCtrl
         End Property
 
         Private Shared Function ScaleFonts(rtf As String, factor As Single) As String
-            Return Regex.Replace(rtf, "\\fs(\d+)", Function(m) "\fs" & Math.Max(1, CInt(CInt(m.Groups(1).Value) * factor)))
+            Return Regex.Replace(rtf, "\\fs(\d+)", Function(m) "\fs" & 2 * Math.Max(1, CInt(CInt(m.Groups(1).Value) * factor / 2)))
         End Function
 
         ' The zoom only changes the view: the file gets the sizes of zoom 1.
