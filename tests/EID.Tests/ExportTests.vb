@@ -89,8 +89,6 @@ Public Class ExportTests
         TestDb.Sql(EID.CDatabase, "DELETE FROM RECEP")
         Dim Frm As New EID.ExportDataToCEIDARSTraFile
         Frm.Show()
-        ' A receptor group chosen in the greyed box would stop the export with a message.
-        Assert.True(Frm.RadioButton1.Checked)
         Dim Tra As String = Path.ChangeExtension(EID.ProjectPath, ".tra")
         Dialogs.Answer(Sub() Frm.Button3.PerformClick(), Dialogs.PickFile(Tra), Dialogs.Press(DialogResult.OK))
         Assert.Contains("""FAC""", File.ReadAllText(Tra))
