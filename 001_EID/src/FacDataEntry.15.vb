@@ -606,12 +606,6 @@ Partial Public Class FacDataEntry
                 Else
                     S = S & " EMS=0"
                 End If
-                If IsDBNull(dRow(3)) = False Then
-                    S = S & ", HRMAXEMS=?"
-                    command.Parameters.AddWithValue("@HRMAXEMS", dRow(3))
-                Else
-                    S = S & ", HRMAXEMS=0"
-                End If
                 ' The timestamp is written into the text rather than bound, so it takes no "?"
                 ' position. Every row saved in one click gets the same value, taken once before
                 ' the loop.
@@ -625,12 +619,13 @@ Partial Public Class FacDataEntry
                 S = S & " AND POL=?"
                 S = S & " AND DEV=?"
                 S = S & " AND PROID=?"
-                ' Facility key parameters must come after EMS and HRMAXEMS and before POL, DEV and
-                ' PROID. That mirrors the order of the "?" marks in the statement built above.
+                ' Facility key parameters must come after EMS and before POL, DEV and PROID. That
+                ' mirrors the order of the "?" marks in the statement built above. The grid's columns
+                ' are PollutantID, Name, AnnualEmissions, DevID, ProID and LastUpdated (EmsDataBind).
                 AddFacilityKeyParameters(command)
                 command.Parameters.AddWithValue("@POL", dRow(0))
-                command.Parameters.AddWithValue("@DEV", dRow(4))
-                command.Parameters.AddWithValue("@PROID", dRow(5))
+                command.Parameters.AddWithValue("@DEV", dRow(3))
+                command.Parameters.AddWithValue("@PROID", dRow(4))
                 command.CommandText = S
                 command.ExecuteNonQuery()
             End If

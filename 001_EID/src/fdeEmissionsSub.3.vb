@@ -144,6 +144,7 @@ Partial Public Class fdeEmissionsSub
         SourceEMISSION.MoveLast() ' Mono's AddNew leaves Position where it was, so the save would not commit the new row.
         initialSaveEMISSIONData()
         SourceEMISSION.MoveLast()
+        UPDATEStatusbar()
         GlobalForms.FDEFacDataEntry.EmsDataBind()
         GlobalForms.FDEFacDataEntry.UpdateTreeView1()
     End Sub

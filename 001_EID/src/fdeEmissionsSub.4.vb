@@ -426,6 +426,11 @@ Partial Public Class fdeEmissionsSub
         txtMEMO_EMS.DataBindings.Add("Text", SourceEMISSION, "note_ems")
         txtFRAC_3.DataBindings.Add("Text", SourceEMISSION, "FRAC_3", True, DataSourceUpdateMode.OnValidation, "")
         LastUpdated.DataBindings.Add("Text", SourceEMISSION, "EMSUP_D")
+        ' Mono cannot parse a blank box into a number (null value or not): leaving an empty numeric box
+        ' (Tab from EMS into UNREMS) would keep the focus there and swallow every button's click.
+        For Each b As Binding In BindingContext(SourceEMISSION).Bindings
+            AddHandler b.Parse, AddressOf FacDataEntry.BlankToNull
+        Next
         ' Check if the subform was loaded as a new concept or was just selected from the treeview
         If NewEMS Then
             NewRecord()

@@ -57,18 +57,18 @@ Partial Public Class fdeEmissionsSub
     End Sub
 
     ''' <summary>
-    ''' Passes the factor as currently typed, even if it has not been saved. This calculator runs in
-    ''' "ANNUAL" mode; Button9 opens the same form in "MAXHR" mode.
+    ''' Passes the factor as currently typed, even if it has not been saved, and the keys of the record
+    ''' shown. This calculator runs in "ANNUAL" mode; Button9 opens the same form in "MAXHR" mode.
     ''' </summary>
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         Dim f As New fdeAnnualEmsCalc
-        f.SetAlphaRecord(FACID, CO, AB, DIS, YEAR, DEV, PROID, POL, txtEMFACT.Text, "ANNUAL")
+        f.SetAlphaRecord(FACID, CO, AB, DIS, YEAR, txtDIV.Text, TextBox2.Text, txtPOL.Text, txtEMFACT.Text, "ANNUAL")
         f.ShowDialog()
     End Sub
 
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         Dim f As New fdeAnnualEmsCalc
-        f.SetAlphaRecord(FACID, CO, AB, DIS, YEAR, DEV, PROID, POL, txtEMFACT.Text, "MAXHR")
+        f.SetAlphaRecord(FACID, CO, AB, DIS, YEAR, txtDIV.Text, TextBox2.Text, txtPOL.Text, txtEMFACT.Text, "MAXHR")
         f.ShowDialog()
     End Sub
 

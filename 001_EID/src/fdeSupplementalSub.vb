@@ -302,6 +302,8 @@ Public Class fdeSupplementalSub
     ''' modified rows all get the same timestamp in column 10.
     ''' </summary>
     Public Sub SaveSUPData()
+        ' Mono pushes a binding only when its box validates; a pick the Save menu follows has not validated.
+        PushBoundValues(SourceSUP)
         SourceSUP.EndEdit()
         Dim dateUpdated As Date = Date.Now
         For Each drm As DataRow In DtSUP.Rows

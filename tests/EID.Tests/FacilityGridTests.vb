@@ -72,6 +72,23 @@ Public Class FacilityGridTests
     End Sub
 
     <Fact>
+    Public Sub TheLeadToxicsWindowMakesItsCriteriaRecord()
+        Facility()
+        TestDb.Sql(EID.CDatabase, "INSERT INTO EMISSION (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL, EMS) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 7439921, 20)")
+        Dim es As New EID.fdeEmissionsSub
+        es.SetPolType("T")
+        es.SetAlphaRecord("1", "19", "SC", "SC", "2019", "5", "1", "7439921")
+        es.Show()
+        ' Tab from EMS lands in the blank UNREMS box; a box that fails validation keeps the focus and the click.
+        es.ActiveControl = es.txtUMREMS
+        es.ActiveControl = es.Button16
+        Assert.Same(es.Button16, es.ActiveControl)
+        Dialogs.Answer(Sub() es.Button16.PerformClick(), Dialogs.Press(DialogResult.OK))
+        Assert.Equal(0.01, CDbl(TestDb.Sql(EID.CDatabase, "SELECT EMS FROM EMISSION WHERE POL=12128")), 6)
+        es.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub EmissionAndProcessReKeysTakeTheirExcessRows()
         Dim fde = Facility()
         TestDb.Sql(EID.CDatabase, "INSERT INTO EXCESS (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL, EXCESS) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 42101, 1)")
