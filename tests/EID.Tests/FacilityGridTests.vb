@@ -72,6 +72,47 @@ Public Class FacilityGridTests
     End Sub
 
     <Fact>
+    Public Sub AnEmissionEditedInTheGridIsSaved()
+        Dim fde = Facility()
+        TestDb.Sql(EID.CDatabase, "UPDATE EMISSION SET HRMAXEMS=1")
+        fde.DataGridView4.BindingContext = fde.BindingContext ' the grid makes its columns once it is bound, as when shown
+        fde.TreeView1.SelectedNode = fde.TreeView1.Nodes(5).Nodes(0).Nodes(0).Nodes(1)
+        fde.EditGridCellsToolStripMenuItem.PerformClick()
+        ' The cell AnnualEmissions of NOx, the second row (PollutantID, Name, AnnualEmissions, DevID, ProID, LastUpdated).
+        CType(fde.DataGridView4.DataSource, BindingSource)(1)("AnnualEmissions") = 7.5
+        fde.SaveToolStripMenuItem.PerformClick()
+        Assert.Equal("5|7.5|1|1", TestDb.Sql(EID.CDatabase, "SELECT (SELECT EMS FROM EMISSION WHERE POL=42101) & '|' & (SELECT EMS FROM EMISSION WHERE POL=42603) & '|' & (SELECT HRMAXEMS FROM EMISSION WHERE POL=42603) & '|' & (SELECT DEV / 5 FROM EMISSION WHERE POL=42603)"))
+    End Sub
+
+    <Fact>
+    Public Sub TheEstimateFollowsTheEmissionAddedInItsWindow()
+        Dim fde = Facility()
+        TestDb.Sql(EID.CDatabase, "UPDATE PROCESS SET S=0.5")
+        fde.TreeView1.SelectedNode = fde.TreeView1.Nodes(5).Nodes(0).Nodes(0).Nodes(1)
+        Dim es As New EID.fdeEmissionsSub
+        es.SetPolType("C")
+        es.SetAlphaRecord("1", "19", "SC", "SC", "2019", "5", "1", "42603")
+        es.Show()
+        Dim AddSOx = Sub(f As Form)
+                         Dim nr = CType(f, EID.fdeNewEmissionRecord)
+                         nr.TextBox1.Text = "42401"
+                         nr.ComboBox2.SelectedIndex = nr.ComboBox2.FindStringExact("1")
+                         nr.Button1.PerformClick()
+                     End Sub
+        Dialogs.Answer(Sub() es.AddToolStripMenuItem.PerformClick(), AddSOx)
+        Assert.Equal("Record 3 of 3", es.StatusLabel1.Text)
+        es.txtEMFACT.Text = "10"
+        Dim UseEstimate = Sub(f As Form)
+                              CType(f, EID.fdeAnnualEmsCalc).Button1.PerformClick()
+                              f.Close()
+                          End Sub
+        Dialogs.Answer(Sub() es.Button8.PerformClick(), UseEstimate)
+        ' SOx: PR x EF x S / 2000 = 100 x 10 x 0.5 / 2000 (the NOx formula PR x EF / 2000 gives 0.5).
+        Assert.Equal(0.25, CDbl(es.txtEMS.Text), 6)
+        es.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub TheLeadToxicsWindowMakesItsCriteriaRecord()
         Facility()
         TestDb.Sql(EID.CDatabase, "INSERT INTO EMISSION (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL, EMS) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 7439921, 20)")

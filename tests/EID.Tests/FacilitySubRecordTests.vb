@@ -145,6 +145,10 @@ Public Class FacilitySubRecordTests
         ns.TextBox1.Text = "71432"
         ns.Button1.PerformClick()
         Assert.Equal(1L, CLng(TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM S_UP WHERE " & Keys & " AND POL=71432")))
+        ' A Used pick followed straight by the Save menu.
+        sup.cbxUSED.SelectedItem = "Yes"
+        sup.SaveToolStripMenuItem.PerformClick()
+        Assert.Equal("Y", TestDb.Sql(EID.CDatabase, "SELECT USED FROM S_UP WHERE POL=71432"))
         sup.Dispose()
     End Sub
 
