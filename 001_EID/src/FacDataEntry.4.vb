@@ -782,7 +782,7 @@ Partial Public Class FacDataEntry
             AddHandler b.Parse, AddressOf BlankToNull
         Next
     End Sub
-    Friend Shared Sub BlankToNull(sender As Object, e As ConvertEventArgs)
+    Private Shared Sub BlankToNull(sender As Object, e As ConvertEventArgs)
         If e.DesiredType IsNot GetType(String) AndAlso TypeOf e.Value Is String AndAlso CStr(e.Value) = "" Then e.Value = DBNull.Value
     End Sub
 

@@ -418,6 +418,8 @@ Partial Public Class fdeEmissionsSub
         txtEMSUPID.DataBindings.Add("Text", SourceEMISSION, "EMSUPID")
         TextBox10.DataBindings.Add("Text", SourceEMISSION, "MAINTAINED")
         txtUMREMS.DataBindings.Add("Text", SourceEMISSION, "UNREMS")
+        ' Mono cannot parse a blank box into a number: Tab from EMS into this empty box would keep the focus there and swallow every button's click.
+        AddHandler txtUMREMS.DataBindings("Text").Parse, Sub(b, p) If CStr(p.Value) = "" Then p.Value = DBNull.Value
         txtEMS.DataBindings.Add("Text", SourceEMISSION, "EMS")
         txtHRMAXEMS.DataBindings.Add("Text", SourceEMISSION, "HRMAXEMS", True, DataSourceUpdateMode.OnValidation, "")
         txtEXEMS.DataBindings.Add("Text", SourceEMISSION, "EXEMS", True, DataSourceUpdateMode.OnValidation, "")
@@ -426,11 +428,6 @@ Partial Public Class fdeEmissionsSub
         txtMEMO_EMS.DataBindings.Add("Text", SourceEMISSION, "note_ems")
         txtFRAC_3.DataBindings.Add("Text", SourceEMISSION, "FRAC_3", True, DataSourceUpdateMode.OnValidation, "")
         LastUpdated.DataBindings.Add("Text", SourceEMISSION, "EMSUP_D")
-        ' Mono cannot parse a blank box into a number (null value or not): leaving an empty numeric box
-        ' (Tab from EMS into UNREMS) would keep the focus there and swallow every button's click.
-        For Each b As Binding In BindingContext(SourceEMISSION).Bindings
-            AddHandler b.Parse, AddressOf FacDataEntry.BlankToNull
-        Next
         ' Check if the subform was loaded as a new concept or was just selected from the treeview
         If NewEMS Then
             NewRecord()
