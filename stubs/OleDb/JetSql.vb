@@ -9,7 +9,7 @@ Namespace Global.System.Data.OleDb
     Friend Module JetSql
         Private Const Opt As RegexOptions = RegexOptions.IgnoreCase Or RegexOptions.Singleline
 
-        ''' <summary>"..." and '...' literals, [path].T, #date#, True/False, "&amp;", DELETE *, UPDATE over two tables.</summary>
+        ''' <summary>"..." and '...' literals (a Date's text among them), [path].T, #date#, True/False, "&amp;", DELETE *, UPDATE over two tables.</summary>
         Function Translate(sql As String, conn As OleDbConnection) As String
             Dim sb As New StringBuilder(), i = 0, n = sql.Length
             While i < n
@@ -20,7 +20,14 @@ Namespace Global.System.Data.OleDb
                         lit.Append(sql(j))
                         j += If(sql(j) = ch, 2, 1)
                     End While
-                    sb.Append("'"c).Append(lit.Replace("'", "''")).Append("'"c)
+                    Dim d As Date
+                    If Date.TryParseExact(lit.ToString(), Globalization.CultureInfo.CurrentCulture.DateTimeFormat.GetAllDateTimePatterns("G"c),
+                                          Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None, d) Then
+                        ' A Date written into the text as VB writes it ("G") is a date to Jet in a Date/Time column; dates are kept as ISO text here.
+                        sb.Append(d.ToString("\'yyyy-MM-dd HH:mm:ss\'"))
+                    Else
+                        sb.Append("'"c).Append(lit.Replace("'", "''")).Append("'"c)
+                    End If
                     i = j + 1
                 ElseIf ch = "["c Then
                     Dim j = sql.IndexOf("]"c, i)

@@ -82,6 +82,9 @@ Public Class FacilityGridTests
         CType(fde.DataGridView4.DataSource, BindingSource)(1)("AnnualEmissions") = 7.5
         fde.SaveToolStripMenuItem.PerformClick()
         Assert.Equal("5|7.5|1|1", TestDb.Sql(EID.CDatabase, "SELECT (SELECT EMS FROM EMISSION WHERE POL=42101) & '|' & (SELECT EMS FROM EMISSION WHERE POL=42603) & '|' & (SELECT HRMAXEMS FROM EMISSION WHERE POL=42603) & '|' & (SELECT DEV / 5 FROM EMISSION WHERE POL=42603)"))
+        ' The saved row lists again: its update time reads back as a date.
+        fde.EmsDataBind()
+        Assert.Equal(Date.Today, CDate(CType(fde.DataGridView4.DataSource, BindingSource)(1)("LastUpdated")).Date)
     End Sub
 
     <Fact>
