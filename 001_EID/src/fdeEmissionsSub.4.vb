@@ -418,6 +418,8 @@ Partial Public Class fdeEmissionsSub
         txtEMSUPID.DataBindings.Add("Text", SourceEMISSION, "EMSUPID")
         TextBox10.DataBindings.Add("Text", SourceEMISSION, "MAINTAINED")
         txtUMREMS.DataBindings.Add("Text", SourceEMISSION, "UNREMS")
+        ' Mono cannot parse a blank box into a number: Tab from EMS into this empty box would keep the focus there and swallow every button's click.
+        AddHandler txtUMREMS.DataBindings("Text").Parse, Sub(b, p) If CStr(p.Value) = "" Then p.Value = DBNull.Value
         txtEMS.DataBindings.Add("Text", SourceEMISSION, "EMS")
         txtHRMAXEMS.DataBindings.Add("Text", SourceEMISSION, "HRMAXEMS", True, DataSourceUpdateMode.OnValidation, "")
         txtEXEMS.DataBindings.Add("Text", SourceEMISSION, "EXEMS", True, DataSourceUpdateMode.OnValidation, "")
