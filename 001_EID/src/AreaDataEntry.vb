@@ -48,6 +48,8 @@ Public Class AreaDataEntry
     ''' keeps the form open, but execution still falls through to the refresh.
     ''' </summary>
     Private Sub AreaDataEntry_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' Mono validates every bound box on close and fails on the empty numeric ones.
+        e.Cancel = False
         If CheckIfRecordsChanged() = True Then
             Dim result As MsgBoxResult = MsgBox("Would you like to save your changes?", MsgBoxStyle.YesNoCancel, "Save Changes")
             If result = MsgBoxResult.Yes Then
@@ -276,6 +278,8 @@ Public Class AreaDataEntry
     Public Function CheckIfRecordsChanged() As Boolean
         ' Ends the current edit first, so an unfinished edit in a text box counts as a change.
         SourcePROCESS.EndEdit()
+        ' A row the bound boxes only wrote its own values back into has not changed.
+        AcceptUnchangedRows(DtPROCESS)
         ' GetChanges returns Nothing when no row is added, modified or deleted.
         If IsNothing(DtPROCESS.GetChanges) Then
             CheckIfRecordsChanged = False

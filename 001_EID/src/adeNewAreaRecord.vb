@@ -150,6 +150,7 @@ Public Class adeNewAreaRecord
                 r(48) = YRa
 
                 AreaDataEntry.SourcePROCESS.MoveLast()
+                .ResetBindings(False) ' Mono's boxes keep showing the blank row the first AddNew gave them, and the save pushes them back.
 
                 ADEAreaDataEntry.SavePROCESSData()
             End With

@@ -10,6 +10,10 @@ Public Class adeProcess
         ' Yes saves and then lets the form close, and No closes without saving. Cancel, or
         ' dismissing the box with its close button (which returns Cancel under YesNoCancel), keeps
         ' the form open.
+        ' Mono validates every bound box on close and fails on the empty numeric ones.
+        e.Cancel = False
+        ' Mono pushes a binding only when its box validates; CalcUniform and the pickers write the boxes from code.
+        PushBoundValues(AreaDataEntry.SourcePROCESS)
         If GlobalForms.ADEAreaDataEntry.CheckIfRecordsChanged = True Then
             Dim saveAnswer As MsgBoxResult
 

@@ -143,6 +143,7 @@ Public Class AreawideTests
         Process.Button1.PerformClick()
         Dialogs.Answer(Sub() Process.Close(), Dialogs.Press(Windows.Forms.DialogResult.Yes))
         Assert.Equal(8.33, TestDb.Sql(EID.CDatabase, "SELECT DECT FROM PROCESS WHERE CO=19"))
+        Assert.False(Process.Visible)
     End Sub
 
     <Fact>
@@ -165,6 +166,24 @@ Public Class AreawideTests
         NewSource.Button1.PerformClick()
         Assert.Equal("NEW AREAWIDE|2021", TestDb.Sql(EID.CDatabase, "SELECT PRDESC || '|' || YEAR FROM PROCESS WHERE FACID=0 AND DEV=0 AND CO=30 AND AB='SC' AND DIS='SC' AND PROID=62060011000000"))
         Assert.Equal(3, Entry.DataGridView1.Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub FirstSourceOfANewProjectKeepsItsKeyAndTheWindowCloses()
+        TestProject.Create()
+        Dim Explorer As New EID.AreawideExplorer
+        Explorer.Show()
+        Dialogs.Answer(Sub() Explorer.ToolStripButton8.PerformClick(),
+            Sub(f)
+                With CType(f, EID.adeNewAreaRecord)
+                    .txtCO.Text = "30" : .txtAB.Text = "SC" : .txtDIS.Text = "SC" : .TextBox5.Text = "52040012000000" : .ComboBox2.Text = "2019"
+                    .Button1.PerformClick()
+                End With
+            End Sub,
+            Sub(f) f.Close())
+        Assert.Equal("SC|SC|NEW AREAWIDE", TestDb.Sql(EID.CDatabase, "SELECT AB || '|' || DIS || '|' || PRDESC FROM PROCESS WHERE CO=30"))
+        Assert.Equal(1, Explorer.DataGridView1.Rows.Count)
+        EID.ADEAreaDataEntry.DataGridView1.DataSource = Nothing ' the closed window is not disposed, and Dispose above sees only open ones
     End Sub
 
     <Fact>
