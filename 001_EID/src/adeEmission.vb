@@ -61,7 +61,7 @@ Public Class adeEmission
         txtPOL.DataBindings.Add("Text", adeEmissionAll.SourceEMISSION, "POL")
         TextBox2.DataBindings.Add("Text", adeEmissionAll.SourceEMISSION, "PROID")
         txtEMSUP_D.DataBindings.Add("Text", adeEmissionAll.SourceEMISSION, "EMSUP_D")
-        TextBox1.DataBindings.Add("Text", adeEmissionAll.SourceEMISSION, "EMS_FORECAST")
+        TextBox1.DataBindings.Add("Text", adeEmissionAll.SourceEMISSION, "METH")
         txtUEMFACT.DataBindings.Add("Text", adeEmissionAll.SourceEMISSION, "UEMFACT")
         txtEMFACT.DataBindings.Add("Text", adeEmissionAll.SourceEMISSION, "EMFACT")
         txtEMFACUP.DataBindings.Add("Text", adeEmissionAll.SourceEMISSION, "EMFACUP")

@@ -91,7 +91,7 @@ Public Class adeEmissionAll
         txtPOL.DataBindings.Add(New Binding("Text", SourceEMISSION, "POL"))
         TextBox2.DataBindings.Add(New Binding("Text", SourceEMISSION, "PROID"))
         txtEMSUP_D.DataBindings.Add(New Binding("Text", SourceEMISSION, "EMSUP_D"))
-        TextBox1.DataBindings.Add(New Binding("Text", SourceEMISSION, "EMS_FORECAST"))
+        TextBox1.DataBindings.Add(New Binding("Text", SourceEMISSION, "METH"))
         txtUEMFACT.DataBindings.Add(New Binding("Text", SourceEMISSION, "UEMFACT"))
         txtEMFACT.DataBindings.Add(New Binding("Text", SourceEMISSION, "EMFACT"))
         txtEMFACUP.DataBindings.Add(New Binding("Text", SourceEMISSION, "EMFACUP"))

@@ -199,8 +199,13 @@ Public Class AreawideTests
         Dim Edit As New EID.adeEmission
         Edit.Show()
         Edit.txtUMREMS.Text = "3"
+        Dim Picker As New EID.SelectForm
+        Picker.FormSettings(EID.SelectForm.TrgtCntrl.adeEmsECalcSub, EID.SelectForm.FormTyp.DEFMETH, "Select Emission Calculation Method Code", "Select Code", False, True)
+        Picker.Show()
+        Picker.DataGridView1.CurrentCell = Picker.DataGridView1.Rows(1).Cells(0)
+        Picker.AddtoForm()
         Edit.Button2.PerformClick()
-        Assert.Equal(3.0, TestDb.Sql(EID.CDatabase, "SELECT UNREMS FROM EMISSION WHERE CO=19 AND POL=50000"))
+        Assert.Equal("3.0|2", TestDb.Sql(EID.CDatabase, "SELECT UNREMS || '|' || METH FROM EMISSION WHERE CO=19 AND POL=50000"))
         Assert.NotNull(TestDb.Sql(EID.CDatabase, "SELECT EMSUP_D FROM EMISSION WHERE CO=19 AND POL=50000"))
 
         Emissions.DeleteToolStripMenuItem.PerformClick()
