@@ -42,6 +42,7 @@ Module GlobalForms
     Public RReceptorExplorer As ReceptorExplorer
     Public RReceptorFilter As ReceptorFilter
     Public RDEImportKML2 As rdeKMLImport2
+    Public RDEImportKML As rdeKMLImport
     Public RDEKMLSelect As rdeKMLSelectLocation
     Public RSettings As rdeSettings
     Public RDERecDataEntrySub As rdeReceptorSub

@@ -196,6 +196,8 @@ Public Class SelectForm
         fdeNewProcessRecordSCC = 97
         'types for use in receptor Data Entry Import KML form 
         rdeKMLImport = 98
+        'type for use in receptor Data Entry Import KML File form (rdeKMLImport2 uses the one above)
+        rdeKMLImportFile = 112
         'types for use in EXPORT_via_HARP_ver_2011
         ExportViaHARPDBFAC = 99
         ExportViaHARPDBArea = 100
@@ -1618,6 +1620,14 @@ Public Class SelectForm
                         GlobalForms.RDEImportKML2.txtCO.Text = DataGridView1.Item(0, i3).Value
                         GlobalForms.RDEImportKML2.txtAB.Text = DataGridView1.Item(2, i3).Value
                         GlobalForms.RDEImportKML2.txtDIS.Text = DataGridView1.Item(4, i3).Value
+                    End With
+                Case TrgtCntrl.rdeKMLImportFile
+                    With DataGridView1
+                        Dim i3 As Integer
+                        i3 = DataGridView1.CurrentRow.Index
+                        GlobalForms.RDEImportKML.txtCO.Text = DataGridView1.Item(0, i3).Value
+                        GlobalForms.RDEImportKML.txtAB.Text = DataGridView1.Item(2, i3).Value
+                        GlobalForms.RDEImportKML.txtDIS.Text = DataGridView1.Item(4, i3).Value
                     End With
                 Case TrgtCntrl.ExportViaHARPDBFAC  'facility list
                     With DataGridView1

@@ -71,6 +71,7 @@ Public Class rdeKMLImport
         Next
     End Sub
     Private Sub rdeKMLImport_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        GlobalForms.RDEImportKML = Me  '--set global form
         ' Empties TEMPRECEP first, so DtRECEP starts empty and every row saved from this form is
         ' one created by the import.
         DeleteRecords()
@@ -178,7 +179,7 @@ Public Class rdeKMLImport
     ''' </summary>
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim KeyFieldsForm As New SelectForm
-        KeyFieldsForm.FormSettings(SelectForm.TrgtCntrl.rdeKMLImport, SelectForm.FormTyp.COABDIS, _
+        KeyFieldsForm.FormSettings(SelectForm.TrgtCntrl.rdeKMLImportFile, SelectForm.FormTyp.COABDIS, _
         "Select COABDIS", "Select COABDIS", False, True)
         KeyFieldsForm.ShowDialog()
     End Sub

@@ -178,17 +178,25 @@ Public Class ReceptorTests
             Sub(f)
                 With CType(f, EID.rdeKMLImport)
                     .Button1.PerformClick()
-                    .txtCO.Text = "19" : .txtAB.Text = "SC" : .txtDIS.Text = "SC" : .txtRECGROUP.Text = "SCHOOLS"
+                    .Button2.PerformClick()
+                    .txtRECGROUP.Text = "SCHOOLS"
                     .Button3.PerformClick()
                 End With
             End Sub,
             Dialogs.PickFile(FileName),
+            Sub(f)
+                With CType(f, EID.SelectForm)
+                    .DataGridView1.CurrentCell = .DataGridView1.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(0).Value & r.Cells(2).Value = "19SC").Cells(0)
+                    .Button2.PerformClick()
+                End With
+            End Sub,
             Sub(f) CType(f, EID.rdeKmlImportViewEditRec).SaveToDatabaseToolStripMenuItem.PerformClick(),
             Dialogs.Press(DialogResult.OK))
 
         Dim Rows = TestDb.Query(EID.CDatabase, "SELECT RECID, RECNAME, LON_WGS84, UE_NAD83 FROM RECEP ORDER BY RECID").Rows
         Assert.Equal({"1 ELM SCHOOL", "2 OAK SCHOOL", "3 PINE SCHOOL"}, Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)))
         Assert.InRange(CDbl(Rows(1)("UE_NAD83")), 379, 381)
+        Assert.Equal(3, TestDb.Count(EID.CDatabase, "RECEP WHERE CO=19 AND AB='SC' AND DIS='SC'"))
     End Sub
 
     <Fact>
