@@ -146,6 +146,7 @@ Public Class AreawideTests
         Process.Button1.PerformClick()
         Dialogs.Answer(Sub() Process.Close(), Dialogs.Press(Windows.Forms.DialogResult.Yes))
         Assert.Equal(8.33, TestDb.Sql(EID.CDatabase, "SELECT DECT FROM PROCESS WHERE CO=19"))
+        Assert.False(Process.Visible)
     End Sub
 
     <Fact>
@@ -171,6 +172,24 @@ Public Class AreawideTests
     End Sub
 
     <Fact>
+    Public Sub FirstSourceOfANewProjectKeepsItsKeyAndTheWindowCloses()
+        TestProject.Create()
+        Dim Explorer As New EID.AreawideExplorer
+        Explorer.Show()
+        Dialogs.Answer(Sub() Explorer.ToolStripButton8.PerformClick(),
+            Sub(f)
+                With CType(f, EID.adeNewAreaRecord)
+                    .txtCO.Text = "30" : .txtAB.Text = "SC" : .txtDIS.Text = "SC" : .TextBox5.Text = "52040012000000" : .ComboBox2.Text = "2019"
+                    .Button1.PerformClick()
+                End With
+            End Sub,
+            Sub(f) f.Close())
+        Assert.Equal("SC|SC|NEW AREAWIDE", TestDb.Sql(EID.CDatabase, "SELECT AB || '|' || DIS || '|' || PRDESC FROM PROCESS WHERE CO=30"))
+        Assert.Equal(1, Explorer.DataGridView1.Rows.Count)
+        EID.ADEAreaDataEntry.DataGridView1.DataSource = Nothing ' the closed window is not disposed, and Dispose above sees only open ones
+    End Sub
+
+    <Fact>
     Public Sub EmissionsOfASourceAreAddedEditedAndDeleted()
         Dim Entry As EID.AreaDataEntry = NewDataEntry(NewExplorer())
         Dim Emissions As New EID.adeEmissionAll
@@ -183,8 +202,13 @@ Public Class AreawideTests
         Dim Edit As New EID.adeEmission
         Edit.Show()
         Edit.txtUMREMS.Text = "3"
+        Dim Picker As New EID.SelectForm
+        Picker.FormSettings(EID.SelectForm.TrgtCntrl.adeEmsECalcSub, EID.SelectForm.FormTyp.DEFMETH, "Select Emission Calculation Method Code", "Select Code", False, True)
+        Picker.Show()
+        Picker.DataGridView1.CurrentCell = Picker.DataGridView1.Rows(1).Cells(0)
+        Picker.AddtoForm()
         Edit.Button2.PerformClick()
-        Assert.Equal(3.0, TestDb.Sql(EID.CDatabase, "SELECT UNREMS FROM EMISSION WHERE CO=19 AND POL=50000"))
+        Assert.Equal("3.0|2", TestDb.Sql(EID.CDatabase, "SELECT UNREMS || '|' || METH FROM EMISSION WHERE CO=19 AND POL=50000"))
         Assert.NotNull(TestDb.Sql(EID.CDatabase, "SELECT EMSUP_D FROM EMISSION WHERE CO=19 AND POL=50000"))
 
         Emissions.DeleteToolStripMenuItem.PerformClick()
