@@ -3894,12 +3894,13 @@ Module GlobalFunctions
     End Sub
 
     ''' <summary>
-    ''' Accepts the modified rows of Table whose values equal their original ones: the bound boxes
-    ''' only wrote their own values back into them, so they have not changed.
+    ''' Takes back the modified rows of Table whose values read as their original ones: the bound
+    ''' boxes only wrote their own values back into them (a date without its milliseconds), so
+    ''' they have not changed, and the stored values stay for the next update.
     ''' </summary>
     Public Sub AcceptUnchangedRows(ByVal Table As DataTable)
         For Each r As DataRow In Table.Rows
-            If r.RowState = DataRowState.Modified AndAlso Table.Columns.Cast(Of DataColumn).All(Function(c) r(c, DataRowVersion.Original).ToString = r(c).ToString) Then r.AcceptChanges()
+            If r.RowState = DataRowState.Modified AndAlso Table.Columns.Cast(Of DataColumn).All(Function(c) r(c, DataRowVersion.Original).ToString = r(c).ToString) Then r.RejectChanges()
         Next
     End Sub
 

@@ -1,6 +1,7 @@
 Public Class adeEmission
     Private Sub adeEmission_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-
+        ' Mono validates every bound box on close and fails on the empty numeric ones.
+        e.Cancel = False
         If ADEAreaEmissionAll.CheckIfRecordsChanged() Then
             Dim ans As MsgBoxResult
 

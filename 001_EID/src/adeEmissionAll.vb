@@ -203,6 +203,8 @@ Public Class adeEmissionAll
     Public Function CheckIfRecordsChanged() As Boolean
         ' This commits the current edit, so a later Undo cannot revert it.
         SourceEMISSION.EndEdit()
+        ' A row the bound boxes only wrote its own values back into has not changed.
+        AcceptUnchangedRows(DtEMISSION)
         If IsNothing(DtEMISSION.GetChanges) Then
             CheckIfRecordsChanged = False
         Else

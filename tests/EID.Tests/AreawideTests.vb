@@ -210,6 +210,9 @@ Public Class AreawideTests
         Edit.Button2.PerformClick()
         Assert.Equal("3.0|2", TestDb.Sql(EID.CDatabase, "SELECT UNREMS || '|' || METH FROM EMISSION WHERE CO=19 AND POL=50000"))
         Assert.NotNull(TestDb.Sql(EID.CDatabase, "SELECT EMSUP_D FROM EMISSION WHERE CO=19 AND POL=50000"))
+        ' Saved, the window closes without a question.
+        Edit.Close()
+        Assert.False(Edit.Visible)
 
         Emissions.DeleteToolStripMenuItem.PerformClick()
         Emissions.SaveRecordToolStripMenuItem1.PerformClick()
