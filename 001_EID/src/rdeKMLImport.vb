@@ -437,8 +437,8 @@ Public Class rdeKMLImport
                 row(8) = "DD"
                 row(9) = "NAD83"
                 row(10) = "GRS80"
-                row(11) = LAT83
-                row(12) = LON83
+                row(11) = LON83
+                row(12) = LAT83
                 row(13) = X27
                 row(14) = Y27
                 row(15) = X83

@@ -193,9 +193,11 @@ Public Class ReceptorTests
             Sub(f) CType(f, EID.rdeKmlImportViewEditRec).SaveToDatabaseToolStripMenuItem.PerformClick(),
             Dialogs.Press(DialogResult.OK))
 
-        Dim Rows = TestDb.Query(EID.CDatabase, "SELECT RECID, RECNAME, LON_WGS84, UE_NAD83 FROM RECEP ORDER BY RECID").Rows
+        Dim Rows = TestDb.Query(EID.CDatabase, "SELECT RECID, RECNAME, LON_WGS84, UE_NAD83, X_USERCOORD FROM RECEP ORDER BY RECID").Rows
         Assert.Equal({"1 ELM SCHOOL", "2 OAK SCHOOL", "3 PINE SCHOOL"}, Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1)))
         Assert.InRange(CDbl(Rows(1)("UE_NAD83")), 379, 381)
+        ' Decimal degrees: X is the longitude.
+        Assert.InRange(CDbl(Rows(1)("X_USERCOORD")), -118.31, -118.29)
         Assert.Equal(3, TestDb.Count(EID.CDatabase, "RECEP WHERE CO=19 AND AB='SC' AND DIS='SC'"))
     End Sub
 
