@@ -623,8 +623,7 @@ Public Class GeoTransForm
         Select Case ConvStr
             Case "Lat and Lon"
                 ' OutputCoordSys, OutputDatum and OutputUnits are the same fields the single-point
-                ' tab reads. After a batch run, the next on-screen conversion uses this target
-                ' until ListBox2 changes again.
+                ' tab reads; the run ends by setting them back from ListBox2.
                 OutputCoordSys = "DD"
             Case "UTM"
                 OutputCoordSys = "UTM"
@@ -643,7 +642,9 @@ Public Class GeoTransForm
         Else
             ConvertCSVFile()
         End If
-
+        ' The run left the batch target and the last row's units in the single-point tab's fields.
+        ListBox1_SelectedIndexChanged(ListBox1, EventArgs.Empty)
+        ListBox2_SelectedIndexChanged(ListBox2, EventArgs.Empty)
 
     End Sub
 

@@ -58,6 +58,8 @@ Public Class GeoTransFormTests
                                     "161561.8266,-439129.5848,ta,NAD83,M", "384.6294454,3768.404621,U11,NAD83,KM"})
         Using frm As New GeoTransForm()
             frm.Show()
+            Ctl(frm, "ListBox1").SelectedItem = "UTM11/NAD83/meters"
+            Ctl(frm, "ListBox2").SelectedItem = "UTM/NAD83/kilometers"
             Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
             GetType(GeoTransForm).GetField("InputFile", flags).SetValue(frm, inFile)
             GetType(GeoTransForm).GetField("OutputFile", flags).SetValue(frm, outFile)
@@ -68,6 +70,9 @@ Public Class GeoTransFormTests
             t.Start()
             GetType(GeoTransForm).GetMethod("Button3_Click", flags).Invoke(frm, {Nothing, EventArgs.Empty})
             t.Stop()
+            ' The single-point tab keeps its own input units and output after the run.
+            Ctl(frm, "TextBox13").Text = "384629"
+            Assert.Equal("384.629", Ctl(frm, "TextBox15").Text)
         End Using
         Dim lines = File.ReadAllLines(outFile)
         Directory.Delete(dir, True)
