@@ -83,10 +83,11 @@ Public Class ExportTests
     End Sub
 
     <Fact>
-    Public Sub ProjectWithoutReceptorsExportsWithoutAskingForThem()
+    Public Sub ProjectWithoutReceptorsOrAreawideExportsWithoutAskingForThem()
         TestProject.Create()
         AddRows()
         TestDb.Sql(EID.CDatabase, "DELETE FROM RECEP")
+        TestDb.Sql(EID.CDatabase, "DELETE FROM PROCESS WHERE FACID = 0")
         Dim Frm As New EID.ExportDataToCEIDARSTraFile
         Frm.Show()
         Dim Tra As String = Path.ChangeExtension(EID.ProjectPath, ".tra")
