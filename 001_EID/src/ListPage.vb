@@ -56,6 +56,7 @@ Public Class ListPage
                 rw(5) = pos(5)
         End Select
         dt.Rows.Add(rw)
+        UpdateStatusBar()
     End Sub
 
     Private Function BuildDefaultDataTable() As DataTable

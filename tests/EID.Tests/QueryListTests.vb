@@ -68,6 +68,7 @@ Public Class QueryListTests
         For Each Facility As String In Found
             List.AddNewRecord(Facility)
         Next
+        Assert.Equal("List Count: 2", List.StatusLabel1.Text)
         Dim ListFile As String = Path.Combine(Path.GetDirectoryName(EID.ProjectPath), "near.fac")
         List.SaveListFile(ListFile)
         Assert.Equal({"FACILITY", "note about this facility list", "facid|fname|co|ab|dis|year", "1|Plant A|19|SC|SC|2020", "2|Plant B|19|SC|SC|2020"}, File.ReadAllLines(ListFile))
