@@ -466,6 +466,7 @@ Tryagian:
                 End If
                 rdr.Close()
                 ImportList(Openfile.FileName, "|"c)
+                UpdateStatusBar()
             End If
         End If
     End Sub
