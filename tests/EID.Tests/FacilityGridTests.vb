@@ -149,12 +149,8 @@ Public Class FacilityGridTests
     Public Sub ADuplicatedReleaseGetsItsOwnGeoidAndTime()
         Facility()
         TestDb.Sql(EID.CDatabase, "INSERT INTO STACK (CO, FACID, AB, DIS, YEAR, STK, STACKNAME, GEOID_stk, stku_d) VALUES (19, 1, 'SC', 'SC', 2019, 1, 'Boiler', '2019_19_SC_SC_1_1', #2001-01-01#)")
-        Dim Explorer As New EID.FacilityExplorer
-        Explorer.Show()
-        Dim fde As New EID.FacDataEntry
-        fde.SetAlphaRecord2("1", "", "19", "SC", "SC", "2019")
-        fde.SetNewRecord(False)
-        fde.Show()
+        Dim Explorer As EID.FacilityExplorer = Nothing
+        Dim fde = PriorityTests.OpenFacility(Explorer)
         fde.ReleaseDataBind()
         fde.DataGridView1.Rows(0).Selected = True
         fde.DuplicateRelease(1, 2)

@@ -4,6 +4,17 @@
 ''' </summary>
 Public Class PriorityTests
 
+    ''' <summary>Facility 1 / 19 / SC / SC / 2019 opened as the Facility Explorer's Edit opens it, the explorer given back in Explorer.</summary>
+    Friend Shared Function OpenFacility(ByRef Explorer As EID.FacilityExplorer) As EID.FacDataEntry
+        Explorer = New EID.FacilityExplorer
+        Explorer.Show()
+        Dim fde As New EID.FacDataEntry
+        fde.SetAlphaRecord2("1", "", "19", "SC", "SC", "2019")
+        fde.SetNewRecord(False)
+        fde.Show()
+        Return fde
+    End Function
+
     <Fact>
     Public Sub OtherFactorSavedWithTheFacilityChangesItsScore()
         TestProject.Create()
@@ -12,13 +23,8 @@ Public Class PriorityTests
                                    "EMISSION (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL, EMS) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 71432, 100)"}
             TestDb.Sql(EID.CDatabase, "INSERT INTO " & Row)
         Next
-        ' Opened as the Facility Explorer's Edit opens it.
-        Dim Explorer As New EID.FacilityExplorer
-        Explorer.Show()
-        Dim fde As New EID.FacDataEntry
-        fde.SetAlphaRecord2("1", "", "19", "SC", "SC", "2019")
-        fde.SetNewRecord(False)
-        fde.Show()
+        Dim Explorer As EID.FacilityExplorer = Nothing
+        Dim fde = OpenFacility(Explorer)
         fde.TreeView1.SelectedNode = fde.TreeView1.Nodes(8)
         fde.chkDPA.Checked = False : fde.chkSchema.Checked = True
         Dim opf As New EID.OtherPriorityFactors
@@ -46,12 +52,8 @@ Public Class PriorityTests
         Next
         TestDb.Sql(EID.CDatabase, "INSERT INTO RECEP (RECID, CO, AB, DIS, RECNAME, X_TA83, Y_TA83) VALUES (7, 19, 'SC', 'SC', 'School', 161861.83, -439129.58)")
         TestDb.Sql(EID.CDatabase, "INSERT INTO STACK (CO, FACID, AB, DIS, YEAR, STK) VALUES (19, 1, 'SC', 'SC', 2019, 1)")
-        Dim Explorer As New EID.FacilityExplorer
-        Explorer.Show()
-        Dim fde As New EID.FacDataEntry
-        fde.SetAlphaRecord2("1", "", "19", "SC", "SC", "2019")
-        fde.SetNewRecord(False)
-        fde.Show()
+        Dim Explorer As EID.FacilityExplorer = Nothing
+        Dim fde = OpenFacility(Explorer)
         ' The stack at the origin, entered in the release window as NAD83 latitude and longitude.
         Dim Release As New EID.fdeReleaseSub
         Release.SetAlphaRecord("1", "19", "SC", "SC", "2019", "1")
