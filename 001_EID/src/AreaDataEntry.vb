@@ -50,6 +50,8 @@ Public Class AreaDataEntry
     Private Sub AreaDataEntry_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' Mono validates every bound box on close and fails on the empty numeric ones.
         e.Cancel = False
+        ' Mono pushes a binding only when its box validates, so an edit still in its box is pushed here.
+        PushBoundValues(SourcePROCESS)
         If CheckIfRecordsChanged() = True Then
             Dim result As MsgBoxResult = MsgBox("Would you like to save your changes?", MsgBoxStyle.YesNoCancel, "Save Changes")
             If result = MsgBoxResult.Yes Then
@@ -68,6 +70,14 @@ Public Class AreaDataEntry
             AAreawideExplorer.SearchDatabase()
         End If
         LoadProjectTreeview()
+    End Sub
+
+    ''' <summary>
+    ''' SourcePROCESS is Shared: a closed window's grid would follow the next window's load and
+    ''' write its own current row into the Shared key, so it is unbound.
+    ''' </summary>
+    Private Sub AreaDataEntry_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        DataGridView1.DataSource = Nothing
     End Sub
 
     ''' <summary>

@@ -3891,6 +3891,17 @@ Module GlobalFunctions
     ''' </summary>
     Public Sub PushBoundValues(ByVal Source As BindingSource)
         For Each b As Binding In Source.CurrencyManager.Bindings : Try : b.WriteValue() : Catch : End Try : Next
+        If TypeOf Source.Current Is DataRowView Then BlankEmptyDates(CType(Source.Current, DataRowView).Row)
+    End Sub
+
+    ''' <summary>
+    ''' Mono parses an empty box bound to a date as DateTime.MinValue; an empty box is a blank date.
+    ''' </summary>
+    Private Sub BlankEmptyDates(ByVal Row As DataRow)
+        If Row.RowState = DataRowState.Deleted Then Exit Sub
+        For Each c As DataColumn In Row.Table.Columns
+            If Row(c).Equals(Date.MinValue) Then Row(c) = DBNull.Value
+        Next
     End Sub
 
     ''' <summary>
@@ -3900,6 +3911,7 @@ Module GlobalFunctions
     ''' </summary>
     Public Sub AcceptUnchangedRows(ByVal Table As DataTable)
         For Each r As DataRow In Table.Rows
+            BlankEmptyDates(r)
             If r.RowState = DataRowState.Modified AndAlso Table.Columns.Cast(Of DataColumn).All(Function(c) r(c, DataRowVersion.Original).ToString = r(c).ToString) Then r.RejectChanges()
         Next
     End Sub

@@ -42,6 +42,8 @@ Public Class adeEmissionAll
     ''' Yes saves and closes, No closes and discards the changes, Cancel keeps the form open.
     ''' </summary>
     Private Sub adeEmissionAll_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' Mono validates every bound box on close and fails on the empty numeric ones.
+        e.Cancel = False
         If CheckIfRecordsChanged() Then
             Dim Response As MsgBoxResult
             Response = MsgBox("Would you like to save your changes?", MsgBoxStyle.YesNoCancel, "Save Changes")

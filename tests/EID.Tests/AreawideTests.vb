@@ -150,6 +150,40 @@ Public Class AreawideTests
     End Sub
 
     <Fact>
+    Public Sub WindowsCloseOverEmptyBoxesAndAskForAnEditLeftInItsBox()
+        Dim Entry As EID.AreaDataEntry = NewDataEntry(NewExplorer())
+        Dim Emissions As New EID.adeEmissionAll
+        Emissions.SetPROID(EID.AreaDataEntry.CO, EID.AreaDataEntry.AB, EID.AreaDataEntry.DIS, EID.AreaDataEntry.PROID, EID.AreaDataEntry.YEAR)
+        Emissions.Show()
+        ' Closing validates every box, as here; the empty date boxes are no change.
+        Emissions.ValidateChildren()
+        Assert.False(Emissions.CheckIfRecordsChanged())
+        Emissions.Close()
+        Assert.False(Emissions.Visible)
+
+        Entry.txtPRDESC.Focus()
+        Entry.txtPRDESC.Text = "VAPOR DEGREASING"
+        Dialogs.Answer(Sub() Entry.Close(), Dialogs.Press(Windows.Forms.DialogResult.Yes))
+        Assert.Equal("VAPOR DEGREASING", TestDb.Sql(EID.CDatabase, "SELECT PRDESC FROM PROCESS WHERE CO=19"))
+        Assert.Equal(1L, TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM PROCESS WHERE CO=19 AND PRUP IS NULL"))
+    End Sub
+
+    <Fact>
+    Public Sub EditRecordAfterTheExplorerRefreshesOpensTheSelectedSource()
+        Dim Explorer As EID.AreawideExplorer = NewExplorer()
+        Dim Shown As String = ""
+        For Each Row As Integer In {0, 1}
+            Explorer.DataGridView1.CurrentCell = Explorer.DataGridView1.Rows(Row).Cells(0)
+            Dialogs.Answer(Sub() Explorer.ToolStripButton2.PerformClick(),
+                Sub(f)
+                    Shown &= CType(f, EID.AreaDataEntry).txtPRDESC.Text & "|"
+                    f.Close()
+                End Sub)
+        Next
+        Assert.Equal("DEGREASING|WOOD STOVES|", Shown)
+    End Sub
+
+    <Fact>
     Public Sub NewSourceTakesItsKeyFromTheDialogAndTheSavedDefaults()
         Dim Entry As EID.AreaDataEntry = NewDataEntry(NewExplorer())
         Dim Settings As New EID.adeSettings
