@@ -539,6 +539,9 @@ Partial Public Class FacDataEntry
         ' opened beforehand, so Fill leaves it open.
         DaFAC.Fill(DtFAC)
 
+        ' SourceFAC is Shared and still holds the last window's position, which may lie past
+        ' the end of this list.
+        SourceFAC.Position = 0
         SourceFAC.DataSource = DtFAC
 
         'Debug datatable fields

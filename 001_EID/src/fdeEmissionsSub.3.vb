@@ -145,6 +145,7 @@ Partial Public Class fdeEmissionsSub
         initialSaveEMISSIONData()
         SourceEMISSION.MoveLast()
         UPDATEStatusbar()
+        UpdateEmsCalc()
         GlobalForms.FDEFacDataEntry.EmsDataBind()
         GlobalForms.FDEFacDataEntry.UpdateTreeView1()
     End Sub

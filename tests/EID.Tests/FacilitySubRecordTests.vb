@@ -139,6 +139,29 @@ Public Class FacilitySubRecordTests
     End Sub
 
     <Fact>
+    Public Sub TheEmissionWindowOffersTheCounterpartOfTheAddedPollutant()
+        Dim fde = Facility()
+        TestDb.Sql(EID.CDatabase, "INSERT INTO DEVICE (CO, FACID, AB, DIS, YEAR, DEV) VALUES (19, 1, 'SC', 'SC', 2019, 5)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO PROCESS (CO, FACID, AB, DIS, YEAR, DEV, PROID) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO EMISSION (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL, EMS) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 7439921, 20)")
+        ' The Toxics node of the tree, as the user opens it before the emission window.
+        fde.TreeView1.SelectedNode = fde.TreeView1.Nodes(5).Nodes(0).Nodes(0).Nodes(0)
+        Dim es As New EID.fdeEmissionsSub
+        es.SetPolType("T")
+        es.SetAlphaRecord("1", "19", "SC", "SC", "2019", "5", "1", "7439921")
+        es.Show()
+        Dialogs.Answer(Sub() es.AddToolStripMenuItem.PerformClick(),
+                       Sub(f)
+                           Dim nr = CType(f, EID.fdeNewEmissionRecord)
+                           nr.TextBox1.Text = "7664417"
+                           nr.ComboBox2.SelectedIndex = nr.ComboBox2.FindStringExact("1")
+                           nr.Button1.PerformClick()
+                       End Sub)
+        Assert.Equal("7664417|Create Criteria Record for Ammonia", es.txtPOL.Text & "|" & es.Button16.Text)
+        es.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub SupplementalRecordIsAdded()
         Facility()
         Dim sup As New EID.fdeSupplementalSub

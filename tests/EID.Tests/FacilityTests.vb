@@ -230,6 +230,21 @@ Public Class FacilityTests
     End Sub
 
     <Fact>
+    Public Sub EditOpensTheFacilityAfterTheListShrankBelowTheLastRecordsPosition()
+        Dim Explorer = SixFacilities()
+        OpenFacility("6").CloseToolStripMenuItem.PerformClick()
+        Explorer.ToolStripTextBox1.Text = "ACME"
+        Explorer.SearchDatabase()
+        Dim Shown As String = ""
+        Dialogs.Answer(Sub() Explorer.ToolStripButton2.PerformClick(),
+                       Sub(f)
+                           Shown = CType(f, EID.FacDataEntry).txtFACID.Text
+                           CType(f, EID.FacDataEntry).CloseToolStripMenuItem.PerformClick()
+                       End Sub)
+        Assert.Equal("1", Shown)
+    End Sub
+
+    <Fact>
     Public Sub CopyWithMoreOptionsLeavesOutUncheckedProcesses()
         Dim Explorer = SixFacilities()
         Explorer.DataGridView1.CurrentCell = Explorer.DataGridView1.Rows(0).Cells(0)
