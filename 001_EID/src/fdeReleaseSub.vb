@@ -87,6 +87,12 @@ Public Class fdeReleaseSub
         e.Value = If(i < 0, CObj(DBNull.Value), DatumCodes(i))
     End Sub
 
+    ' A blank box selects no item (Mono keeps the last record's), so a pick of that item still changes the index; Mono
+    ' raises no TextChanged for an item the box showed before, so the pick is written here.
+    Private Sub Combo_Changed(sender As Object, e As EventArgs) Handles ComboBox1.TextChanged, ComboBox2.TextChanged, ComboBox4.TextChanged, ComboBox1.SelectedIndexChanged, ComboBox2.SelectedIndexChanged, ComboBox4.SelectedIndexChanged
+        If sender.Text = "" Then sender.SelectedIndex = -1 Else For Each b As Binding In sender.DataBindings : b.WriteValue() : Next
+    End Sub
+
     Private Sub GetRecordPosition()
         For i As Integer = 0 To SourceSTACK.Count - 1
             If CStr(SourceSTACK.Item(i)("STK")) = CStr(STK) Then SourceSTACK.Position = i

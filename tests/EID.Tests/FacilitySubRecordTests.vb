@@ -50,6 +50,15 @@ Public Class FacilitySubRecordTests
         ' Teale Albers NAD83 metres, as an import stores them (Find Nearest Receptor reads them).
         Dim TA83 As DataRow = TestDb.Query(EID.CDatabase, "SELECT XSTK_TA83, YSTK_TA83 FROM STACK WHERE " & Keys & " AND STK=3").Rows(0)
         Assert.Equal({161562.0, -439130.0}, {Math.Round(CDbl(TA83(0))), Math.Round(CDbl(TA83(1)))})
+        ' A release added next, given by mouse the items the last one had (a pick sets the index).
+        Dialogs.Answer(Sub() sub1.AddToolStripMenuItem.PerformClick(), Sub(f)
+                                                                           CType(f, EID.fdeNewRelease).TextBox1.Text = "4"
+                                                                           CType(f, EID.fdeNewRelease).Button1.PerformClick()
+                                                                       End Sub)
+        sub1.ComboBox4.SelectedIndex = 0 : sub1.ComboBox1.SelectedIndex = 2 : sub1.ComboBox2.SelectedIndex = 1
+        sub1.txtX_USERCOORD.Text = "-118.25" : sub1.txtY_USERCOORD.Text = "34.05"
+        sub1.SaveAndConvert()
+        Assert.Equal("DD|WGS84|11|161562", TestDb.Sql(EID.CDatabase, "SELECT COORD_SYS & '|' & DATUM & '|' & UTMZONE & '|' & ROUND(XSTK_TA83) FROM STACK WHERE " & Keys & " AND STK=4"))
         ' The NAD27 boxes are stored nowhere: the other record shows none.
         sub1.PreviousToolStripMenuItem.PerformClick()
         Assert.Equal("", sub1.TextBox8.Text)
