@@ -548,11 +548,15 @@ Tryagian:
     Public Sub DeleteRows()
         Dim Answer As MsgBoxResult = MsgBox("You are about to delete " & DataGridView1.SelectedRows.Count & " records.  Are you sure you want to proceed?", MsgBoxStyle.YesNo, "Warning")
         If Answer = MsgBoxResult.Yes Then
-            ' Loops backwards because removing a row shrinks SelectedRows. Removing a bound grid
-            ' row also removes its record from dt.
-            For i As Integer = DataGridView1.SelectedRows.Count - 1 To 0 Step -1
-                DataGridView1.Rows.Remove(DataGridView1.SelectedRows(i))
+            ' The selected rows are taken into a list first, because removing a row changes the
+            ' selection. Each row's record is deleted from dt, which the grid follows: under Mono,
+            ' Rows.Remove on a bound grid drops its last row and leaves dt as it is.
+            For Each Row As DataGridViewRow In DataGridView1.SelectedRows.Cast(Of DataGridViewRow).ToList()
+                CType(Row.DataBoundItem, DataRowView).Delete()
             Next
+            ' Mono leaves Source.Position a row past the grid's current row, and Move Up/Down, which
+            ' rebind, would move that row; the two are set in step again.
+            Source.Position = DataGridView1.Rows.IndexOf(DataGridView1.CurrentRow)
             StatusLabel1.Text = "Number of Records: " & DataGridView1.RowCount
         End If
     End Sub

@@ -20,6 +20,11 @@ Public Class QueryListTests
         Query.ToolStripButton3.PerformClick()
         Assert.Equal(2, Query.DataGridView1.RowCount)
         Assert.Equal("Plant B", Query.DataGridView1.Rows(1).Cells(1).Value)
+        Query.DataGridView1.Rows(0).Selected = True
+        Dialogs.Answer(Sub() PressDelete(Query.DataGridView1), Press(DialogResult.Yes))
+        Dim Csv As String = Path.Combine(Path.GetDirectoryName(EID.ProjectPath), "b.csv")
+        Query.WriteCSVFile(Query.DataGridView1, Csv)
+        Assert.Equal({"FACID,FNAME", "2,Plant B"}, File.ReadAllLines(Csv))
 
         Dim QueryFile As String = Path.Combine(Path.GetDirectoryName(EID.ProjectPath), "facilities.qry")
         Query.SaveListFile(QueryFile)
@@ -73,6 +78,47 @@ Public Class QueryListTests
         List.SaveListFile(ListFile)
         Assert.Equal({"FACILITY", "note about this facility list", "facid|fname|co|ab|dis|year", "1|Plant A|19|SC|SC|2020", "2|Plant B|19|SC|SC|2020"}, File.ReadAllLines(ListFile))
     End Sub
+
+    Private Sub PressDelete(ByVal Grid As DataGridView)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grid, {New KeyEventArgs(Keys.Delete)})
+    End Sub
+
+    <Fact>
+    Public Sub ListDeleteRemovesTheSelectedRowsFromTheSavedList()
+        TestProject.Create()
+        Dim ListFile As String = Path.Combine(Path.GetDirectoryName(EID.ProjectPath), "p1.pol")
+        File.WriteAllLines(ListFile, {"POLLUTANT", "note about this pollutant list", "pol|poln|polabbrev", "7446095|Sulfur Oxides|SOX", "42101|Carbon Monoxide|CO", "42603|Nitrogen Oxides|NOX", "71432|Benzene|Benzene"})
+        Dim List As New EID.ListPage
+        List.SetListName(ListFile)
+        List.SetListType("POL")
+        List.Show()
+        List.DataGridView1.CurrentCell = List.DataGridView1.Rows(0).Cells(0)
+        List.DataGridView1.Rows(2).Selected = True
+        Dialogs.Answer(Sub() List.DeleteToolStripMenuItem.PerformClick(), Press(DialogResult.Yes))
+        ' Move Down then moves the row left selected, CO.
+        List.ToolStripButton6.PerformClick()
+        List.SaveToolStripMenuItem.PerformClick()
+        Assert.Equal({"71432|Benzene|Benzene", "42101|Carbon Monoxide|CO"}, File.ReadAllLines(ListFile).Skip(3))
+    End Sub
+
+    <Fact>
+    Public Sub SqlViewerDeleteKeyRemovesTheSelectedRows()
+        TestProject.Create()
+        AddFacility(1, "Plant A", "DD", -118.25, 34.05)
+        AddFacility(2, "Plant B", "DD", -118.2, 34.0)
+        TestDb.Sql(EID.CDatabase, "INSERT INTO QUERIES VALUES ('All', 'every facility', 'SELECT FACID, FNAME FROM FACILITY ORDER BY FACID', 0)")
+        Dim Viewer As New EID.SQLMDI
+        Viewer.Show()
+        Viewer.MdiChildren.OfType(Of EID.SQLBrowser).Single().ToolStripButton3.PerformClick()
+        Dim Result = Viewer.MdiChildren.OfType(Of EID.SQLWindow).Single()
+        Result.DataGridView1.Rows(0).Selected = True
+        Dialogs.Answer(Sub() PressDelete(Result.DataGridView1), Press(DialogResult.Yes))
+        Dim Csv As String = Path.Combine(Path.GetDirectoryName(EID.ProjectPath), "b.csv")
+        Dialogs.Answer(Sub() Result.ToolStripButton1.PerformClick(), PickFile(Csv))
+        Assert.Equal({"FACID,FNAME", "2,Plant B"}, File.ReadAllLines(Csv))
+        Viewer.Close()
+    End Sub
+
     <Fact>
     Public Sub FieldNamesOfEachTableAreListed()
         TestProject.Create()
