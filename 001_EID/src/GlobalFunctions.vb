@@ -3895,6 +3895,17 @@ Module GlobalFunctions
     End Sub
 
     ''' <summary>
+    ''' Deletes the records of a bound grid's selected rows, which the grid follows: under Mono,
+    ''' Rows.Remove on a bound grid drops its last row and leaves the records as they are. The
+    ''' rows are taken into a list first, because each delete changes the selection.
+    ''' </summary>
+    Public Sub DeleteSelectedRows(ByVal Grid As DataGridView)
+        For Each Row As DataGridViewRow In Grid.SelectedRows.Cast(Of DataGridViewRow).ToList()
+            CType(Row.DataBoundItem, DataRowView).Delete()
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Mono parses an empty box bound to a date as DateTime.MinValue; an empty box is a blank date.
     ''' </summary>
     Private Sub BlankEmptyDates(ByVal Row As DataRow)

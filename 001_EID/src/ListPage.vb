@@ -548,12 +548,7 @@ Tryagian:
     Public Sub DeleteRows()
         Dim Answer As MsgBoxResult = MsgBox("You are about to delete " & DataGridView1.SelectedRows.Count & " records.  Are you sure you want to proceed?", MsgBoxStyle.YesNo, "Warning")
         If Answer = MsgBoxResult.Yes Then
-            ' The selected rows are taken into a list first, because removing a row changes the
-            ' selection. Each row's record is deleted from dt, which the grid follows: under Mono,
-            ' Rows.Remove on a bound grid drops its last row and leaves dt as it is.
-            For Each Row As DataGridViewRow In DataGridView1.SelectedRows.Cast(Of DataGridViewRow).ToList()
-                CType(Row.DataBoundItem, DataRowView).Delete()
-            Next
+            DeleteSelectedRows(DataGridView1)
             ' Mono leaves Source.Position a row past the grid's current row, and Move Up/Down, which
             ' rebind, would move that row; the two are set in step again.
             Source.Position = DataGridView1.Rows.IndexOf(DataGridView1.CurrentRow)

@@ -319,12 +319,7 @@ QueryAgain:
     Private Sub DataGridView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridView1.KeyDown
         If e.KeyCode = Keys.Delete Then
             If MsgBox("You are about to delete " & DataGridView1.SelectedRows.Count & " records.  This will not delete the records in the database.  Are you sure you want to proceed?", MsgBoxStyle.YesNo, "Warning") = MsgBoxResult.Yes Then
-                ' The selected rows are taken into a list first, because each delete changes the
-                ' selection. Each row's data item is deleted, which the grid follows: under Mono,
-                ' Rows.Remove on a bound grid drops its last row instead.
-                For Each Row As DataGridViewRow In DataGridView1.SelectedRows.Cast(Of DataGridViewRow).ToList()
-                    CType(Row.DataBoundItem, DataRowView).Delete()
-                Next
+                DeleteSelectedRows(DataGridView1)
 
                 StatusLabel1.Text = "Number of Records: " & DataGridView1.RowCount
             End If

@@ -87,10 +87,18 @@ Public Class fdeReleaseSub
         e.Value = If(i < 0, CObj(DBNull.Value), DatumCodes(i))
     End Sub
 
-    ' A blank box selects no item (Mono keeps the last record's), so a pick of that item still changes the index; Mono
-    ' raises no TextChanged for an item the box showed before, so the pick is written here.
+    ''' <summary>
+    ''' Mono keeps the last record's item selected in a box whose value is blank, and raises no
+    ''' TextChanged for an item the box showed before, so a pick of that item would not reach the
+    ''' record. A blank box selects no item, and a pick is written to the record here.
+    ''' </summary>
     Private Sub Combo_Changed(sender As Object, e As EventArgs) Handles ComboBox1.TextChanged, ComboBox2.TextChanged, ComboBox4.TextChanged, ComboBox1.SelectedIndexChanged, ComboBox2.SelectedIndexChanged, ComboBox4.SelectedIndexChanged
-        If sender.Text = "" Then sender.SelectedIndex = -1 Else For Each b As Binding In sender.DataBindings : b.WriteValue() : Next
+        Dim Box As ComboBox = CType(sender, ComboBox)
+        If Box.Text = "" Then
+            Box.SelectedIndex = -1
+        Else
+            For Each b As Binding In Box.DataBindings : b.WriteValue() : Next
+        End If
     End Sub
 
     Private Sub GetRecordPosition()
