@@ -504,6 +504,8 @@ Partial Public Class FacDataEntry
         drv(13) = GEOID
         drv(14) = GEOID & STK
         drv(41) = dt
+        ' Mono leaves the position on the first row after AddNew, and EndEdit commits only the current row.
+        bsRELManSrc.MoveLast()
         bsRELManSrc.EndEdit()
 
         Using cn As OleDbConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase)

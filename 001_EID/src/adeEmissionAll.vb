@@ -44,6 +44,8 @@ Public Class adeEmissionAll
     Private Sub adeEmissionAll_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' Mono validates every bound box on close and fails on the empty numeric ones.
         e.Cancel = False
+        ' Mono pushes a binding only when its box validates, so an edit still in its box is pushed here.
+        PushBoundValues(SourceEMISSION)
         If CheckIfRecordsChanged() Then
             Dim Response As MsgBoxResult
             Response = MsgBox("Would you like to save your changes?", MsgBoxStyle.YesNoCancel, "Save Changes")

@@ -1,7 +1,9 @@
 Public Class adeNoRecordEmission
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        GlobalForms.ADEAreaEmissionAll.Close()
+        ' The close is posted, because Mono ignores Close on a form whose Load shows this notice
+        ' and that is not shown yet.
+        GlobalForms.ADEAreaEmissionAll.BeginInvoke(New MethodInvoker(AddressOf GlobalForms.ADEAreaEmissionAll.Close))
         Me.Close()
     End Sub
 

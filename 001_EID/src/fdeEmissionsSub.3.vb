@@ -514,6 +514,8 @@ Partial Public Class fdeEmissionsSub
         Dim eButtonSelected As MsgBoxResult
         ' Mono validates every bound box on close and fails on the empty numeric ones.
         e.Cancel = False
+        ' Mono pushes a binding only when its box validates, so an edit still in its box is pushed here.
+        PushBoundValues(SourceEMISSION)
 
         If txtEMS.Text = "" Then
             MsgBox("Annual emissions must be submitted before saving. Please submit a value of 0 or more.", MsgBoxStyle.Exclamation, "Annual emissions")

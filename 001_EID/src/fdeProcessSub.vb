@@ -288,6 +288,8 @@ Public Class fdeProcessSub
     Private Sub fdeProcessSub_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Mono validates every bound box on close and fails on the empty numeric ones.
         e.Cancel = False
+        ' Mono pushes a binding only when its box validates, so an edit still in its box is pushed here.
+        PushBoundValues(SourcePROCESS)
 
         ' Cancel is set, but the method still goes on to the save prompt. SavePROCESSData also
         ' refuses an empty SIC or SCC, so the form cannot close while either is empty.

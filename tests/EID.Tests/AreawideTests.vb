@@ -161,6 +161,19 @@ Public Class AreawideTests
         Emissions.Close()
         Assert.False(Emissions.Visible)
 
+        ' An empty number box ahead of the edited one fails the close-time validation.
+        TestDb.Sql(EID.CDatabase, "UPDATE EMISSION SET UNREMS=NULL WHERE CO=19")
+        Dialogs.Answer(Sub() Entry.Button2.PerformClick(),
+            Sub(f)
+                With CType(f, EID.adeEmissionAll)
+                    .SplitViewToolStripMenuItem.PerformClick()
+                    .txtEMREL.Focus()
+                    .txtEMREL.Text = "2"
+                    .Close()
+                End With
+            End Sub, Dialogs.Press(Windows.Forms.DialogResult.Yes))
+        Assert.Equal("2", TestDb.Sql(EID.CDatabase, "SELECT EMREL FROM EMISSION WHERE CO=19").ToString)
+
         Entry.txtPRDESC.Focus()
         Entry.txtPRDESC.Text = "VAPOR DEGREASING"
         Dialogs.Answer(Sub() Entry.Close(), Dialogs.Press(Windows.Forms.DialogResult.Yes))
@@ -181,6 +194,41 @@ Public Class AreawideTests
                 End Sub)
         Next
         Assert.Equal("DEGREASING|WOOD STOVES|", Shown)
+    End Sub
+
+    ''' <summary>
+    ''' Presses a "no records" notice's Exit, and tells whether the window it speaks of is still
+    ''' open a moment later (then closing it, so the test goes on).
+    ''' </summary>
+    Private Shared Function ExitLeavesOpen(ExitButton As Windows.Forms.Button, Window As Func(Of Windows.Forms.Form)) As Func(Of Boolean)
+        Dim StayedOpen As Boolean = False
+        Dim Later As New Windows.Forms.Timer With {.Interval = 1000}
+        AddHandler Later.Tick, Sub()
+                                   Later.Stop()
+                                   StayedOpen = Window().Visible
+                                   If StayedOpen Then Window().Close()
+                               End Sub
+        Later.Start()
+        ExitButton.PerformClick()
+        Return Function() StayedOpen
+    End Function
+
+    <Fact>
+    Public Sub ExitInTheNoRecordsNoticesClosesTheEmptyWindow()
+        Dim Explorer As EID.AreawideExplorer = NewExplorer()
+        TestDb.Sql(EID.CDatabase, "DELETE FROM EMISSION WHERE CO=19")
+        Dim Entry As EID.AreaDataEntry = NewDataEntry(Explorer)
+        Dim EmissionsLeft As Func(Of Boolean) = Nothing
+        Dialogs.Answer(Sub() Entry.Button2.PerformClick(), Sub(f) EmissionsLeft = ExitLeavesOpen(CType(f, EID.adeNoRecordEmission).Button2, Function() EID.ADEAreaEmissionAll))
+        Assert.False(EmissionsLeft())
+        Entry.Close()
+
+        TestDb.Sql(EID.CDatabase, "DELETE FROM PROCESS")
+        Dim AreaLeft As Func(Of Boolean) = Nothing
+        Dialogs.Answer(Sub() Explorer.ToolStripButton8.PerformClick(),
+            Sub(f) CType(f, EID.adeNewAreaRecord).Close(),
+            Sub(f) AreaLeft = ExitLeavesOpen(CType(f, EID.adeNoRecordArea).Button2, Function() EID.ADEAreaDataEntry))
+        Assert.False(AreaLeft())
     End Sub
 
     <Fact>

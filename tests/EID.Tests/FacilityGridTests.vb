@@ -160,6 +160,29 @@ Public Class FacilityGridTests
     End Sub
 
     <Fact>
+    Public Sub AddReleaseWritesTheNewReleaseAndOpensItsWindowOnIt()
+        Facility()
+        TestDb.Sql(EID.CDatabase, "INSERT INTO STACK (CO, FACID, AB, DIS, YEAR, STK) VALUES (19, 1, 'SC', 'SC', 2019, 1)")
+        Dim Explorer As EID.FacilityExplorer = Nothing
+        Dim fde = PriorityTests.OpenFacility(Explorer)
+        Dim Shown As String = ""
+        For Each STK As String In {"2", "5"}
+            Dialogs.Answer(Sub() fde.ToolStripMenuItem1.PerformClick(),
+                Sub(f)
+                    CType(f, EID.fdeNewRelease).TextBox1.Text = STK
+                    CType(f, EID.fdeNewRelease).Button1.PerformClick()
+                End Sub,
+                Sub(f)
+                    Shown &= CType(f, EID.fdeReleaseSub).StatusLabel1.Text & "|"
+                    f.Close()
+                End Sub)
+        Next
+        Assert.Equal("Record 2 of 2|Record 3 of 3|", Shown)
+        Assert.Equal(2, TestDb.Count(EID.CDatabase, "STACK WHERE STACKNAME='NEW RELEASE' AND STK IN (2, 5)"))
+        fde.Dispose() : Explorer.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub EditFormsOpenedByDoubleClickHaveNothingToSaveWhenUnchanged()
         Facility()
         TestDb.Sql(EID.CDatabase, "INSERT INTO STACK (CO, FACID, AB, DIS, YEAR, STK) VALUES (19, 1, 'SC', 'SC', 2019, 1)")

@@ -130,6 +130,31 @@ Public Class FacilitySubRecordTests
     End Sub
 
     <Fact>
+    Public Sub ProcessAndEmissionWindowsAskForAnEditLeftInItsBoxOnClose()
+        Dim fde = Facility()
+        TestDb.Sql(EID.CDatabase, "INSERT INTO DEVICE (CO, FACID, AB, DIS, YEAR, DEV) VALUES (19, 1, 'SC', 'SC', 2019, 5)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO PROCESS (CO, FACID, AB, DIS, YEAR, DEV, PROID, SIC, SCC) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 2911, 10200401)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO EMISSION (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 71432)")
+        Dim ps As New EID.fdeProcessSub
+        ps.SetAlphaRecord("1", "19", "SC", "SC", "2019", "5", "1")
+        ps.Show()
+        ps.txtPRDESC.Focus()
+        ps.txtPRDESC.Text = "HEATER"
+        Dialogs.Answer(Sub() ps.Close(), Dialogs.Press(DialogResult.Yes), Dialogs.Press(DialogResult.OK))
+        Assert.Equal("HEATER", TestDb.Sql(EID.CDatabase, "SELECT PRDESC FROM PROCESS"))
+
+        fde.TreeView1.SelectedNode = fde.TreeView1.Nodes(5).Nodes(0).Nodes(0).Nodes(0)
+        Dim es As New EID.fdeEmissionsSub
+        es.SetPolType("T")
+        es.SetAlphaRecord("1", "19", "SC", "SC", "2019", "5", "1", "71432")
+        es.Show()
+        es.txtEMS.Focus()
+        es.txtEMS.Text = "5"
+        Dialogs.Answer(Sub() es.Close(), Dialogs.Press(DialogResult.Yes))
+        Assert.Equal(5.0, CDbl(TestDb.Sql(EID.CDatabase, "SELECT EMS FROM EMISSION")))
+    End Sub
+
+    <Fact>
     Public Sub ToxicsPanelListsAndSavesToxicEmissions()
         Facility()
         TestDb.Sql(EID.CDatabase, "INSERT INTO EMISSION (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL, TempName, TempCategory, EMS) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 71432, 'Benzene', 'Toxics', 1)")
