@@ -367,6 +367,7 @@ Public Class AreaDataEntry
     End Sub
 
     Private Sub DeleteRecordToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeleteRecordToolStripMenuItem.Click
+        If DataGridView1.CurrentRow Is Nothing Then Exit Sub
         Dim RowIndex As Integer = DataGridView1.CurrentRow.Index
         DeleteProcess(DataGridView1.Item(4, RowIndex).Value, DataGridView1.Item(5, RowIndex).Value)
         If SourcePROCESS.Count = 0 Then
