@@ -10,8 +10,8 @@ Public Class AreaFilter
     End Sub
 
     Public Sub PopulateYear()
-        Dim OleDbDataReader As OleDbDataReader
-        Dim OleDbConnection1 As OleDbConnection
+        Dim OleDbDataReader As OleDbDataReader = Nothing
+        Dim OleDbConnection1 As OleDbConnection = Nothing
         Dim OleDbCommand2 As OleDbCommand
         Try
             OleDbConnection1 = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
@@ -31,6 +31,9 @@ Public Class AreaFilter
             ComboBox1.SelectedIndex = 0
             OleDbDataReader.Close()
         Catch ex As Exception
+        Finally
+            If Not OleDbDataReader Is Nothing Then OleDbDataReader.Close()
+            If Not OleDbConnection1 Is Nothing Then OleDbConnection1.Dispose()
         End Try
     End Sub
     Public Sub PopulateFilterWindow()
