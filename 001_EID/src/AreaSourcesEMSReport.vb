@@ -64,6 +64,8 @@ Public Class AreaSourcesEMSReport
 
             Loop
             dtrEMS.Close()
+            conEMS.Close()
+            conCEIDARS.Close()
 
             ' Both combo boxes start on the first year, which the create handler rejects for a
             ' comparison until one of them is changed.
@@ -170,11 +172,11 @@ Public Class AreaSourcesEMSReport
     End Function
     Private Sub DoEmissionReport()
 
-        Dim stReport As StreamWriter
+        Dim stReport As StreamWriter = Nothing
 
         Dim strSQL As String = ""
 
-        Dim dtrEMS As OleDbDataReader
+        Dim dtrEMS As OleDbDataReader = Nothing
         Dim cmdEMS As OleDbCommand
         Dim conEMS As OleDbConnection
 
@@ -526,7 +528,7 @@ Public Class AreaSourcesEMSReport
                     Do While dtrEMS.Read = True
                         strCSV = ""
                         For X = 0 To dtrEMS.VisibleFieldCount - 1
-                            strCSV &= """" & dtrEMS(X).ToString & ""","
+                            strCSV &= """" & dtrEMS(X).ToString.Replace("""", """""") & ""","
                         Next
                         strCSV = strCSV.TrimEnd(CChar(","))
                         stReport.WriteLine(strCSV)
@@ -563,6 +565,11 @@ Public Class AreaSourcesEMSReport
 
         Catch ex As Exception
             MsgBox("Failed creating emission summary report: " + ex.ToString)
+        Finally
+            If dtrEMS IsNot Nothing Then dtrEMS.Close()
+            If stReport IsNot Nothing Then stReport.Close()
+            conEMS.Close()
+            conCEIDARS.Close()
         End Try
 
 
@@ -631,7 +638,7 @@ Public Class AreaSourcesEMSReport
     Public Sub PopulateAllYears()
         ' Populate All Years
 
-        Dim conHARP As OleDbConnection
+        Dim conHARP As OleDbConnection = Nothing
         Dim cmdHARP As OleDbCommand
         Dim dtrHARP As OleDbDataReader
         Dim intCount As Integer
@@ -658,6 +665,8 @@ Public Class AreaSourcesEMSReport
 
         Catch ex As Exception
             MsgBox("Failed retrieving years: " + ex.ToString)
+        Finally
+            If conHARP IsNot Nothing Then conHARP.Close()
         End Try
         ' This runs even when the query fails, so the other two lists mirror whatever cboYear1
         ' holds at this point.
@@ -702,6 +711,7 @@ Public Class AreaSourcesEMSReport
             For Each objItemChecked In CheckedListBox1.CheckedItems
                 Years = Years & objItemChecked.ToString & ", "
             Next
+            Years = Years.TrimEnd(","c, " "c)
 
 
         ElseIf rbtTwoYears.Checked Then
