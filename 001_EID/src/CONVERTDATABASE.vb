@@ -12,8 +12,8 @@ Public Class ConvertDatabase
 
     ''' <summary>
     ''' Both sections share these paths. Button1 and Button2 set them for the upgrade, and Button5
-    ''' sets both for the downgrade, so the last Browse clicked decides what either convert button
-    ''' reads and writes.
+    ''' sets both for the downgrade. Each convert button reloads the paths it uses from its own
+    ''' section, so the last Browse clicked does not decide what the other button reads and writes.
     ''' </summary>
     Private SrcFile As String
     Private DestFile As String
@@ -105,6 +105,8 @@ Public Class ConvertDatabase
             ' This template supplies the empty destination tables. Every INSERT below assumes its
             ' tables and columns exist there.
             TemplateFile = AppFilesPath() & "\Templates\USERDATABASE.mdb"
+            SrcFile = TextBox1.Text
+            DestFile = TextBox2.Text
 
             ' remove existing database if it is present on the path
             If FileExists(DestFile) Then
@@ -116,9 +118,10 @@ Public Class ConvertDatabase
 
             End If
 
-            ' There is no error handling below. A failing statement stops the method and leaves
-            ' the destination partly filled, with the progress window still showing.
+            ' A failing statement below closes the connections and the progress window, then stops
+            ' the method and leaves the destination partly filled.
             File.Copy(TemplateFile, DestFile)
+            Try
 
             ' The file paths are placed straight into the connection string and the SQL, so a path
             ' containing ']' would end the bracketed name early.
@@ -259,6 +262,13 @@ Public Class ConvertDatabase
             ' destination path.
             DestConnection.Close()
             SrcConnection.Close()
+            Catch
+                P.Close()
+                Throw
+            Finally
+                If DestConnection IsNot Nothing Then DestConnection.Close()
+                If SrcConnection IsNot Nothing Then SrcConnection.Close()
+            End Try
 
             ProgressUpdate(120, "Updating Data...")
             ' ------------- update master tables -------------
@@ -312,9 +322,10 @@ Public Class ConvertDatabase
         P.Refresh()
         Me.Refresh()
 
-        ' TextBox3 is filled only by Button5, which also sets SrcFile and DestFile, so a non-empty
-        ' box means both paths were set at least once.
+        ' TextBox3 is filled only by Button5, so a non-empty box means a destination was chosen.
         If (TextBox3.Text <> "") Then
+            SrcFile = CDatabase
+            DestFile = TextBox3.Text
 
             ' remove existing database if it is present on the path
             If FileExists(DestFile) Then
@@ -326,6 +337,7 @@ Public Class ConvertDatabase
             ' column lists as the upgrade.
             TemplateFile = AppFilesPath() & "\Templates\HARPV1X.mdb"
             File.Copy(TemplateFile, DestFile)
+            Try
 
             SrcConnection = New System.Data.OleDb.OleDbConnection _
               ("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & SrcFile & "")
@@ -408,10 +420,10 @@ Public Class ConvertDatabase
             ' Copy a "Special" facility to Facility table
             AccessCommand.CommandText = "INSERT INTO [" & DestFile & "].FACILITY" _
                 & " SELECT PROCESS.CO, PROCESS.FACID, PROCESS.AB, PROCESS.DIS, PROCESS.YEAR FROM [" & _
-                DestFile & "].PROCESS WHERE PROCESS.FACID=0 AND PROCESS.DEV=0"
-            ' One FACILITY row is added for each PROCESS row with FACID 0 and DEV 0, so duplicates
-            ' there give duplicate facilities. Only CO, FACID, AB, DIS and YEAR are set; the other
-            ' columns get the table's defaults or NULL.
+                SrcFile & "].PROCESS WHERE PROCESS.FACID=0 AND PROCESS.DEV=0"
+            ' One FACILITY row is added for each CO, AB, DIS and YEAR among the PROCESS rows with
+            ' FACID 0 and DEV 0; repeats break the key and are left out. Only CO, FACID, AB, DIS and
+            ' YEAR are set; the other columns get the table's defaults or NULL.
             AccessCommand.ExecuteNonQuery()
             ' This renames every FACID 0 facility, including any copied from the source at the
             ' previous step.
@@ -420,7 +432,7 @@ Public Class ConvertDatabase
             ' Copy "Special" devices to the Device Table.
             AccessCommand.CommandText = "INSERT INTO [" & DestFile & "].DEVICE" _
                 & " SELECT PROCESS.CO, PROCESS.FACID, PROCESS.AB, PROCESS.DIS, PROCESS.DEV, PROCESS.YEAR FROM [" & _
-                DestFile & "].PROCESS WHERE PROCESS.FACID=0 AND PROCESS.DEV=0"
+                SrcFile & "].PROCESS WHERE PROCESS.FACID=0 AND PROCESS.DEV=0"
             ' DEVICE gets one row per matching PROCESS row, with only the key columns and YEAR
             ' filled in.
             AccessCommand.ExecuteNonQuery()
@@ -479,6 +491,13 @@ Public Class ConvertDatabase
 
             DestConnection.Close()
             SrcConnection.Close()
+            Catch
+                P.Close()
+                Throw
+            Finally
+                If DestConnection IsNot Nothing Then DestConnection.Close()
+                If SrcConnection IsNot Nothing Then SrcConnection.Close()
+            End Try
 
             ' The jump from 110 to 130 is deliberate: the downgrade has no update step, so 120 is
             ' skipped.
