@@ -28,6 +28,7 @@ Public Class CompareEmissionPollutantTable
         cnasr = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CCEIDARSUtilityTables & "")
         cned = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase & "")
         cnasr.Open()
+        Try
 
         ' A record is listed only when its POL is missing from both the utility and the user
         ' pollutant tables. The [path].POLLUTANT form makes Jet read those tables from other
@@ -47,10 +48,12 @@ Public Class CompareEmissionPollutantTable
         bs.DataSource = dt
         DataGridView1.DataSource = bs
 
+        Finally
         'close tables
         vann.Close()
         cnasr.Close()
         cned.Close()
+        End Try
 
         DataGridView1.AutoResizeColumns()
         ' This equals the record count only because adding rows is switched off, so the grid has
@@ -77,6 +80,7 @@ Public Class CompareEmissionPollutantTable
         cnasr = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CCEIDARSUtilityTables & "")
         cned = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase & "")
         cnasr.Open()
+        Try
 
         cmd = New OleDbCommand()
         cmd.Connection = cned
@@ -91,10 +95,12 @@ Public Class CompareEmissionPollutantTable
         cmd.CommandText = strSQL
         cmd.ExecuteNonQuery()
 
+        Finally
         'close tables
         vann.Close()
         cnasr.Close()
         cned.Close()
+        End Try
         MsgBox("Records have been removed.")
         ' Closing keeps the grid from still showing the deleted rows.
         Me.Close()
