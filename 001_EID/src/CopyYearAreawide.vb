@@ -26,7 +26,9 @@ Public Class CopyYearAreawide
                 ComboBox1.Items.Add(DBReader.Item("YEAR").ToString)
             Loop
 
-            ComboBox1.SelectedIndex = 0
+            If ComboBox1.Items.Count > 0 Then
+                ComboBox1.SelectedIndex = 0
+            End If
 
             DBReader.Close()
             DBConnection.Close()
@@ -58,6 +60,10 @@ Public Class CopyYearAreawide
 
         If TextBox1.Text = "" Then
             MsgBox("Please enter the target Reporting Year", vbExclamation, "Invalid Reporting Year")
+        ElseIf Not IsNumeric(TextBox1.Text) Then
+            MsgBox("Please enter a valid integer.", vbExclamation, "Invalid Number")
+        ElseIf TextBox1.Text = ComboBox1.Text Then
+            MsgBox("The target Reporting Year must be different from the source year.", vbExclamation, "Invalid Reporting Year")
         ElseIf TextBox1.Text = ChkYear.ToString Then
             If MsgBox("The target Reporting Year " & TextBox1.Text & " already contains data.  Any existing data in this year will be deleted before the records are copied over.  Are you sure you want to proceed?", vbYesNo, "Warning") = MsgBoxResult.Yes Then
 
@@ -230,7 +236,7 @@ Public Class CopyYearAreawide
                     Else
                         ' With a hyphen, the zeros go after the first hyphen only, not at the
                         ' front.
-                        FIPS = Replace(TargetYr, "-", "-" & ADDZERO(z), 1)
+                        FIPS = Replace(TargetYr, "-", "-" & ADDZERO(z), 1, 1)
 
                     End If
                     ' CO, AB, DIS and FACIDL are set only by columns read earlier in this loop, so
@@ -263,13 +269,13 @@ Public Class CopyYearAreawide
     End Sub
     ''' <summary>
     ''' Returns Needed - 1 zeros, not Needed: ADDZERO(1) is empty and ADDZERO(3) is "00". Needed
-    ''' must be 1 or more for the loop to stop.
+    ''' below 1 gives an empty string.
     ''' </summary>
     Public Function ADDZERO(Needed As Integer)
         Dim myinteger As Object = ""
 
         Dim x As Integer = 1
-        Do While x <> Needed
+        Do While x < Needed
             myinteger = myinteger + "0"
             x += 1
         Loop
