@@ -16,11 +16,11 @@ Public Class CopyYearFacility
 			Do While Reader.Read = True
 				ComboBox1.Items.Add(Reader("YEAR").ToString)
 			Loop
+			Reader.Close()
+			sqlConnection.Close()
 			' With no FACILITY rows, setting index 0 throws, and the empty Catch leaves the list
 			' empty.
 			ComboBox1.SelectedIndex = 0
-			Reader.Close()
-			sqlConnection.Close()
 		Catch ex As Exception
 		End Try
 	End Sub
@@ -45,6 +45,14 @@ Public Class CopyYearFacility
 		Dim GPBar As New ProgressBar
 		If TextBox1.Text = "" Then
 			MsgBox("Please enter the target Reporting Year", MsgBoxStyle.Exclamation, "Invalid Reporting Year")
+			Exit Sub
+		End If
+		If Not IsNumeric(TextBox1.Text) Then
+			MsgBox("Please enter a valid integer.", MsgBoxStyle.Exclamation, "Invalid Number")
+			Exit Sub
+		End If
+		If IsNumeric(ComboBox1.Text) AndAlso CDbl(ComboBox1.Text) = CDbl(TextBox1.Text) Then
+			MsgBox("The target Reporting Year must differ from the source Reporting Year.", MsgBoxStyle.Exclamation, "Invalid Reporting Year")
 			Exit Sub
 		End If
 		' ChkYear returns 0 when the year has no FACILITY rows, so this matches only when the

@@ -1148,7 +1148,7 @@ Module GlobalFunctions
 
         MyZeros = ""
         i = 1
-        Do Until i = Needed
+        Do Until i >= Needed
             MyZeros = MyZeros + "0"
             i += 1
         Loop
