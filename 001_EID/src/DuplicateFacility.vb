@@ -220,10 +220,13 @@ Public Class DuplicateFacility
             If IsNumeric(TextBox1.Text) = False Then
                 MsgBox("Please enter a numeric value for the number of time you want to duplicate the facility.", MsgBoxStyle.Exclamation, "Invalid Parameter")
                 TextBox1.Focus()
+                NewDisplay.Close()
+                FMain.StatusLabel.Text = "Ready"
+                FMain.Refresh()
                 Exit Sub
             End If
             ' i counts finished copies, and the loop runs once for each requested copy.
-            While i <> TextBox1.Text
+            While i < CDbl(TextBox1.Text)
                 ' GetNextID reads FACILITY on every pass, so the FACILITY copy of the previous
                 ' pass pushes the maximum up by one. For example, a maximum of 41 gives 42 on the
                 ' first pass and 43 on the next.
@@ -679,10 +682,10 @@ Public Class DuplicateFacility
     End Sub
 
     ''' <summary>
-    ''' This runs on every change, including the empty text left after deleting all digits.
+    ''' This runs on every change; the empty text left after deleting all digits is not warned about.
     ''' </summary>
     Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox2.TextChanged
-        If IsNumeric(TextBox2.Text) = False Then
+        If TextBox2.Text <> "" AndAlso IsNumeric(TextBox2.Text) = False Then
             MsgBox("Please enter a valid integer.", MsgBoxStyle.Exclamation, "Invalid Number")
             TextBox2.SelectAll()
         End If
@@ -693,7 +696,7 @@ Public Class DuplicateFacility
     ''' the list.
     ''' </summary>
     Private Sub ComboBox1_TextUpdate(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.TextUpdate
-        If IsNumeric(ComboBox1.Text) = False Then
+        If ComboBox1.Text <> "" AndAlso IsNumeric(ComboBox1.Text) = False Then
             MsgBox("Please enter a valid integer.", MsgBoxStyle.Exclamation, "Invalid Number")
             ComboBox1.SelectAll()
         End If
