@@ -1,6 +1,8 @@
 Imports System.Data.OleDb
 
 Public Class DuplicateReceptor
+    Private CopyStopped As Boolean
+
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Close()
     End Sub
@@ -50,6 +52,10 @@ Public Class DuplicateReceptor
     End Function
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        If Not IsNumeric(Me.TextBox2.Text) Then
+            MsgBox("Please enter a valid integer.", vbExclamation, "Invalid Number")
+            Exit Sub
+        End If
         Dim ProgBar As ProgressBar = New ProgressBar
         FMain.StatusLabel.Text = "Copying record..."
         FMain.Refresh()
@@ -63,6 +69,12 @@ Public Class DuplicateReceptor
 
         ProgressUpdate(0, "Copying RECEPTOR Data...")
         CopyRecord("RECEP", NewRecID)
+        If CopyStopped Then
+            ProgBar.Close()
+            FMain.StatusLabel.Text = "Ready"
+            FMain.Refresh()
+            Exit Sub
+        End If
 
         ProgressUpdate(100, "Completed")
         FMain.StatusLabel.Text = "Finished"
@@ -70,16 +82,16 @@ Public Class DuplicateReceptor
         FMain.StatusLabel.Text = "Ready"
         FMain.Refresh()
         ProgBar.Close()
-        ' This still runs when CopyRecord stopped on a duplicate key.
+        ' This runs only when CopyRecord did not stop on a duplicate key.
         RReceptorExplorer.GetAllRecords()
         LoadProjectTreeview()
         Close()
     End Sub
 
     Private Sub TextBox2_TextChanged(sender As Object, e As EventArgs) Handles TextBox2.TextChanged
-        ' This fires on every edit, including the load-time fill and an empty box. IsNumeric also
+        ' This fires on every edit, including the load-time fill; an empty box is not warned about. IsNumeric also
         ' accepts decimals such as 1.5.
-        If Not IsNumeric(TextBox2.Text) Then
+        If TextBox2.Text <> "" AndAlso Not IsNumeric(TextBox2.Text) Then
             MsgBox("Please enter a valid integer.", vbExclamation, "Invalid Number")
             TextBox2.SelectAll()
         End If
@@ -102,6 +114,7 @@ Public Class DuplicateReceptor
         Dim myRow As DataRow
         Dim row As Integer = RReceptorExplorer.DataGridView1.CurrentRow.Index
         Dim myConnection As OleDbConnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
+        CopyStopped = False
 
         sql = ""
         sql = "SELECT * FROM " & Table & " " &
@@ -130,8 +143,7 @@ Public Class DuplicateReceptor
         "AND RECGROUP=?"
 
         myPrimAdapter = New OleDbDataAdapter(sql, myConnection)
-        ' CDbl throws if the text is not numeric. The TextChanged warning does not stop the OK
-        ' click.
+        ' Button1_Click refuses non-numeric text before calling, so CDbl does not throw here.
         myPrimAdapter.SelectCommand.Parameters.AddWithValue("@RECID", CDbl(RecID))
         myPrimAdapter.SelectCommand.Parameters.AddWithValue("@CO", RReceptorExplorer.DataGridView1.Item(4, row).Value)
         myPrimAdapter.SelectCommand.Parameters.AddWithValue("@AB", RReceptorExplorer.DataGridView1.Item(5, row).Value)
@@ -143,6 +155,7 @@ Public Class DuplicateReceptor
 
         If myPrimDS.Tables(0).Rows.Count <> 0 Then
             MsgBox("Operation stopped.  Copying this record will create a record with dupicate primary key fields.", vbExclamation, "Duplicate Primary Keys")
+            CopyStopped = True
             Exit Sub
         End If
 
