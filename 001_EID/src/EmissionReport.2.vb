@@ -70,7 +70,7 @@ Partial Public Class EmissionReport
 
         Dim cbItem As String
 
-        ComboBox1.DropDownStyle = ComboBoxStyle.DropDown
+        ComboBox2.DropDownStyle = ComboBoxStyle.DropDown
 
         If ComboBox2.Text = "Select a List" Or ComboBox2.Text = "NewList" Then
             ListForm.SetListName("NewList")
@@ -148,6 +148,7 @@ Partial Public Class EmissionReport
                     ' or adding it to the project again.
                     tempx = ZListFile.ReadLine
                     If tempx = OpenDialog.FileName Then
+                        FilesStream.Close()
                         ZListFile.Close()
                         Return Path.GetFileName(OpenDialog.FileName)
                     End If
@@ -170,6 +171,7 @@ Partial Public Class EmissionReport
                             If MsgBox("Select the list already in the project folder: " & _
                                       Path.GetDirectoryName(ProjectPath) & "\" & Path.GetFileName(OpenDialog.FileName) & "?", _
                                       MsgBoxStyle.YesNo) = MsgBoxResult.No Then
+                                FilesStream.Close()
                                 ZListFile.Close()
                                 Return "None"
                             End If
@@ -194,6 +196,9 @@ Partial Public Class EmissionReport
                     FilesStream.Close()
                     ZListFile.Close()
                     CreateListFile()
+                Else
+                    FilesStream.Close()
+                    ZListFile.Close()
                 End If
                 Return Path.GetFileName(OpenDialog.FileName)
             End If
@@ -244,9 +249,10 @@ Partial Public Class EmissionReport
     End Sub
 
     Public Function PopulateYear2() As Boolean
+        Dim CnCmbYr As OleDbConnection = Nothing
         Try
 
-            Dim CnCmbYr As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
+            CnCmbYr = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
             Dim CmCmbYr As New OleDbCommand
             Dim DtrCmbYr As OleDbDataReader
             Dim newYear As String
@@ -308,6 +314,8 @@ Partial Public Class EmissionReport
         Catch ex As Exception
             MsgBox("Failed retrieving years: " & ex.ToString)
             Return True
+        Finally
+            If CnCmbYr IsNot Nothing Then CnCmbYr.Close()
         End Try
     End Function
 
@@ -414,10 +422,12 @@ Partial Public Class EmissionReport
 
     Public Function LoadPollistTable(ByVal filename As String) As Boolean
 
+        Dim pollistfile As StreamReader = Nothing
+        Dim cn As OleDbConnection = Nothing
         Try
-            Dim pollistfile As New StreamReader(filename)
+            pollistfile = New StreamReader(filename)
             Dim tmpstr As String
-            Dim cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
+            cn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
             Dim cmd As OleDbCommand
             Dim CmdStr As String
             Dim tempArray() As String
@@ -467,6 +477,8 @@ Partial Public Class EmissionReport
             Return False
         Catch ex As Exception
             MsgBox("Populating pollist table failed: " & ex.ToString)
+            If pollistfile IsNot Nothing Then pollistfile.Close()
+            If cn IsNot Nothing Then cn.Close()
             Return True
         End Try
 
