@@ -13,10 +13,10 @@ Partial Public Class EmissionReport
     ''' fixed-width report tab; otherwise it goes to a CSV file.
     ''' </summary>
     Private Sub DoEmissionReport()
-        Dim objWriter As StreamWriter
+        Dim objWriter As StreamWriter = Nothing
         Dim SQLstmt As String = ""
         Dim SQLstmt_Summary As String = ""
-        Dim reader As OleDbDataReader
+        Dim reader As OleDbDataReader = Nothing
         Dim cmd As OleDbCommand
         Dim Conn As OleDbConnection
         Dim UtilConn As OleDbConnection
@@ -564,9 +564,10 @@ Partial Public Class EmissionReport
                         ' AnnualPolExists is set only when a beginning-year row was found, and
                         ' HourMaxPolExists only when a matching end-year row was found. With
                         ' RadioButton21 checked, pollutants missing either year are left out. They
-                        ' still pass checkNextFacPol, which adds an empty line.
+                        ' add no line, and the next printed line of the group shows the facility.
                         If RadioButton21.Checked And ((AnnualPolExists = False) Or (HourMaxPolExists = False)) Then
-                            GoTo checkNextFacPol
+                            If ReadNext Then EMSPrevFACID = -1
+                            Continue Do
                         End If
 
                         If ReadNext = True Then
@@ -734,7 +735,7 @@ checkNextFacPol:
                         Do While reader.Read()
                             EXCELlineStr = ""
                             For CHRCTRSinLineHdr = 0 To reader.VisibleFieldCount - 1
-                                EXCELlineStr = EXCELlineStr & """" & reader(CHRCTRSinLineHdr).ToString & ""","
+                                EXCELlineStr = EXCELlineStr & """" & reader(CHRCTRSinLineHdr).ToString.Replace("""", """""") & ""","
                             Next
                             ' Each value ends with a quote, so TrimEnd removes only the final
                             ' separator.
@@ -765,7 +766,7 @@ checkNextFacPol:
                     Do While reader.Read()
                         EXCELlineStr = ""
                         For CHRCTRSinLineHdr = 0 To reader.VisibleFieldCount - 1
-                            EXCELlineStr = EXCELlineStr & """" & reader(CHRCTRSinLineHdr).ToString & ""","
+                            EXCELlineStr = EXCELlineStr & """" & reader(CHRCTRSinLineHdr).ToString.Replace("""", """""") & ""","
                         Next
                         EXCELlineStr = EXCELlineStr.TrimEnd(","c)
                         objWriter.WriteLine(EXCELlineStr)
@@ -795,6 +796,11 @@ checkNextFacPol:
             ' Errors from any query, from writing the file or from the project copy end here.
             ' e.ToString includes the stack trace.
             MsgBox("Failed creating emission summary report: " & e.ToString)
+        Finally
+            If objWriter IsNot Nothing Then objWriter.Close()
+            If reader IsNot Nothing Then reader.Close()
+            Conn.Close()
+            UtilConn.Close()
         End Try
     End Sub
 #End Region
