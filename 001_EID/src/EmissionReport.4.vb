@@ -644,6 +644,7 @@ Partial Public Class EmissionReport
             For Each value In CheckedListBox1.CheckedItems
                 strYears = strYears + value.ToString + ", "
             Next
+            If strYears.Length > 0 Then strYears = strYears.Substring(0, strYears.Length - 2)
         ElseIf RadioButton7.Checked Then
             strYears = SqlNumber(ComboBox5.Text) + ", " + SqlNumber(ComboBox6.Text)
         End If
@@ -700,7 +701,7 @@ Partial Public Class EmissionReport
         Dim myForm = New DisplayForm()
         Dim sqlString As String = ""
         Dim myTable As New DataTable
-        Dim myReader As System.Data.OleDb.OleDbDataReader
+        Dim myReader As System.Data.OleDb.OleDbDataReader = Nothing
         Dim myCommand As System.Data.OleDb.OleDbCommand
         Dim myConnection As System.Data.OleDb.OleDbConnection
 
@@ -718,6 +719,7 @@ Partial Public Class EmissionReport
             ' Jet 4.0 has only a 32-bit OLE DB provider, so this works only in a 32-bit process.
             myConnection = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + CDatabase)
             myConnection.Open()
+            Try
 
             sqlString = BuildCheckFacSQL()
             Dim dataAdp As System.Data.OleDb.OleDbDataAdapter = New System.Data.OleDb.OleDbDataAdapter(sqlString, myConnection)
@@ -810,6 +812,10 @@ Partial Public Class EmissionReport
             bindingsource1.DataSource = myTable
             myForm.DataGridView1.DataSource = bindingsource1
             myConnection.Close()
+            Finally
+                If myReader IsNot Nothing Then myReader.Close()
+                myConnection.Close()
+            End Try
             myForm.ShowDialog()
         End If
     End Sub
