@@ -11,7 +11,7 @@ Partial Public Class EmissionReport
     ''' </summary>
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         Dim Dform As New DisplayForm
-        Dim RecSet As OleDb.OleDbDataReader
+        Dim RecSet As OleDb.OleDbDataReader = Nothing
         Dim oledbcmd As New OleDb.OleDbCommand
         Dim oledbcon As OleDb.OleDbConnection
         Dim TempDtTbl As New DataTable ' Create datatable object
@@ -33,6 +33,7 @@ Partial Public Class EmissionReport
 
         ' Create OLDBConnection
         oledbcon = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + GlobalVariables.CDatabase)
+        Try
         oledbcon.Open()
         oledbcmd.Connection = oledbcon
 
@@ -236,12 +237,16 @@ Partial Public Class EmissionReport
         bs.DataSource = TempDtTbl
         Dform.DataGridView1.DataSource() = bs
 
-        ' The table is already in memory, so the connection can close before the dialog opens.
-        oledbcon.Close()
+        Finally
+            ' The table is already in memory, so the connection can close before the dialog opens.
+            If RecSet IsNot Nothing Then RecSet.Close()
+            oledbcon.Close()
+        End Try
         ' An empty table shows no dialog.
         If TempDtTbl.Rows.Count <> 0 Then
             Dform.ShowDialog()
         End If
+        Dform.Dispose()
 
 
     End Sub
