@@ -60,6 +60,7 @@ Partial Public Class EmissionReport
         ReturnedList.FormSettings(SelectForm.TrgtCntrl.SinglePollutant, SelectForm.FormTyp.PollutantList, "Select Pollutant", "Select Pollutant", False, True)
         ' Modal: blocks until the selection form closes.
         ReturnedList.ShowDialog()
+        ReturnedList.Dispose()
     End Sub
     'F---OPEN TARGET POLLUTANT LIST---
 
