@@ -25,14 +25,15 @@ Public Class EmissionSummary
     ''' cells 2 to 4 as CO, AB and DIS.
     ''' </summary>
     Public Sub FACLoadSummaries()
-        Try
-            Dim i As Integer
-            ' Any error stops the loop without a message, and windows already opened stay open.
-            For i = (FFacilityExplorer.DataGridView1.SelectedRows.Count - 1) To 0 Step -1
+        Dim i As Integer
+        ' An error on one row is reported and the loop moves on to the next row; windows already opened stay open.
+        For i = (FFacilityExplorer.DataGridView1.SelectedRows.Count - 1) To 0 Step -1
+            Try
                 FACDisplayEmsSum((FFacilityExplorer.DataGridView1.SelectedRows.Item(i).Cells(0).Value), (FFacilityExplorer.DataGridView1.SelectedRows.Item(i).Cells(1).Value), (FFacilityExplorer.DataGridView1.SelectedRows.Item(i).Cells(5).Value), (FFacilityExplorer.DataGridView1.SelectedRows.Item(i).Cells(2).Value), (FFacilityExplorer.DataGridView1.SelectedRows.Item(i).Cells(3).Value), (FFacilityExplorer.DataGridView1.SelectedRows.Item(i).Cells(4).Value))
-            Next
-        Catch ex As Exception
-        End Try
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
+            End Try
+        Next
     End Sub
 
     Public Sub AREADisplayEmsSum(ByVal ProID As String, ByVal Prdesc As String, ByVal Year As String, ByVal CO As String, ByVal AB As String, ByVal DIS As String)
@@ -46,13 +47,14 @@ Public Class EmissionSummary
     ''' description.
     ''' </summary>
     Public Sub AREALoadSummaries()
-        Try
-            Dim i As Integer
-            For i = (AAreawideExplorer.DataGridView1.SelectedRows.Count - 1) To 0 Step -1
+        Dim i As Integer
+        For i = (AAreawideExplorer.DataGridView1.SelectedRows.Count - 1) To 0 Step -1
+            Try
                 AREADisplayEmsSum((AAreawideExplorer.DataGridView1.SelectedRows.Item(i).Cells(0).Value), (AAreawideExplorer.DataGridView1.SelectedRows.Item(i).Cells(1).Value), (AAreawideExplorer.DataGridView1.SelectedRows.Item(i).Cells(5).Value), (AAreawideExplorer.DataGridView1.SelectedRows.Item(i).Cells(2).Value), (AAreawideExplorer.DataGridView1.SelectedRows.Item(i).Cells(3).Value), (AAreawideExplorer.DataGridView1.SelectedRows.Item(i).Cells(4).Value))
-            Next
-        Catch ex As Exception
-        End Try
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
+            End Try
+        Next
     End Sub
 
     Private Sub EmissionSummary_Load(sender As Object, e As EventArgs) Handles MyBase.Load
