@@ -92,7 +92,7 @@ SAVEFILE:
 
     Public Sub RemoveNonCEIDARSRecords()
         Try
-            Dim connection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
+            Using connection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
             Dim command As OleDbCommand = New OleDbCommand()
             ' Jet stores True as -1, so this selects facilities whose NAB2588REC flag is set. Keys
             ' come from FACILITY, not TempFACILITY.
@@ -102,13 +102,16 @@ SAVEFILE:
             Dim dr As OleDbDataReader
             ComboBox4.Items.Clear()
             dr = command.ExecuteReader()
+            Using dr
             While dr.Read()
                 ' A YEAR that CInt cannot convert throws. The Catch then ends the sub with no
                 ' message, and the TempFACILITY delete does not run.
                 RemoveNonCEIDARSRecordsChilds(dr("FACID").ToString, dr("CO").ToString, dr("AB").ToString, dr("DIS").ToString, CInt(dr("YEAR").ToString))
             End While
             dr.Close()
+            End Using
             connection.Close()
+            End Using
             Dim connection1 As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
             Dim command1 As OleDbCommand = New OleDbCommand()
             command1.Connection = connection1
@@ -126,7 +129,7 @@ SAVEFILE:
     End Sub
 
     Public Sub RemoveNonCEIDARSRecordsChilds(ByVal FACID As String, ByVal CO As String, ByVal AB As String, ByVal DIS As String, ByVal Year As Integer)
-        Dim connection1 As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
+        Using connection1 As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
         Dim command1 As OleDbCommand = New OleDbCommand()
         command1.Connection = connection1
         command1.Connection.Open()
@@ -174,6 +177,7 @@ SAVEFILE:
         command1.CommandText = sql
         command1.ExecuteNonQuery()
         connection1.Close()
+        End Using
     End Sub
 
 #End Region
