@@ -25,15 +25,16 @@ Partial Public Class ExportDataToCEIDARSTraFile
         Dim SR As New System.IO.StreamWriter(DestFile)
         Dim RowData As String = ""
         Dim CellData As String = ""
-        Dim iReader As OleDbDataReader
+        Dim iReader As OleDbDataReader = Nothing
         Dim iCommand As OleDbCommand
-        Dim iConnection As OleDbConnection
+        Dim iConnection As OleDbConnection = Nothing
         Dim n As Integer
         ' Captured once, so the header and every TDATE cell carry the same moment even if the
         ' export runs past midnight.
         Dim CurrDate As Date = DateTime.Now
         Dim ExtractDate As String
 
+        Try
         'Write Header Row
         ExtractDate = CurrDate
         ' The header is two quoted fields. Its timestamp comes from the implicit Date-to-String
@@ -88,7 +89,7 @@ Partial Public Class ExportDataToCEIDARSTraFile
                     ' bare, and date columns not reformatted here keep their culture-dependent
                     ' ToString form.
                     If iReader.GetFieldType(iReader.GetOrdinal(FACArray(n))).ToString.ToUpper = "SYSTEM.STRING" Then
-                        CellData = """" & CellData & """"
+                        CellData = """" & CellData.Replace("""", """""") & """"
                     End If
                 End If
                 ' Every cell is prefixed with a comma, and the first comma is stripped below. For
@@ -128,7 +129,7 @@ Partial Public Class ExportDataToCEIDARSTraFile
                         CellData = iReader.Item(RSKArray(n)).ToString
                     End If
                     If iReader.GetFieldType(iReader.GetOrdinal(RSKArray(n))).ToString.ToUpper = "SYSTEM.STRING" Then
-                        CellData = """" & CellData & """"
+                        CellData = """" & CellData.Replace("""", """""") & """"
                     End If
                 End If
                 RowData = RowData & "," & CellData
@@ -170,7 +171,7 @@ Partial Public Class ExportDataToCEIDARSTraFile
                         End If
                     End If
                     If iReader.GetFieldType(iReader.GetOrdinal(STKArray(n))).ToString.ToUpper = "SYSTEM.STRING" Then
-                        CellData = """" & CellData & """"
+                        CellData = """" & CellData.Replace("""", """""") & """"
                     End If
                 End If
                 RowData = RowData & "," & CellData
@@ -212,7 +213,7 @@ Partial Public Class ExportDataToCEIDARSTraFile
                         End If
                     End If
                     If iReader.GetFieldType(iReader.GetOrdinal(DEVArray(n))).ToString.ToUpper = "SYSTEM.STRING" Then
-                        CellData = """" & CellData & """"
+                        CellData = """" & CellData.Replace("""", """""") & """"
                     End If
                 End If
                 RowData = RowData & "," & CellData
@@ -254,7 +255,7 @@ Partial Public Class ExportDataToCEIDARSTraFile
                         End If
                     End If
                     If iReader.GetFieldType(iReader.GetOrdinal(PROArray(n))).ToString.ToUpper = "SYSTEM.STRING" Then
-                        CellData = """" & CellData & """"
+                        CellData = """" & CellData.Replace("""", """""") & """"
                     End If
                 End If
                 RowData = RowData & "," & CellData
@@ -296,7 +297,7 @@ Partial Public Class ExportDataToCEIDARSTraFile
                         End If
                     End If
                     If iReader.GetFieldType(iReader.GetOrdinal(EMSArray(n))).ToString.ToUpper = "SYSTEM.STRING" Then
-                        CellData = """" & CellData & """"
+                        CellData = """" & CellData.Replace("""", """""") & """"
                     End If
                 End If
                 RowData = RowData & "," & CellData
@@ -333,7 +334,7 @@ Partial Public Class ExportDataToCEIDARSTraFile
                         CellData = iReader.Item(EXCESSArray(n)).ToString
                     End If
                     If iReader.GetFieldType(iReader.GetOrdinal(EXCESSArray(n))).ToString.ToUpper = "SYSTEM.STRING" Then
-                        CellData = """" & CellData & """"
+                        CellData = """" & CellData.Replace("""", """""") & """"
                     End If
                 End If
                 RowData = RowData & "," & CellData
@@ -370,7 +371,7 @@ Partial Public Class ExportDataToCEIDARSTraFile
                         CellData = iReader.Item(SUPArray(n)).ToString
                     End If
                     If iReader.GetFieldType(iReader.GetOrdinal(SUPArray(n))).ToString.ToUpper = "SYSTEM.STRING" Then
-                        CellData = """" & CellData & """"
+                        CellData = """" & CellData.Replace("""", """""") & """"
                     End If
                 End If
                 RowData = RowData & "," & CellData
@@ -407,7 +408,7 @@ Partial Public Class ExportDataToCEIDARSTraFile
                         CellData = iReader.Item(BLDGArray(n)).ToString
                     End If
                     If iReader.GetFieldType(iReader.GetOrdinal(BLDGArray(n))).ToString.ToUpper = "SYSTEM.STRING" Then
-                        CellData = """" & CellData & """"
+                        CellData = """" & CellData.Replace("""", """""") & """"
                     End If
                 End If
                 RowData = RowData & "," & CellData
@@ -444,7 +445,7 @@ Partial Public Class ExportDataToCEIDARSTraFile
                         CellData = iReader.Item(BLDGPNTSArray(n)).ToString
                     End If
                     If iReader.GetFieldType(iReader.GetOrdinal(BLDGPNTSArray(n))).ToString.ToUpper = "SYSTEM.STRING" Then
-                        CellData = """" & CellData & """"
+                        CellData = """" & CellData.Replace("""", """""") & """"
                     End If
                 End If
                 RowData = RowData & "," & CellData
@@ -481,7 +482,7 @@ Partial Public Class ExportDataToCEIDARSTraFile
                         CellData = iReader.Item(PROPArray(n)).ToString
                     End If
                     If iReader.GetFieldType(iReader.GetOrdinal(PROPArray(n))).ToString.ToUpper = "SYSTEM.STRING" Then
-                        CellData = """" & CellData & """"
+                        CellData = """" & CellData.Replace("""", """""") & """"
                     End If
                 End If
                 RowData = RowData & "," & CellData
@@ -518,7 +519,7 @@ Partial Public Class ExportDataToCEIDARSTraFile
                         CellData = iReader.Item(PROPPNTSArray(n)).ToString
                     End If
                     If iReader.GetFieldType(iReader.GetOrdinal(PROPPNTSArray(n))).ToString.ToUpper = "SYSTEM.STRING" Then
-                        CellData = """" & CellData & """"
+                        CellData = """" & CellData.Replace("""", """""") & """"
                     End If
                 End If
                 RowData = RowData & "," & CellData
@@ -555,7 +556,7 @@ Partial Public Class ExportDataToCEIDARSTraFile
                         CellData = iReader.Item(RECEPArray(n)).ToString
                     End If
                     If iReader.GetFieldType(iReader.GetOrdinal(RECEPArray(n))).ToString.ToUpper = "SYSTEM.STRING" Then
-                        CellData = """" & CellData & """"
+                        CellData = """" & CellData.Replace("""", """""") & """"
                     End If
                 End If
                 RowData = RowData & "," & CellData
@@ -568,9 +569,13 @@ Partial Public Class ExportDataToCEIDARSTraFile
         iReader.Close()
         iConnection.Close()
 
-        ' Closing flushes the writer's buffer. Until this line runs, the file on disk may be
-        ' incomplete.
-        SR.Close()
+        Finally
+            If iReader IsNot Nothing Then iReader.Close()
+            If iConnection IsNot Nothing Then iConnection.Close()
+            ' Closing flushes the writer's buffer. Until this line runs, the file on disk may be
+            ' incomplete.
+            SR.Close()
+        End Try
 
     End Sub
 
