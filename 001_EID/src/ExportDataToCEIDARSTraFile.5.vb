@@ -44,6 +44,7 @@ Partial Public Class ExportDataToCEIDARSTraFile
         cmdA.Connection = cnA
 
         cmdA.Connection.Open()
+        Try
 
         ' These default queries have no WHERE yet. The selection mode below appends one, or list
         ' mode replaces the query entirely.
@@ -137,7 +138,7 @@ Partial Public Class ExportDataToCEIDARSTraFile
                   & "SELECT * FROM EXCESS"
 
         S_UpQ = "INSERT INTO TempS_UP " _
-              & "SELECT * FROM .S_UP"
+              & "SELECT * FROM S_UP"
 
         BLDGQ = "INSERT INTO TempBLDG " _
                 & "SELECT * FROM BLDG"
@@ -264,7 +265,7 @@ Partial Public Class ExportDataToCEIDARSTraFile
             ' starts with AND, so it depends on one of the three modes above having already added
             ' a WHERE to FacQ. For example, on a US-English system a txtDate of 3/1/2020 gives "
             ' AND FACU_D > #3/1/2020#".
-            FacQ = FacQ + (" AND FACU_D > #" & ufDate & "#")
+            FacQ = FacQ + (" AND FACU_D > #" & ufDate.ToString("M/d/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#")
 
         End If
 
@@ -327,7 +328,7 @@ Partial Public Class ExportDataToCEIDARSTraFile
             ' clause added earlier.
             If Not txtDate.Text = "" Then
 
-                FacQ = FacQ + (" AND FACU_D > #" & ufDate & "#")
+                FacQ = FacQ + (" AND FACU_D > #" & ufDate.ToString("M/d/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#")
 
             End If
             ' ORDER BY faclist.ordern makes the rows go in following the list's own order rather
@@ -565,7 +566,9 @@ Partial Public Class ExportDataToCEIDARSTraFile
             ImportData.DeleteOrphanData()
         End If
 
-        cnA.Close()
+        Finally
+            cnA.Close()
+        End Try
     End Sub
 
 #End Region
