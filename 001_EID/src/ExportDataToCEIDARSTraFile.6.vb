@@ -13,6 +13,7 @@ Partial Public Class ExportDataToCEIDARSTraFile
         Dim Arr() As String
 
         commandDB.Connection.Open()
+        Try
 
         inputStr = "INSERT INTO TempPROCESS " & _
                 "SELECT PROCESS.CO, PROCESS.FACID, PROCESS.AB, PROCESS.DIS, " & _
@@ -110,7 +111,9 @@ Partial Public Class ExportDataToCEIDARSTraFile
         commandDB.CommandText = outputStr
         commandDB.ExecuteNonQuery()
 
-        connection.Close()
+        Finally
+            connection.Close()
+        End Try
     End Sub
 
     'Export Receptor
@@ -120,6 +123,7 @@ Partial Public Class ExportDataToCEIDARSTraFile
         Dim commandDB As OleDb.OleDbCommand = New OleDb.OleDbCommand
         commandDB.Connection = connection
         commandDB.Connection.Open()
+        Try
 
         outputStr = "INSERT INTO TempRECEP " & _
                     "SELECT * " & _
@@ -174,7 +178,9 @@ Partial Public Class ExportDataToCEIDARSTraFile
         commandDB.CommandText = outputStr
         commandDB.ExecuteNonQuery()
 
-        connection.Close()
+        Finally
+            connection.Close()
+        End Try
     End Sub
 
 
@@ -186,7 +192,8 @@ Partial Public Class ExportDataToCEIDARSTraFile
 
         Dim i As Integer
         Dim spArr() As String
-        Dim reader As StreamReader
+        Dim reader As StreamReader = Nothing
+        Dim ConnectDB As OleDb.OleDbConnection = Nothing
         Dim aLine As String
 
         Try
@@ -204,7 +211,7 @@ Partial Public Class ExportDataToCEIDARSTraFile
             ' The two lines after the "RECEPTOR" header are not data.
             reader.ReadLine() 'skip next 2 lines
             reader.ReadLine()
-            Dim ConnectDB As OleDb.OleDbConnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase & "")
+            ConnectDB = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase & "")
             Dim DBCommand As OleDb.OleDbCommand
 
             DBCommand = New OleDb.OleDbCommand
@@ -245,6 +252,8 @@ Partial Public Class ExportDataToCEIDARSTraFile
             ConnectDB.Close()
             Return False
         Catch ex As Exception
+            If reader IsNot Nothing Then reader.Close()
+            If ConnectDB IsNot Nothing Then ConnectDB.Close()
             MsgBox("Populating reclist table failed: " + ex.ToString)
             Return True
         End Try
