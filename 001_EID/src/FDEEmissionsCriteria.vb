@@ -79,6 +79,7 @@ Public Class fdeEmissionsCriteria
                     GlobalVariables.CDatabase & ""
             fdeConnection = New OleDb.OleDbConnection(strProvider)
             fdeConnection.Open()
+            Try
             strSQL = _
              "SELECT * FROM EMISSION WHERE FACID=? AND CO=? AND AB=? AND DIS=? AND YEAR=? AND TempCategory='Criteria'"
 
@@ -108,7 +109,9 @@ Public Class fdeEmissionsCriteria
 
             SourceEMISSION.DataSource = DtEMISSION
             SourceEMISSION.Filter = "TempCategory<>'GHG'"
-            fdeConnection.Close()
+            Finally
+                fdeConnection.Close()
+            End Try
         End If
     End Sub
 
@@ -220,12 +223,21 @@ Public Class fdeEmissionsCriteria
         SourceEMISSION.Filter = "TempCategory<>'GHG'"
     End Sub
 
+    Private Function IsFilterNumber(ByVal s As String) As Boolean
+        Dim d As Double
+        Return s = "" OrElse Double.TryParse(s, Globalization.NumberStyles.AllowLeadingSign Or Globalization.NumberStyles.AllowDecimalPoint, Globalization.CultureInfo.InvariantCulture, d)
+    End Function
+
     Sub FilterRecords()
         'Filters Records based on entries in the toolstrip.
+        If Not IsFilterNumber(ToolStripTextBox2.Text) Or Not IsFilterNumber(ToolStripTextBox3.Text) Then
+            MessageBox.Show("This field only accepts numeric values.", "Input Error")
+            Exit Sub
+        End If
         If ToolStripTextBox2.Text = "" And ToolStripTextBox3.Text = "" Then
         ElseIf ToolStripTextBox2.Text = "" And ToolStripTextBox3.Text <> "" Then
             ' IDs are put into the filter unquoted, so they are compared as numbers. The
-            ' Validating handlers reject non-numeric text only when focus leaves a box.
+            ' checks above let only plain numbers through.
             SourceEMISSION.Filter = "TempCategory<>'GHG' AND PROID=" & ToolStripTextBox3.Text
         ElseIf ToolStripTextBox2.Text <> "" And ToolStripTextBox3.Text = "" Then
             SourceEMISSION.Filter = "TempCategory<>'GHG' AND DEV=" & ToolStripTextBox2.Text
@@ -311,8 +323,11 @@ Public Class fdeEmissionsCriteria
                 sqlCommand.Parameters.AddWithValue("@POL", PID)
                 ' EXCESS rows are deleted in the database right away, while the EMISSION deletes
                 ' stay pending until SaveEMISSIONData below.
-                sqlCommand.ExecuteNonQuery()
-                sqlConnection.Close()
+                Try
+                    sqlCommand.ExecuteNonQuery()
+                Finally
+                    sqlConnection.Close()
+                End Try
             Next
 
             SaveEMISSIONData()
