@@ -112,7 +112,7 @@ Partial Public Class FacDataEntry
 
     ''' <summary>
     ''' The two Excel imports differ only in the last FormSettings argument: True here, False in the
-    ''' with-form version. Any exception is caught and dropped with no message.
+    ''' with-form version. Any exception is caught and its message is shown to the user.
     ''' </summary>
     Private Sub ExcelFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExcelFileToolStripMenuItem.Click
         Try
@@ -126,6 +126,7 @@ Partial Public Class FacDataEntry
                 FacImp.ShowDialog()
             End If
         Catch ex As Exception
+            MsgBox("The Excel file could not be imported.  " & ex.Message, vbExclamation, "Import Error")
         End Try
     End Sub
 
@@ -141,6 +142,7 @@ Partial Public Class FacDataEntry
                 FacImp.ShowDialog()
             End If
         Catch ex As Exception
+            MsgBox("The Excel file could not be imported.  " & ex.Message, vbExclamation, "Import Error")
         End Try
     End Sub
 
@@ -191,7 +193,7 @@ Partial Public Class FacDataEntry
         ' The connection check comes first, so no conversion runs offline.
         If IsConnectedToInternet() = False Then MsgBox("No internet connection detected.  You must have an internet connection in order to use this feature.", vbInformation, "Internet connection not detected") : Exit Sub
 
-        If TextBox1.Text = "" Or txtY_USERCOORD.Text = "" Then
+        If txtXEast.Text = "" Or txtY_USERCOORD.Text = "" Then
             MsgBox("One or more parameters are missing.  Please make sure that you have a valid x and y coordinate.", vbExclamation, "Invalid Parameters")
             Exit Sub
         End If
