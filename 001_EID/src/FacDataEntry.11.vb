@@ -9,12 +9,18 @@ Partial Public Class FacDataEntry
         Dim intselrowIndex As Integer
         Dim strNew As String
 
+        If Me.DataGridView1.RowCount = 0 Then Exit Sub
         intselrowIndex = Me.DataGridView1.CurrentRow.Index  'Get current table row index
 
         ' InputBox returns "" on Cancel, so Cancel and an empty entry both skip the change. The
         ' grid is still rebound below.
         strNew = InputBox(Prompt:="Enter a New unique release ID", Title:="Change Release ID")
         If strNew <> "" Then
+            Dim intNew As Integer
+            If Not Integer.TryParse(strNew, intNew) Then
+                MsgBox("The release ID must be a number.", MsgBoxStyle.Exclamation, "Change Release ID")
+                Exit Sub
+            End If
 
             StatusLabel1.Text = "Check for duplicate records..."
             ' The duplicate check runs before any write. If the new ID already exists, nothing is
@@ -25,18 +31,18 @@ Partial Public Class FacDataEntry
             End If
 
             StatusLabel1.Text = "Updating records..."
-            ' The parameter is Integer, so the typed text is converted here. A non-numeric entry
-            ' raises an exception before any record is touched.
-            Call UpdateReleaseandChildRecKeys(Me.DataGridView1.Item(0, intselrowIndex).Value, strNew)
+            ' The parameter is Integer; the typed text was converted above, so a non-numeric entry
+            ' is rejected before any record is touched.
+            Call UpdateReleaseandChildRecKeys(Me.DataGridView1.Item(0, intselrowIndex).Value, intNew)
             Call UPDATEStatusbar()
         End If
         Call ReleaseDataBind()
     End Sub
 
     ''' <summary>
-    ''' Renumbers the STACK row and then its PROCESS rows, under the current facility key. Each
-    ''' adapter Update writes on its own, so if the PROCESS step fails the STACK rows stay
-    ''' renumbered.
+    ''' Renumbers the STACK row and then its PROCESS rows, under the current facility key. Both
+    ''' adapter Updates share one transaction, so if the PROCESS step fails the STACK rows are
+    ''' not renumbered either.
     ''' </summary>
     Public Sub UpdateReleaseandChildRecKeys(oldRSLID As Integer, newRSLID As Integer)
         Dim i As Integer
@@ -55,11 +61,14 @@ Partial Public Class FacDataEntry
         'open database connection
         conn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase & "")
         conn.Open()
+        Try
+        Dim tx As OleDbTransaction = conn.BeginTransaction()
 
         ' update stack_d
         updatecmd = "SELECT * FROM STACK WHERE FACID=? And CO=? And AB=? AND DIS=? AND YEAR=? AND STK=?"
 
         dba = New OleDbDataAdapter(updatecmd, conn)
+        dba.SelectCommand.Transaction = tx
         ' OLE DB binds "?" placeholders by position, not by name. The five key values must come
         ' first, in SQL order, and STK last.
         AddFacilityKeyParameters(dba.SelectCommand)
@@ -89,6 +98,7 @@ Partial Public Class FacDataEntry
         updatecmd = "SELECT * FROM PROCESS WHERE FACID=? AND CO=? AND AB=? AND DIS=? AND YEAR=? AND STK=?"
 
         dbb = New OleDbDataAdapter(updatecmd, conn)
+        dbb.SelectCommand.Transaction = tx
         AddFacilityKeyParameters(dbb.SelectCommand)
         dbb.SelectCommand.Parameters.AddWithValue("@STK", oldRSLID)
         objdt2.Clear()
@@ -109,7 +119,10 @@ Partial Public Class FacDataEntry
         dbb.Update(objdt2)
         objdt2.AcceptChanges()
 
-        conn.Close()
+        tx.Commit()
+        Finally
+            conn.Close()
+        End Try
     End Sub
 
 
@@ -117,6 +130,7 @@ Partial Public Class FacDataEntry
         Dim NewForm As New fdeReleaseSub
         Dim intselrowIndex As Integer
 
+        If Me.DataGridView1.RowCount = 0 Then Exit Sub
         intselrowIndex = Me.DataGridView1.CurrentRow.Index  'Get current table row index
         ' Uses the current row if any row is selected; otherwise falls back to the first row of
         ' the grid.
@@ -145,6 +159,11 @@ Partial Public Class FacDataEntry
 
         strNew = InputBox(Prompt:="Enter a new unique release ID", Title:="Duplicate Release")
         If strNew <> "" Then
+            Dim intNew As Integer
+            If Not Integer.TryParse(strNew, intNew) Then
+                MsgBox("The release ID must be a number.", MsgBoxStyle.Exclamation, "Duplicate Release")
+                Exit Sub
+            End If
 
             StatusLabel1.Text = "Saving record..."
             GlobalForms.FDEFacDataEntry.StatusLabel1.Text = "Check for duplicate records..."
@@ -155,7 +174,7 @@ Partial Public Class FacDataEntry
             End If
 
             GlobalForms.FDEFacDataEntry.StatusLabel1.Text = "Updating records..."
-            DuplicateRelease(Me.DataGridView1.Item(0, intselrowIndex).Value, strNew)
+            DuplicateRelease(Me.DataGridView1.Item(0, intselrowIndex).Value, intNew)
             Call UPDATEStatusbar()
 
         End If
@@ -200,6 +219,7 @@ Partial Public Class FacDataEntry
             objcmd.Connection = conn
 
             objcmd.Connection.Open()
+            Try
 
             ' The grid is rebound only after this loop, so SelectedRows stays stable while the
             ' rows are deleted.
@@ -224,7 +244,11 @@ Partial Public Class FacDataEntry
 
             Next i
 
-            conn.Close()
+            Catch ex As OleDbException
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Delete Failed")
+            Finally
+                conn.Close()
+            End Try
             Call SupDataBind()
             Call UpdateTreeView1()
 
@@ -283,6 +307,7 @@ Partial Public Class FacDataEntry
         Dim NewForm As New fdeDeviceSub
         Dim intselrowIndex As Integer
 
+        If Me.DataGridView2.RowCount = 0 Then Exit Sub
         intselrowIndex = Me.DataGridView2.CurrentRow.Index  'Get current table row index
 
         If Me.DataGridView2.SelectedRows.Count <> 0 Then
@@ -314,6 +339,8 @@ Partial Public Class FacDataEntry
 
             'delete all child tables
             objcmd.Connection.Open()
+            Try
+            objcmd.Transaction = conn.BeginTransaction()
 
             ' All three deletes for a device use the same DEV value from the selected row, taken
             ' from column 0.
@@ -370,7 +397,10 @@ Partial Public Class FacDataEntry
 
             Next i
 
-            conn.Close()
+            objcmd.Transaction.Commit()
+            Finally
+                conn.Close()
+            End Try
             Call DeviceDataBind()
         Else
             Exit Sub
@@ -384,10 +414,16 @@ Partial Public Class FacDataEntry
         Dim intselrowIndex As Integer
         Dim strNew As String
 
+        If Me.DataGridView2.RowCount = 0 Then Exit Sub
         intselrowIndex = Me.DataGridView2.CurrentRow.Index  'Get current table row index
 
         strNew = InputBox(Prompt:="Enter a new unique device ID", Title:="Change Device ID")
         If strNew <> "" Then
+            Dim intNew As Integer
+            If Not Integer.TryParse(strNew, intNew) Then
+                MsgBox("The device ID must be a number.", MsgBoxStyle.Exclamation, "Change Device ID")
+                Exit Sub
+            End If
 
             GlobalForms.FDEFacDataEntry.StatusLabel1.Text = "Check for duplicate records..."
             ' The existence check is on the new ID. If it matches, nothing is renamed.
@@ -397,9 +433,9 @@ Partial Public Class FacDataEntry
             End If
 
             StatusLabel1.Text = "Updating records..."
-            ' The parameter is Integer, so non-numeric text raises an exception here before any
+            ' The parameter is Integer; non-numeric text was rejected above before any
             ' row changes.
-            Call UpdateDeviceandChildRecKeys(Me.DataGridView2.Item(0, intselrowIndex).Value, strNew)
+            Call UpdateDeviceandChildRecKeys(Me.DataGridView2.Item(0, intselrowIndex).Value, intNew)
             Call DeviceDataBind()
         End If
 
@@ -407,8 +443,8 @@ Partial Public Class FacDataEntry
 
     ''' <summary>
     ''' Moves one device and its PROCESS, EMISSION and EXCESS rows to a new DEV within the current
-    ''' facility key. Each table is updated separately, in this order. A failure partway leaves the
-    ''' earlier tables already changed.
+    ''' facility key. Each table is updated in this order, inside one transaction. A failure partway
+    ''' leaves no table changed.
     ''' </summary>
     Public Sub UpdateDeviceandChildRecKeys(oldDEVID As Integer, newDEVID As Integer)
         Dim i As Integer
@@ -431,11 +467,14 @@ Partial Public Class FacDataEntry
         'open database connection
         conn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase & "")
         conn.Open()
+        Try
+        Dim tx As OleDbTransaction = conn.BeginTransaction()
 
         ' update device DEVU_D
         updatecmd = "SELECT * FROM DEVICE WHERE FACID=? AND CO=? AND AB=? AND DIS=? AND YEAR=? AND DEV=?"
 
         dba = New OleDbDataAdapter(updatecmd, conn)
+        dba.SelectCommand.Transaction = tx
         AddFacilityKeyParameters(dba.SelectCommand)
         ' DEV is added after the five key values to match the last "?" in the SELECT.
         dba.SelectCommand.Parameters.AddWithValue("@DEV", oldDEVID)
@@ -461,6 +500,7 @@ Partial Public Class FacDataEntry
         updatecmd = "SELECT * FROM PROCESS WHERE FACID=? AND CO=? AND AB=? AND DIS=? AND YEAR=? AND DEV=?"
 
         dbb = New OleDbDataAdapter(updatecmd, conn)
+        dbb.SelectCommand.Transaction = tx
         AddFacilityKeyParameters(dbb.SelectCommand)
         dbb.SelectCommand.Parameters.AddWithValue("@DEV", oldDEVID)
         objdt2.Clear()
@@ -485,6 +525,7 @@ Partial Public Class FacDataEntry
         updatecmd = "SELECT * FROM EMISSION WHERE FACID=? AND CO=? AND AB=? AND DIS=? AND YEAR=? AND DEV=?"
 
         dbc = New OleDbDataAdapter(updatecmd, conn)
+        dbc.SelectCommand.Transaction = tx
         AddFacilityKeyParameters(dbc.SelectCommand)
         dbc.SelectCommand.Parameters.AddWithValue("@DEV", oldDEVID)
         objdt3.Clear()
@@ -508,6 +549,7 @@ Partial Public Class FacDataEntry
         updatecmd = "SELECT * FROM EXCESS WHERE FACID=? AND CO=? AND AB=? AND DIS=? AND YEAR=? AND DEV=?"
 
         dbe = New OleDbDataAdapter(updatecmd, conn)
+        dbe.SelectCommand.Transaction = tx
         AddFacilityKeyParameters(dbe.SelectCommand)
         dbe.SelectCommand.Parameters.AddWithValue("@DEV", oldDEVID)
         objdt5.Clear()
@@ -527,7 +569,10 @@ Partial Public Class FacDataEntry
         dbe.Update(objdt5)
         objdt5.AcceptChanges()
 
-        conn.Close()
+        tx.Commit()
+        Finally
+            conn.Close()
+        End Try
     End Sub
 
 
@@ -546,6 +591,11 @@ Partial Public Class FacDataEntry
 
         strNew = InputBox(Prompt:="Enter a new unique device ID", Title:="Duplicate Device")
         If strNew <> "" Then
+            Dim intNew As Integer
+            If Not Integer.TryParse(strNew, intNew) Then
+                MsgBox("The device ID must be a number.", MsgBoxStyle.Exclamation, "Duplicate Device")
+                Exit Sub
+            End If
 
             StatusLabel1.Text = "Check for duplicate records..."
             ' Checked against the new ID before copying. If it exists, nothing is copied.
@@ -555,7 +605,7 @@ Partial Public Class FacDataEntry
             End If
 
             StatusLabel1.Text = "Updating records..."
-            Call DuplicateDevice(Me.DataGridView2.Item(0, intselrowIndex).Value, strNew)
+            Call DuplicateDevice(Me.DataGridView2.Item(0, intselrowIndex).Value, intNew)
             Call UPDATEStatusbar()
 
         End If

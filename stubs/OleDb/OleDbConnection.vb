@@ -210,11 +210,47 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Protected Overrides Function BeginDbTransaction(isolationLevel As IsolationLevel) As DbTransaction
-            Throw New NotSupportedException()
+            Return New OleDbTransaction(Me, Inner.BeginTransaction())
         End Function
 
         Public Overrides Sub ChangeDatabase(databaseName As String)
             Throw New NotSupportedException()
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' Stand-in for OleDbTransaction: an SQLite transaction on the connection. Every command on the connection
+    ''' runs inside it until Commit or Rollback; closing the connection first rolls it back.
+    ''' </summary>
+    Public Class OleDbTransaction
+        Inherits DbTransaction
+
+        Private ReadOnly _connection As OleDbConnection
+        Private ReadOnly _inner As SqliteTransaction
+
+        Friend Sub New(connection As OleDbConnection, inner As SqliteTransaction)
+            _connection = connection
+            _inner = inner
+        End Sub
+
+        Public Overrides ReadOnly Property IsolationLevel As IsolationLevel
+            Get
+                Return _inner.IsolationLevel
+            End Get
+        End Property
+
+        Protected Overrides ReadOnly Property DbConnection As DbConnection
+            Get
+                Return _connection
+            End Get
+        End Property
+
+        Public Overrides Sub Commit()
+            _inner.Commit()
+        End Sub
+
+        Public Overrides Sub Rollback()
+            _inner.Rollback()
         End Sub
     End Class
 
