@@ -287,6 +287,7 @@ Partial Public Class FacDataEntry
             '// ----------------------------------------------------------------------------------
             '//Delete records from the PROCESS table
             '//go backwards through the selected rows collection
+            Try
             CmdDB.Connection.Open()
             ' The connection is opened explicitly because ExecuteNonQuery, unlike a data adapter,
             ' does not open it itself.
@@ -311,9 +312,23 @@ Partial Public Class FacDataEntry
 
                 '//Delete records from the EMISSION table - delete all records that match the dev ID and the process ID
                 sqlstr = ""
-                ' Only PROCESS and EMISSION rows are removed here. EXCESS rows for the process are
-                ' not touched by this handler.
+                ' EXCESS rows for the process are removed after the EMISSION rows.
                 sqlstr = "DELETE * FROM " & "EMISSION" & " " & "WHERE"
+                sqlstr = sqlstr & " FACID=?"
+                sqlstr = sqlstr & " AND CO=?"
+                sqlstr = sqlstr & " AND AB=?"
+                sqlstr = sqlstr & " AND DIS=?"
+                sqlstr = sqlstr & " AND YEAR=?"
+                sqlstr = sqlstr & " AND DEV=?"
+                sqlstr = sqlstr & " AND PROID=?"
+                CmdDB.CommandText = sqlstr
+                CmdDB.Parameters.Clear()
+                AddKeyParameters(CmdDB, DataGridView3.SelectedRows(i3).Cells(0).Value, DataGridView3.SelectedRows(i3).Cells(1).Value)
+                CmdDB.ExecuteNonQuery()
+
+                '//Delete records from the EXCESS table - delete all records that match the dev ID and the process ID
+                sqlstr = ""
+                sqlstr = "DELETE * FROM " & "EXCESS" & " " & "WHERE"
                 sqlstr = sqlstr & " FACID=?"
                 sqlstr = sqlstr & " AND CO=?"
                 sqlstr = sqlstr & " AND AB=?"
@@ -328,7 +343,9 @@ Partial Public Class FacDataEntry
             Next
             ' Rebinding after the deletes reloads the grid and tree, so the removed processes
             ' disappear from both.
-            MyConnection.Close()
+            Finally
+                MyConnection.Close()
+            End Try
             '//rebind the grid
             ProcessDataBind()
             UpdateTreeView1()
@@ -338,6 +355,7 @@ Partial Public Class FacDataEntry
     '-------Change unique ID 
     Private Sub ToolStripMenuItem14_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem14.Click
         '//get the current record info
+        If DataGridView3.CurrentRow Is Nothing Then Exit Sub
         Dim x As Integer = DataGridView3.CurrentRow.Index
         Dim cpid As New fdeChangeProcessID
         ' Column 0 holds DEV and column 1 holds PROID of the current row.
@@ -353,6 +371,11 @@ Partial Public Class FacDataEntry
         Dim newProID As String = InputBox("Enter a new unique process ID", "Duplicate process")
         '//check to see if the new ID is a duplicate
         If newProID <> "" Then
+            Dim parsedProID As Integer
+            If Not Integer.TryParse(newProID, parsedProID) Then
+                MsgBox("The process ID must be a whole number.", MsgBoxStyle.Exclamation, "Duplicate process")
+                Exit Sub
+            End If
             StatusLabel1.Text = "Check for duplicate records..."
             '//check the parent table
             If CheckIfProcessExists(DataGridView3.Item(0, curRowIndex).Value, newProID, FACID, CO, AB, DIS, YEAR) = True Then
@@ -450,10 +473,6 @@ Partial Public Class FacDataEntry
                 AddKeyParameters(cm2.SelectCommand, sourceDEVID, sourcePROID)
                 cm2.Fill(dsSource, 1)
                 '//create a blank record in the dest dataset to get the structure - then duplicate the original values
-                If dsSource.Tables(1).Rows.Count = 0 Then Exit Sub
-
-                ' This is reached only when emission rows exist. With none, the method has already
-                ' returned after inserting the process, so excess rows are not copied either.
                 SQLstr = ""
                 SQLstr = "SELECT * FROM " & "EMISSION" & " " & "WHERE" & " " & "FACID=?" & " AND " & _
                 "CO=?" & " AND " & "AB=?" & " AND " & "DIS=?" & " AND " & "YEAR=?" & " AND " & _
@@ -461,6 +480,9 @@ Partial Public Class FacDataEntry
                 da = New OleDbDataAdapter(SQLstr, DB2Conn)
                 AddKeyParameters(da.SelectCommand, sourceDEVID, newPROID)
                 da.Fill(dsDest, 1)
+                ' With no emission rows the emission copy is skipped and the excess rows are still
+                ' copied. The filled table keeps the excess table at index 2 either way.
+                If dsSource.Tables(1).Rows.Count > 0 Then
                 '//loop through the source records
                 For i = 0 To dsSource.Tables(1).Rows.Count - 1
                     rRow = dsDest.Tables(1).NewRow()
@@ -484,6 +506,7 @@ Partial Public Class FacDataEntry
                 da.UpdateCommand = CmdBuilderObj.GetUpdateCommand
                 da.Update(dsDest, 1)
                 dsDest.Tables(1).AcceptChanges()
+                End If
 
                 '////////////////////////////////////////////////////////////////
                 '//copy the excess records
