@@ -606,7 +606,11 @@ Partial Public Class FacDataEntry
         UTMY.Clear()
 
         Do While dataReader.Read()
-            If IsDBNull(dataReader.Item("UTME").ToString) Or IsDBNull(dataReader.Item("UTMN").ToString) Then Return UtmPts1
+            If IsDBNull(dataReader.Item("UTME")) Or IsDBNull(dataReader.Item("UTMN")) Then
+                dataReader.Close()
+                Connection.Close()
+                Return UtmPts1
+            End If
 
             Dim X As Single
             Dim Y As Single

@@ -65,7 +65,11 @@ Partial Public Class FacDataEntry
         YA.Clear()
 
         Do While rdr.Read
-            If IsDBNull(rdr("UTME").ToString) Or IsDBNull(rdr("UTMN").ToString) Then Exit Function
+            If IsDBNull(rdr("UTME")) Or IsDBNull(rdr("UTMN")) Then
+                rdr.Close()
+                cnDB.Close()
+                Exit Function
+            End If
 
             Dim X As Single = Val(rdr("UTME").ToString)
             Dim Y As Single = Val(rdr("UTMN").ToString)
