@@ -134,6 +134,7 @@ Partial Public Class FacDataEntry
             Dim command As OleDb.OleDbCommand = New OleDb.OleDbCommand
             command.Connection = connection
             command.Connection.Open()
+            Try
             ' Each selected building causes two deletes: the BLDG row and its BLDGPNTS outline
             ' points, both matched on the facility key plus ID and TIER. The grid is rebound only
             ' after the loop, so SelectedRows does not change while it runs.
@@ -171,7 +172,9 @@ Partial Public Class FacDataEntry
                 command.Parameters.AddWithValue("@TIER", DataGridView5.SelectedRows(Ti).Cells(1).Value)
                 command.ExecuteNonQuery()
             Next
-            connection.Close()
+            Finally
+                connection.Close()
+            End Try
             BOUNDDataBind()
             ' After rebinding, an empty grid has no CurrentRow, so the plot is cleared instead of
             ' drawn.
@@ -461,6 +464,7 @@ Partial Public Class FacDataEntry
             Y1 += 1
         End While
         MyReader.Close()
+        connection.Close()
 
         '
         '*** Now load with user defined chemicals ***
@@ -495,6 +499,7 @@ Partial Public Class FacDataEntry
             Y1 += 1
         Loop
         MyReader.Close()
+        connection.Close()
 
         ' The count shown covers both passes together.
         command.Parameters.AddWithValue("@CO", CO)
@@ -509,7 +514,7 @@ Partial Public Class FacDataEntry
     Sub AltRowColor()
         Dim alt As Boolean = True
         Dim i As ListViewItem
-        For Each i In ListView1.Items
+        For Each i In ListView2.Items
             If alt = True Then
                 i.BackColor = Color.WhiteSmoke
                 i.UseItemStyleForSubItems = True
@@ -584,6 +589,7 @@ Partial Public Class FacDataEntry
         Dim command As OleDb.OleDbCommand = New OleDb.OleDbCommand
         command.Connection = connection
         command.Connection.Open()
+        Try
         Dim S As String
         ' Both EndEdit calls push a cell still being edited into DtEms. Without them the last
         ' typed value keeps its old RowState and is never written.
@@ -630,7 +636,9 @@ Partial Public Class FacDataEntry
                 command.ExecuteNonQuery()
             End If
         Next
-        connection.Close()
+        Finally
+            connection.Close()
+        End Try
         ' FullRowOnOff toggles, so saving while edit mode is on returns the grid to read-only
         ' full-row selection. Saving with edit mode off would switch editing on.
         FullRowOnOff()
