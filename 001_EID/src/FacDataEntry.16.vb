@@ -8,6 +8,7 @@ Partial Public Class FacDataEntry
         Dim ACCDB As New System.Data.OleDb.OleDbConnection
         ACCDB = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase & "")
         ACCDB.Open()
+        Try
         ' StackProximity, called below, also sets ErrorCode. An exit before that call leaves it
         ' True, and an exit after it leaves whatever StackProximity set.
         ErrorCode = True
@@ -284,6 +285,9 @@ Skip1:
             ReceptorProximity = Format(ReceptorProximity + StackProx, "0.00")
         End If
         ErrorCode = False
+        Finally
+            ACCDB.Close()
+        End Try
 
     End Function
 
@@ -291,6 +295,7 @@ Skip1:
         Dim ACCDB As New System.Data.OleDb.OleDbConnection
         ACCDB = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase & "")
         ACCDB.Open()
+        Try
         ErrorCode = True
         Dim SQL As String
         SQL = " facid=? and co=? and ab=? and dis=? and year=?"
@@ -469,6 +474,9 @@ Skip2:
         Next StackCtr
         StackProximity = MinimumDistance
         ErrorCode = False
+        Finally
+            ACCDB.Close()
+        End Try
     End Function
 
     Private Sub txtPROXIMITY_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPROXIMITY.KeyUp
@@ -500,8 +508,9 @@ Skip2:
 
     Function LoadTempFacTable() As Boolean
         'Update the tempfacility2 table if Facility table is updated in case user goes to the FastEIA screen afterwards-----------        
+        Dim AccessConn As OleDb.OleDbConnection = Nothing
         Try
-            Dim AccessConn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase & "")
+            AccessConn = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase & "")
             Dim AccessComm As New OleDb.OleDbCommand
             ' Every row is deleted, not just this facility's, so afterwards the table holds only
             ' what the insert below copies. The delete is not undone if the insert fails.
@@ -525,6 +534,7 @@ Skip2:
             AccessConn.Close()
             Return False
         Catch ex As Exception
+            If AccessConn IsNot Nothing Then AccessConn.Close()
             MsgBox("Populating Tempfacility2 table failed: " & ex.ToString)
             Return True
         End Try
