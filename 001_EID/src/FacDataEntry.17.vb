@@ -29,6 +29,7 @@ Partial Public Class FacDataEntry
         Dim NoPRO As Integer
         Dim HasRecord As Boolean
 
+        Dim CDBConnection As OleDbConnection
         Dim HealthConnection As OleDbConnection
         Dim UDConnection As OleDbConnection
 
@@ -110,7 +111,7 @@ Partial Public Class FacDataEntry
         'Code to execute
         Try
             'Connect to the International Database
-            Dim CDBConnection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase)
+            CDBConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase)
             CDBConnection.Open()
 
             'Connect to the health table
@@ -134,6 +135,7 @@ Partial Public Class FacDataEntry
             ' No rows returns True, the same as a failure, with only an information message.
             If EMSReader.HasRows = False Then
                 MsgBox("No data found for calculation.", MsgBoxStyle.Information)
+                EMSReader.Close()
                 Return True
             End If
 
@@ -423,7 +425,7 @@ Partial Public Class FacDataEntry
                 If Not EMSReader.Item("NOTE_EMS").ToString.StartsWith("USER-DEFINED POLLUTANT") OrElse chkUDdb.Checked Then
 
                     'Only include the user defined pollutants if the user wants to.
-                    TotalMultiPathway = CBool(EMSReader.Item("IsMultipathway"))
+                    TotalMultiPathway = Not IsDBNull(EMSReader.Item("IsMultipathway")) AndAlso CBool(EMSReader.Item("IsMultipathway"))
 
                     If (IsDBNull(EMSReader.Item("MolWtCorrection"))) Then
                         MolWtCorr = 1
@@ -561,6 +563,8 @@ Partial Public Class FacDataEntry
                         'Divde the risk factors by the molecular weight correction. This correction is done so that the value is a molecular
                         'value and not a mass based value.
                         RPFAcute = RPFAcute / MolWtCorr
+                        AcuteEPP = 0
+                        AcuteDAP = 0
                         ' Guards the division; a zero factor after correction skips the acute
                         ' calculation for this row.
                         If RPFAcute <> 0 Then
@@ -600,6 +604,8 @@ Partial Public Class FacDataEntry
                         ChronicDAP = 0
                     Else
                         RPFChronic = RPFChronic / MolWtCorr
+                        ChronicEPP = 0
+                        ChronicDAP = 0
                         If RPFChronic <> 0 Then
                             If EPPChk <> 0 Then
                                 ' Example: ems 8760, 8760 hours, RPFChronic 0.5 and Conc50m 1 give
@@ -647,10 +653,10 @@ Partial Public Class FacDataEntry
                     'Update the query
                     SQLStr = "UPDATE EMISSION "
 
-                    SQLStr = SQLStr & "SET CANCEREPP = " & CancerEPP & ", NONCANCEREPP = " _
-                     & NonCancerEPP & ", ACUTEEPP = " & AcuteEPP & ", CHRONICEPP = " & ChronicEPP _
-                    & ", CANCERDAP = " & CancerDAP & ", NONCANCERDAP = " _
-                     & NonCancerDAP & ", ACUTEDAP = " & AcuteDAP & ", CHRONICDAP = " & ChronicDAP
+                    SQLStr = SQLStr & "SET CANCEREPP = " & Str(CancerEPP) & ", NONCANCEREPP = " _
+                     & Str(NonCancerEPP) & ", ACUTEEPP = " & Str(AcuteEPP) & ", CHRONICEPP = " & Str(ChronicEPP) _
+                    & ", CANCERDAP = " & Str(CancerDAP) & ", NONCANCERDAP = " _
+                     & Str(NonCancerDAP) & ", ACUTEDAP = " & Str(AcuteDAP) & ", CHRONICDAP = " & Str(ChronicDAP)
 
                     ' Score values are written into the SQL text, while the facility keys go in as
                     ' parameters. DEV, PROID and POL are those of the current row.
@@ -712,10 +718,10 @@ Partial Public Class FacDataEntry
                 If NoPRO Then
                     'Update the process epp values.
                     SQLStr = "UPDATE PROCESS "
-                    SQLStr = SQLStr & "SET CANCEREPP = " & TCancerEPP & ", NONCANCEREPP = " _
-                     & TNonCancerEPP & ", ACUTEEPP = " & TAcuteEPP & ", CHRONICEPP = " & TChronicEPP _
-                    & ", CANCERDAP = " & TCancerDAP & ", NONCANCERDAP = " _
-                     & TNonCancerDAP & ", ACUTEDAP = " & TAcuteDAP & ", CHRONICDAP = " & TChronicDAP
+                    SQLStr = SQLStr & "SET CANCEREPP = " & Str(TCancerEPP) & ", NONCANCEREPP = " _
+                     & Str(TNonCancerEPP) & ", ACUTEEPP = " & Str(TAcuteEPP) & ", CHRONICEPP = " & Str(TChronicEPP) _
+                    & ", CANCERDAP = " & Str(TCancerDAP) & ", NONCANCERDAP = " _
+                     & Str(TNonCancerDAP) & ", ACUTEDAP = " & Str(TAcuteDAP) & ", CHRONICDAP = " & Str(TChronicDAP)
                     SQLStr = SQLStr & " WHERE FACID = ? AND CO = ? AND AB = ? AND DIS = ?" _
                     & " AND YEAR= ? AND DEV = " & DEV & " AND PROID = " & PROID
                     ProcQuery.Connection = CDBConnection
@@ -744,10 +750,10 @@ Partial Public Class FacDataEntry
                     'Update the device epp values.
                     SQLStr = "UPDATE DEVICE "
 
-                    SQLStr = SQLStr & "SET CANCEREPP = " & DevCancerEPP & ", NONCANCEREPP = " _
-                     & DevNonCancerEPP & ", ACUTEEPP = " & DevAcuteEPP &
-                    ", CHRONICEPP = " & DevChronicEPP & ", CANCERDAP = " & DevCancerDAP & ", NONCANCERDAP = " _
-                    & DevNonCancerDAP & ", ACUTEDAP = " & DevAcuteDAP & ", CHRONICDAP = " & DevChronicDAP
+                    SQLStr = SQLStr & "SET CANCEREPP = " & Str(DevCancerEPP) & ", NONCANCEREPP = " _
+                     & Str(DevNonCancerEPP) & ", ACUTEEPP = " & Str(DevAcuteEPP) &
+                    ", CHRONICEPP = " & Str(DevChronicEPP) & ", CANCERDAP = " & Str(DevCancerDAP) & ", NONCANCERDAP = " _
+                    & Str(DevNonCancerDAP) & ", ACUTEDAP = " & Str(DevAcuteDAP) & ", CHRONICDAP = " & Str(DevChronicDAP)
 
                     SQLStr = SQLStr & " WHERE FACID = ? AND CO = ? AND AB = ? AND DIS = ?" _
                     & " AND YEAR= ? AND DEV = " & DEV
@@ -830,6 +836,10 @@ Partial Public Class FacDataEntry
             MsgBox("Failed calculating priority scores: " & ex.ToString)
             CalculateScores = True
 
+        Finally
+            If CDBConnection IsNot Nothing Then CDBConnection.Close()
+            If HealthConnection IsNot Nothing Then HealthConnection.Close()
+            If UDConnection IsNot Nothing Then UDConnection.Close()
         End Try
     End Function
 
@@ -959,6 +969,8 @@ Partial Public Class FacDataEntry
 
         Catch ex As Exception
             MsgBox("Failed retrieving prioritization scores: " & ex.ToString)
+        Finally
+            If EISConnection IsNot Nothing Then EISConnection.Close()
         End Try
 
     End Sub
