@@ -560,6 +560,7 @@ Partial Public Class FacDataEntry
         TextBox9.DataBindings.Clear()
         TextBox10.DataBindings.Clear()
         TextBox11.DataBindings.Clear()
+        TextBox12.DataBindings.Clear()
 
         ' These bindings are made after SourceFAC.DataSource is set, so each one attaches to
         ' DtFAC's columns. A column name missing from the table throws here.
@@ -685,10 +686,10 @@ Partial Public Class FacDataEntry
 
         Dim iIndex As Integer = 0
         For Each NextRow As DataRow In DtFAC.Rows
-            If NextRow("FACID").ToString = FACID And NextRow("CO").ToString = CO _
-                And NextRow("AB").ToString = AB _
-                And NextRow("DIS").ToString = DIS _
-                And NextRow("YEAR").ToString = YEAR Then
+            If NextRow.RowState <> DataRowState.Deleted AndAlso NextRow("FACID").ToString = FACID AndAlso NextRow("CO").ToString = CO _
+                AndAlso NextRow("AB").ToString = AB _
+                AndAlso NextRow("DIS").ToString = DIS _
+                AndAlso NextRow("YEAR").ToString = YEAR Then
 
 
                 ' Rows are compared through ToString, so a DBNull field compares as "".
