@@ -120,9 +120,9 @@ Partial Public Class FacDataEntry
         Dim FacOriginDate As DateTime = DateTime.Now
 
 
-        ' An empty or "0" coordinate or zone skips both conversion and save. TreeView1_AfterSelect
+        ' An empty, "0" or non-numeric coordinate or zone skips both conversion and save. TreeView1_AfterSelect
         ' repeats this test before opening the building tab, so the two checks must stay alike.
-        If txtXEast.Text = "" Or txtY_USERCOORD.Text = "" Or txtXEast.Text = "0" Or txtY_USERCOORD.Text = "0" Or ComboBox2.Text = "" Or ComboBox2.Text = "0" Then
+        If txtXEast.Text = "" Or txtY_USERCOORD.Text = "" Or txtXEast.Text = "0" Or txtY_USERCOORD.Text = "0" Or ComboBox2.Text = "" Or ComboBox2.Text = "0" Or Not IsNumeric(txtXEast.Text) Or Not IsNumeric(txtY_USERCOORD.Text) Or Not IsNumeric(ComboBox2.Text) Then
 
         Else
 
@@ -150,8 +150,8 @@ Partial Public Class FacDataEntry
             End If
 
             DestZone = ComboBox2.Text
-            ' These are implicit conversions from text, so a non-numeric entry throws here rather
-            ' than being caught by the test above.
+            ' These are implicit conversions from text. The test above has already turned away
+            ' non-numeric entries.
             Easting = txtXEast.Text
             Northing = txtY_USERCOORD.Text
             If SourceDatum = "DD" Then
@@ -327,7 +327,7 @@ Partial Public Class FacDataEntry
         ElseIf nodeIndex = 3 And treeLevelNode = 0 Then
             TabControl1.TabPages.Add(TabPage4)
             TabControl1.TabPages.Clear()
-            If txtXEast.Text = "" Or txtY_USERCOORD.Text = "" Or txtY_USERCOORD.Text = "0" Or txtXEast.Text = "0" Or ComboBox2.Text = "" Or ComboBox2.Text = "0" Then
+            If txtXEast.Text = "" Or txtY_USERCOORD.Text = "" Or txtY_USERCOORD.Text = "0" Or txtXEast.Text = "0" Or ComboBox2.Text = "" Or ComboBox2.Text = "0" Or Not IsNumeric(txtXEast.Text) Or Not IsNumeric(txtY_USERCOORD.Text) Or Not IsNumeric(ComboBox2.Text) Then
                 MsgBox("You must enter the facility origin before entering the building and property boundaries.  Click on Facility Address & Location to set the facility origin.")
 
                 ' Setting SelectedNode raises AfterSelect again, which opens the Address tab. Exit
