@@ -740,11 +740,11 @@ Partial Public Class FacDataEntry
         End If
 
         If TabControl1.SelectedTab.Text = "Building & Property Dimensions" Then
-            ' The building panel is bound only when both counts are non-zero.
+            ' The building panel is bound when either count is non-zero.
             ' LoadNewOrExistingForm shows it when any one of building, property or release records
             ' exists. The match depends on the exact caption text, so a change in the count format
             ' makes this test always false.
-            If GetNumberBLDGDIM(FACID, CO, AB, DIS, YEAR) = "Building Data (0)" Or GetNumberPROPDIM(FACID, CO, AB, DIS, YEAR) = "Property Data (0)" Then
+            If GetNumberBLDGDIM(FACID, CO, AB, DIS, YEAR) = "Building Data (0)" And GetNumberPROPDIM(FACID, CO, AB, DIS, YEAR) = "Property Data (0)" Then
                 TabControl1.TabPages.Add(TabPage3)
                 TreeView1.SelectedNode = TreeView1.Nodes.Item(0)
             Else
@@ -802,6 +802,7 @@ Partial Public Class FacDataEntry
 
         'Show Form
         fdeNewFacRecord.ShowDialog()
+        fdeNewFacRecord.Dispose()
 
         'Ends pending edits
         SourceFAC.EndEdit()
