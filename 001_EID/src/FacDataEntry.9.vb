@@ -118,8 +118,8 @@ Partial Public Class FacDataEntry
         ' YrDIFF is 5 minus the length of the new year's text, so dYEAR 2019 gives "2019", length
         ' 4, and YrDIFF 1.
         YrDIFF = 5 - Len(dYEAR.ToString)
-        ' The dash test reads the shared YEAR field. The text that gets padded comes from dYEAR.
-        If InStr(YEAR.ToString, "-") = 0 Then
+        ' The dash test and the text that gets padded both come from dYEAR.
+        If InStr(dYEAR.ToString, "-") = 0 Then
             newGeoID = ADDZERO(YrDIFF) & dYEAR.ToString
         Else
             newGeoID = Replace(dYEAR.ToString, "-", "-" & ADDZERO(YrDIFF))
