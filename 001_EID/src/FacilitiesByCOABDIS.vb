@@ -23,11 +23,11 @@ Public Class FacilitiesByCOABDIS
             MsgBox("Please select CO/AB/DIS.", MsgBoxStyle.Exclamation)
             Exit Sub
         End If
+        Dim conn As OleDb.OleDbConnection = Nothing
+        Dim dr As OleDb.OleDbDataReader = Nothing
         Try
 
-            Dim conn As OleDb.OleDbConnection
             Dim cmd As New OleDb.OleDbCommand
-            Dim dr As OleDb.OleDbDataReader
             Dim SelectStatement As String
             Dim IntCount As Integer
             Dim FacStr As String
@@ -93,6 +93,9 @@ Public Class FacilitiesByCOABDIS
             ' Covers connection, query and list errors alike, and shows the full exception
             ' text.
             MsgBox("Failed adding to facility list by COABDIS: " & ex.ToString)
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            If conn IsNot Nothing Then conn.Dispose()
         End Try
     End Sub
 
