@@ -9,14 +9,13 @@ Public Class FacilityFilter
         PopulateFilterWindow()
     End Sub
     Public Sub PopulateYear()
+        Dim SearchConn As New OleDb.OleDbConnection
+        Dim CurRec As OleDb.OleDbDataReader = Nothing
         Try
 
             Dim strConnection As String
             Dim strSQL As String
-            Dim SearchConn As New OleDb.OleDbConnection
             Dim SearchCmd As New OleDb.OleDbCommand
-
-            Dim CurRec As OleDb.OleDbDataReader
 
             ' The Jet 4.0 OLE DB provider is only available to 32-bit processes.
             strConnection = "Provider=Microsoft.Jet.OLEDB.4.0;" & _
@@ -48,6 +47,9 @@ Public Class FacilityFilter
 
         Catch ex As Exception
 
+        Finally
+            If CurRec IsNot Nothing Then CurRec.Close()
+            SearchConn.Dispose()
         End Try
     End Sub
     Public Sub PopulateFilterWindow()
@@ -221,6 +223,7 @@ Public Class FacilityFilter
         SelectForm.FormSettings(SelectForm.TrgtCntrl.FacilityFilterCOABDIS, SelectForm.FormTyp.COABDIS, "Select COABDIS", "Select COABDIS", False, True)
 
         SelectForm.ShowDialog()
+        SelectForm.Dispose()
 
     End Sub
 
