@@ -29,6 +29,7 @@ Public Class FacilityExplorer
     ''' </summary>
     Public Sub GetAllRecords()
         ' This sub populates metadata associated with the facility record in the datagrid (The dataGridView
+        Dim cn As OleDbConnection = Nothing
         Try
             Dim StrSQL As String
             Dim StrSQLLong As String
@@ -39,7 +40,7 @@ Public Class FacilityExplorer
             Dim CNstr As String
 
             CNstr = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase
-            Dim cn As OleDbConnection = New OleDbConnection(CNstr)
+            cn = New OleDbConnection(CNstr)
             cn.Open()
 
             If GlobalVariables.fFilterON = "Y" Then
@@ -91,13 +92,12 @@ Public Class FacilityExplorer
             StrSQL = StrSQL & " ORDER BY YEAR, FACID"
             StrSQLLong = StrSQLLong & " ORDER BY YEAR, FACID"
 
-            ' GetAllRecords and SearchDatabase both overwrite these two globals, so they always
-            ' hold the query behind the grid currently shown.
-            GlobalVariables.fdeSQLstrSHORT = StrSQL   ' save for new ADOtable
-            GlobalVariables.fdeSQLstr = StrSQLLong    ' save for new ADOtable
-
             da = New OleDbDataAdapter(StrSQL, cn)
             da.Fill(dt)
+            ' GetAllRecords and SearchDatabase both overwrite these two globals once the grid's
+            ' query has run, so they always hold the query behind the grid currently shown.
+            GlobalVariables.fdeSQLstrSHORT = StrSQL   ' save for new ADOtable
+            GlobalVariables.fdeSQLstr = StrSQLLong    ' save for new ADOtable
             bs.DataSource = dt
             ' A new BindingSource and DataTable replace the previous ones on every load.
             DataGridView1.DataSource = bs
@@ -112,16 +112,19 @@ Public Class FacilityExplorer
             DataGridView1.AutoResizeColumns()
 
         Catch ex As Exception
+            MsgBox(ex.Message, vbOKOnly + vbExclamation, "Error Loading Facilities")
             Return
+        Finally
+            If cn IsNot Nothing Then cn.Close()
         End Try
 
     End Sub
 
     ''' <summary>
-    ''' KeyDown is raised before the key changes the text, so each query uses the text as it stood
-    ''' before this keystroke. Every key, including arrows, runs a query.
+    ''' KeyUp is raised after the key changes the text, so each query uses the text including
+    ''' this keystroke. Every key, including arrows, runs a query.
     ''' </summary>
-    Private Sub ToolStripTextBox1_KeyDown(sender As Object, e As KeyEventArgs) Handles ToolStripTextBox1.KeyDown
+    Private Sub ToolStripTextBox1_KeyDown(sender As Object, e As KeyEventArgs) Handles ToolStripTextBox1.KeyUp
 
         SearchDatabase()
 
@@ -191,11 +194,10 @@ Public Class FacilityExplorer
             StrSQL = StrSQL & " ORDER BY YEAR, FACID"
             StrSQLLong = StrSQLLong & " ORDER BY YEAR, FACID"
 
-            GlobalVariables.fdeSQLstr = StrSQLLong
-            GlobalVariables.fdeSQLstrSHORT = StrSQL
-
             da = New OleDbDataAdapter(StrSQL, cn)
             da.Fill(dt)
+            GlobalVariables.fdeSQLstr = StrSQLLong
+            GlobalVariables.fdeSQLstrSHORT = StrSQL
             bs.DataSource = dt
             DataGridView1.DataSource = bs
 
@@ -209,7 +211,10 @@ Public Class FacilityExplorer
             ListItemsCount()
 
         Catch ex As Exception
+            MsgBox(ex.Message, vbOKOnly + vbExclamation, "Error Searching Facilities")
             Return
+        Finally
+            cn.Close()
         End Try
 
     End Sub
@@ -383,7 +388,7 @@ Public Class FacilityExplorer
         For x = DataGridView1.SelectedRows.Count - 1 To 0 Step -1
             ' FNAME, AB and DIS are wrapped in double quotes, while FACID, CO and Year are written
             ' bare. For example: 101,"Main Plant",3,"XX","YY",2020.
-            sLine = DataGridView1.SelectedRows(x).Cells(0).Value & "," & Chr(34) & DataGridView1.SelectedRows(x).Cells(1).Value & Chr(34) & "," & DataGridView1.SelectedRows(x).Cells(2).Value & "," & Chr(34) & DataGridView1.SelectedRows(x).Cells(3).Value & Chr(34) & "," & Chr(34) & DataGridView1.SelectedRows(x).Cells(4).Value & Chr(34) & "," & DataGridView1.SelectedRows(x).Cells(5).Value
+            sLine = DataGridView1.SelectedRows(x).Cells(0).Value & "," & Chr(34) & Replace(CStr(DataGridView1.SelectedRows(x).Cells(1).Value), Chr(34), Chr(34) & Chr(34)) & Chr(34) & "," & DataGridView1.SelectedRows(x).Cells(2).Value & "," & Chr(34) & DataGridView1.SelectedRows(x).Cells(3).Value & Chr(34) & "," & Chr(34) & DataGridView1.SelectedRows(x).Cells(4).Value & Chr(34) & "," & DataGridView1.SelectedRows(x).Cells(5).Value
             Fsfile.WriteLine(sLine)
         Next
 
@@ -432,6 +437,7 @@ Public Class FacilityExplorer
 
         MyCommand.Connection.Open()
 
+        Try
         ' Show and Close act on the local GProgress, while the text, range and values are set on
         ' GlobalForms.GProgress.
         GProgress.Show()
@@ -625,8 +631,10 @@ Public Class FacilityExplorer
 
         Next
 
-        GProgress.Close()
-        Myconn.Close()
+        Finally
+            GProgress.Close()
+            Myconn.Close()
+        End Try
 
         Project.LoadProjectTreeview()
 
@@ -743,6 +751,7 @@ Public Class FacilityExplorer
             ' This path deletes the current selection directly and shows the same confirmation as
             ' the toolbar button.
             DeleteRecords()
+            ListItemsCount()
         End If
     End Sub
 
