@@ -36,8 +36,7 @@ Public Class ImportData
     Private fmvlog As ValidationLog
     Private started As Boolean = False
     ''' <summary>
-    ''' Set only by chkOrphaned. Nothing in this class assigns False, so once set it stays set for
-    ''' later imports from the same form.
+    ''' Set only by chkOrphaned, and cleared at the start of each import.
     ''' </summary>
     Private errorF2 As Boolean = False
     ''' <summary>
@@ -285,6 +284,7 @@ Public Class ImportData
                     ' imported.
                     If Dir(TemplateFile) = "" Then
                         GlobalForms.GLog.RichTextBox1.Text &= "Validating transaction file failed. Transaction file template is not found for transaction ID: " & tName & " on line " & Linenum & vbCr & vbLf
+                        nRead.Close()
                         Exit Sub
                     End If
                     tFile = New StreamReader(TemplateFile)
@@ -415,6 +415,8 @@ KickOut:            TempLine = nRead.ReadLine()
 
         ' Reset so an earlier cancel does not end this run.
         cancelPressed = False
+        errorF2 = False
+        errorF3 = False
         started = True
 
         Try
@@ -503,6 +505,7 @@ KickOut:            TempLine = nRead.ReadLine()
                             GlobalForms.GLog.RichTextBox1.Text &= "Validating transaction file failed. Invalid transaction ID: " & tName & " found on line " & Linenum & vbCr & vbLf
                             MsgBox("Error: Invalid transaction ID: " & tName & " found on line " & Linenum, MsgBoxStyle.Critical, "HARP EID")
                             nRead.Close()
+                            myConn.Close()
                             Exit Sub
 
                     End Select
@@ -743,7 +746,7 @@ KickOut:            TempLine = nRead.ReadLine()
                 tempY = mydata.Rows(r).Item("Y_USERCOORD")
 
                 ' Geodetic calls take and return Y before X. Albers and UTM calls take X before Y.
-                ' A COORD_SYS value other than DD, TA, U10 or U11 matches no Case here.
+                ' A COORD_SYS value other than DD, TA, U10 or U11 leaves the row as loaded.
                 Select Case tempCoordSys
                     Case "DD"
                         ' Prime is False throughout this method. DD input therefore passes utmzone
@@ -921,6 +924,8 @@ KickOut:            TempLine = nRead.ReadLine()
                         ConvertUTMToGeodetic(tempX * 1000, tempY * 1000, tempZone, ygeod27, xgeod27)
                         SetDatumInputOutput(tempDatum, "WGS84")
                         ConvertUTMToGeodetic(tempX * 1000, tempY * 1000, tempZone, ygeodwgs84, xgeodwgs84)
+                    Case Else
+                        Continue For
                 End Select
 
                 ' Only the WGS84 and NAD83 geodetic values, the three UTM pairs and the NAD83
@@ -1174,6 +1179,8 @@ KickOut:            TempLine = nRead.ReadLine()
                         ConvertUTMToGeodetic(tempX * 1000, tempY * 1000, tempZone, ygeod27, xgeod27)
                         SetDatumInputOutput(tempDatum, "WGS84")
                         ConvertUTMToGeodetic(tempX * 1000, tempY * 1000, tempZone, ygeodwgs84, xgeodwgs84)
+                    Case Else
+                        Continue For
                 End Select
                 mydata.Rows(r).Item("LON_WGS84") = xgeodwgs84
                 mydata.Rows(r).Item("LAT_WGS84") = ygeodwgs84
@@ -1235,10 +1242,9 @@ KickOut:            TempLine = nRead.ReadLine()
         pconn.Close()
         'append risk fields
 
-
-        Try
-            Dim myRiskConn As OleDb.OleDbConnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" &
+        Dim myRiskConn As OleDb.OleDbConnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" &
                                                           "Data Source=" & GlobalVariables.CDatabase)
+        Try
             Dim myRiskCommand As New OleDb.OleDbCommand
             myRiskCommand.Connection = myRiskConn
             myRiskConn.Open()
@@ -1306,6 +1312,9 @@ KickOut:            TempLine = nRead.ReadLine()
             rlrdr.Close()
         Catch ex As Exception
             MsgBox("Appending Risk fields to tempFACILITY tables failed: " & ex.ToString(), MsgBoxStyle.Critical)
+            Throw
+        Finally
+            myRiskConn.Close()
         End Try
 
         Threading.Thread.Sleep(1000)
@@ -1518,6 +1527,8 @@ KickOut:            TempLine = nRead.ReadLine()
                         ConvertUTMToGeodetic(tempX * 1000, tempY * 1000, tempZone, ygeod27, xgeod27)
                         SetDatumInputOutput(tempDatum, "WGS84")
                         ConvertUTMToGeodetic(tempX * 1000, tempY * 1000, tempZone, ygeodwgs84, xgeodwgs84)
+                    Case Else
+                        Continue For
                 End Select
                 mydata.Rows(r).Item("LON_WGS84") = xgeodwgs84
                 mydata.Rows(r).Item("LAT_WGS84") = ygeodwgs84
@@ -1985,6 +1996,7 @@ KickOut:            TempLine = nRead.ReadLine()
         pconn.Open()
         mconn.Open()
 
+        pconn.Close()
         pconn = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" &
                                           "Data Source=" & GlobalVariables.CDatabase & "")
 
@@ -2320,6 +2332,7 @@ KickOut:            TempLine = nRead.ReadLine()
         pconn.Open()
         mconn.Open()
 
+        pconn.Close()
         pconn = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" &
                                           "Data Source=" & GlobalVariables.CDatabase & "")
 
@@ -2676,7 +2689,7 @@ KickOut:            TempLine = nRead.ReadLine()
         pcmd.ExecuteNonQuery()
 
         pcmd.CommandText = "DELETE * FROM tempPROPPNTS as a WHERE not exists " &
-                           "(select * from tempbldg as b where a.facid=b.facid AND a.co=b.co AND a.ab=b.ab AND a.dis=b.dis and a.year=b.year and a.id=b.id)"
+                           "(select * from tempprop as b where a.facid=b.facid AND a.co=b.co AND a.ab=b.ab AND a.dis=b.dis and a.year=b.year and a.id=b.id)"
         pcmd.ExecuteNonQuery()
 
         pconn.Close()
@@ -2895,7 +2908,7 @@ KickOut:            TempLine = nRead.ReadLine()
 
         sqlstr = "SELECT a.facid, a.co, a.ab, a.dis, a.id, a.pointid " &
                  "FROM tempPROPPNTS as a WHERE not exists " &
-                 "(select * from tempbldg as b where a.facid=b.facid AND a.co=b.co AND a.ab=b.ab AND a.dis=b.dis and a.year=b.year and a.id=b.id)"
+                 "(select * from tempprop as b where a.facid=b.facid AND a.co=b.co AND a.ab=b.ab AND a.dis=b.dis and a.year=b.year and a.id=b.id)"
         pcmd.CommandText = sqlstr
         pcmd.Connection = pconn
         pcmd.Connection.Open()
