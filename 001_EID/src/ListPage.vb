@@ -273,10 +273,16 @@ Public Class ListPage
     End Function
 
     Private Sub ToolStripButton6_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton6.Click
+        Dim cur As Integer = -1
+        If DataGridView1.CurrentCell IsNot Nothing Then cur = DataGridView1.CurrentCell.RowIndex
         dt = ReBuildDataTable()
         Source.DataSource = dt
         DataGridView1.DataSource = Source
         DataGridView1.AutoResizeColumns()
+        If cur >= 0 AndAlso cur < DataGridView1.Rows.Count Then
+            DataGridView1.CurrentCell = DataGridView1.Rows(cur).Cells(0)
+            DataGridView1.Rows(cur).Selected = True
+        End If
         If DataGridView1.SelectedRows.Count > 0 Then
             If DataGridView1.SelectedRows(0).Index < (DataGridView1.Rows.Count - 1) Then 'make sure we are not at the bottom of the list
                 Dim i As Integer = DataGridView1.CurrentCell.RowIndex
@@ -292,10 +298,16 @@ Public Class ListPage
     End Sub
 
     Private Sub ToolStripButton5_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripButton5.Click
+        Dim cur As Integer = -1
+        If DataGridView1.CurrentCell IsNot Nothing Then cur = DataGridView1.CurrentCell.RowIndex
         dt = ReBuildDataTable()
         Source.DataSource = dt
         DataGridView1.DataSource = Source
         DataGridView1.AutoResizeColumns()
+        If cur >= 0 AndAlso cur < DataGridView1.Rows.Count Then
+            DataGridView1.CurrentCell = DataGridView1.Rows(cur).Cells(0)
+            DataGridView1.Rows(cur).Selected = True
+        End If
         If DataGridView1.SelectedRows.Count > 0 Then
             If DataGridView1.SelectedRows(0).Index > 0 Then 'make sure we are not at the top of the list
                 Dim i As Integer = DataGridView1.CurrentCell.RowIndex
@@ -457,11 +469,13 @@ Tryagian:
         Openfile.FilterIndex = 2
         Openfile.RestoreDirectory = True
         If Openfile.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-            If Openfile.OpenFile() IsNot Nothing Then
-                Dim rdr As New System.IO.StreamReader(Openfile.FileName)
-                Dim strType As String = rdr.ReadLine.ToUpper 'Read first line
+            Dim st As IO.Stream = Openfile.OpenFile()
+            If st IsNot Nothing Then
+                Dim rdr As New System.IO.StreamReader(st)
+                Dim strType As String = If(rdr.ReadLine, "").ToUpper 'Read first line
                 If strType <> ListName Then
                     MsgBox("This list you have choosen does not match your list format.  Please select a list in the correct format.", MsgBoxStyle.Information, "Import Stopped")
+                    rdr.Close()
                     Exit Sub
                 End If
                 rdr.Close()
@@ -480,7 +494,7 @@ Tryagian:
             Dim rw As DataRow
             Dim pos() As String
 
-            Dim rdr As New IO.StreamReader(fileFullPath)
+            Using rdr As New IO.StreamReader(fileFullPath)
             Dim strLine As String = rdr.ReadLine 'skip first line
             strLine = rdr.ReadLine 'skip second line
             strLine = rdr.ReadLine 'skip third line
@@ -496,6 +510,7 @@ Tryagian:
                 End If
             Loop While strLine IsNot Nothing
             rdr.Close()
+            End Using
         Catch ex As Exception
             MsgBox("Error building list: " & ex.Message)
         End Try
