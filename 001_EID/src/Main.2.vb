@@ -490,9 +490,10 @@ Partial Public Class Main
                 ' only loads in a 32-bit process.
                 Dim objXConn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & MSDBName & "")
                 Dim objXComm As New OleDbCommand
+                Dim objconnection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase & "")
+                Try
                 objXComm.Connection = objXConn
                 objXComm.Connection.Open()
-                Dim objconnection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase & "")
 
                 Dim objX As New OleDbCommand
                 objX.Connection = objconnection
@@ -561,6 +562,13 @@ Partial Public Class Main
                 objX.CommandText = "INSERT INTO TempS_UP SELECT CO, FACID, AB, DIS, POL, YEAR, USED, PRODUCED, PRESENT, HOW_PRESENT, S_UPU, NOTE_SUP FROM [" & MSDBName & "].S_UP"
 
                 objX.ExecuteNonQuery()
+                Catch
+                    objconnection.Close()
+                    objXConn.Close()
+                    My.Forms.ProgressBar.Close()
+                    StatusLabel.Text = "Operation stopped.  The database might not be a valid HARP database."
+                    Throw
+                End Try
 
                 ' Both connections close before the Save calls, so the Save steps do not share
                 ' this connection.
