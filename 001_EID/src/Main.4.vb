@@ -33,6 +33,7 @@ Partial Public Class Main
         ' process runs as 32-bit.
         Conn_Temp = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase)
         Conn_Temp.Open()
+        Try
         'Create a table (= source table = new table #1).
 
         Dim DTTemp As New DataTable
@@ -249,6 +250,8 @@ Partial Public Class Main
                         'Compute the Geodetic coords WGS84...
                         SetDatumInputOutput(CoordDatum, "WGS84")
                         ConvertUTMToGeodetic(Easting * 1000.0, Northing * 1000.0, UserZone, xGeoWGS84, yGeoWGS84)
+                    Case Else
+                        Continue For
                 End Select
                 ' xGeoWGS84 holds latitude and yGeoWGS84 longitude, so y goes to LON_WGS84 and x
                 ' to LAT_WGS84.
@@ -280,7 +283,9 @@ Partial Public Class Main
 
         ' Marks every row Unchanged, so a later Update on DTTemp sends nothing.
         DTTemp.AcceptChanges()
+        Finally
         Conn_Temp.Close()
+        End Try
 
     End Sub
 
@@ -310,6 +315,7 @@ Partial Public Class Main
         Dim sqlRequete As String = ""
         Conn_Temp = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase)
         Conn_Temp.Open()
+        Try
         'Create a table (= source table = new table #1).
 
         Dim DTTemp As New DataTable
@@ -507,6 +513,8 @@ Partial Public Class Main
                         'Compute the Geodetic coords WGS84...
                         SetDatumInputOutput(CoordDatum, "WGS84")
                         ConvertUTMToGeodetic(Easting * 1000.0, Northing * 1000.0, UserZone, xGeoWGS84, yGeoWGS84)
+                    Case Else
+                        Continue For
                 End Select
                 ' xGeoWGS84 holds latitude and yGeoWGS84 longitude, so y goes to LON_WGS84 and x
                 ' to LAT_WGS84.
@@ -529,7 +537,9 @@ Partial Public Class Main
         DATemp.Update(DTTemp)
 
         DTTemp.AcceptChanges()
+        Finally
         Conn_Temp.Close()
+        End Try
 
     End Sub
 
