@@ -35,6 +35,7 @@ Partial Public Class Main
         ' if the program runs as 64-bit.
         ccRelease = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase & "")
         ccRelease.Open()
+        Try
         Dim da As OleDbDataAdapter
 
         'Load TempSTACK into a data table
@@ -127,7 +128,7 @@ Partial Public Class Main
                     Case "TA"
                         manualZ = 0
                     Case Else
-                        GoTo labelWGS84
+                        GoTo labelNextRow
                 End Select
 labelAlbers:
                 'FROM ALBERS
@@ -248,6 +249,7 @@ labelWGS84:
                 dtRELEASE.Rows(x).Item("LAT_WGS84") = y_WGS84
                 dtRELEASE.Rows(x).Item("UE_WGS84") = ue_Aw
                 dtRELEASE.Rows(x).Item("UN_WGS84") = un_Aw
+labelNextRow:
             End If
 
         Next
@@ -265,7 +267,9 @@ labelWGS84:
         ' Update sends only rows that changed, so skipped rows are not written.
         da.Update(dtRELEASE)
         dtRELEASE.AcceptChanges()
-        ccRelease.Close()
+        Finally
+            ccRelease.Close()
+        End Try
     End Sub
 #End Region
 
