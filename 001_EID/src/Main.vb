@@ -241,7 +241,7 @@ Partial Public Class Main
     ''' project stays loaded and no dialog is shown.
     ''' </summary>
     Sub MainNewProject()
-        Dim f As New NewProject
+        Using f As New NewProject
         If LoadProjectFlag = True Then 'If a project is loaded, ask if it should be unloaded first.
             If MsgBox("Are you sure you want to exit out of your current project " & ProjectPath & "?", _
             MsgBoxStyle.YesNo, "Exit Project") = MsgBoxResult.Yes Then
@@ -253,6 +253,7 @@ Partial Public Class Main
         Else
             f.ShowDialog()
         End If
+        End Using
     End Sub
 
     Private Sub OpenProjectToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenProjectToolStripMenuItem.Click
