@@ -46,6 +46,8 @@ Public Class PollutantFactors
             cnAccess2.Close()
         Catch ex As Exception
             MsgBox("Failed displaying multipathway pollutant factors: " & ex.ToString)
+            UpdateStatusBar()
+            Exit Sub
         End Try
         UpdateStatusBar()
         ' These indexes follow the SELECT order: 0 ID, 1 name, 2 factor (the only editable
