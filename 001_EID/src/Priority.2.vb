@@ -81,6 +81,8 @@ Partial Public Class Priority
         Catch ex As Exception
             MsgBox("Can't load the chosen list file.  Make sure the file format is compatible with the current version of HARP.", MsgBoxStyle.Critical, "Fatal Error")
             Exit Sub
+        Finally
+            list.Dispose()
         End Try
         ' The editor may have saved a new list, so the items are rebuilt and the current text is
         ' restored after the clear.
@@ -115,6 +117,7 @@ Partial Public Class Priority
                     ' name is returned, with no copy and no registration.
                     If (s = OpenFileDialog1.FileName) Then
                         readListFile.Close()
+                        Fileloaded.Close()
                         Return (Path.GetFileName(OpenFileDialog1.FileName))
                     End If
                 Loop Until (s Is Nothing)
@@ -133,6 +136,7 @@ Partial Public Class Priority
                             ' goes on to register and return it; No returns "None".
                             If (MsgBox("Select the list already in the project folder: " + Path.GetDirectoryName(ProjectPath) + "\" + Path.GetFileName(OpenFileDialog1.FileName) + "?", MsgBoxStyle.YesNo)) = MsgBoxResult.No Then
                                 readListFile.Close()
+                                Fileloaded.Close()
                                 Return ("None")
                             End If
                         End If
@@ -153,6 +157,8 @@ Partial Public Class Priority
                     readListFile.Close()
                     CreateListFile()
                 End If
+                Fileloaded.Close()
+                readListFile.Close()
                 Return (Path.GetFileName(OpenFileDialog1.FileName))
             End If
         End If
