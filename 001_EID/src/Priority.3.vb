@@ -57,13 +57,14 @@ Partial Public Class Priority
 
         Dim newsql As String
         Dim FacVals As String()
+        Dim newreader As OleDbDataReader = Nothing
+        Dim newconnection As OleDbConnection = Nothing
 
         Try
             'initialize
-            Dim newreader As OleDbDataReader
             ' The Jet 4.0 OLE DB provider exists only as a 32-bit component, so this needs a
             ' 32-bit process.
-            Dim newconnection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase & "")
+            newconnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase & "")
             Dim newcommand As New OleDbCommand
 
             newsql = "SELECT YEAR FROM "
@@ -118,6 +119,9 @@ Partial Public Class Priority
         Catch ex As Exception
             MsgBox("Failed retrieving years: " & ex.ToString)
             Return True
+        Finally
+            If newreader IsNot Nothing Then newreader.Close()
+            If newconnection IsNot Nothing Then newconnection.Close()
         End Try
 
     End Function
@@ -201,9 +205,10 @@ Partial Public Class Priority
     Public Function LoadTempFacTable() As Boolean
 
         Dim tempsql As String
+        Dim tempconnection As OleDbConnection = Nothing
         Try
             'initialize
-            Dim tempconnection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase & "")
+            tempconnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase & "")
             Dim tempcommand As New OleDbCommand
 
             ' Jet accepts DELETE * FROM. Clearing the table first means only the current selection
@@ -227,6 +232,8 @@ Partial Public Class Priority
 
             MsgBox("Populating Tempfacility2 table failed: " & ex.ToString)
             Return True
+        Finally
+            If tempconnection IsNot Nothing Then tempconnection.Close()
         End Try
 
     End Function
@@ -315,7 +322,7 @@ Partial Public Class Priority
 
         tempsql = tempsql & "ORDER BY "
         tempsql = tempsql & "facility.dis, facility.ab, facility.co, "
-        If Me.rbtSortByType.Checked = True Then tempsql = tempsql & "PROCESS.SIC, PROCESS.SCC, "
+        If Me.rbtSortByType.Checked = True And (ProTrue = True Or PolTrue = True) Then tempsql = tempsql & "PROCESS.SIC, PROCESS.SCC, "
         ' Score order applies inside each dis/ab/co group, highest TS first, with facid breaking
         ' ties.
         If Me.rbtSortByScore.Checked = True Then tempsql = tempsql & "FACILITY.TS DESC, "
@@ -369,10 +376,8 @@ Partial Public Class Priority
             tempsql = tempsql & "facility.FNAME, facility.Proximity, facility.ProximityMethod, facility.CANCEREPP, facility.NONCANCEREPP, facility.ACUTEEPP, facility.CHRONICEPP, "
             tempsql = tempsql & "facility.CANCERDAP, facility.NONCANCERDAP, facility.ACUTEDAP, facility.CHRONICDAP"
 
-            If Me.chkSchema.Checked = True And Me.chkFactors.Checked = True Then
-                tempsql = tempsql & ", facility.PriorityMultiplier, facility.RPF50m, facility.PopDenFact, facility.AnnualOpHour, "
-                tempsql = tempsql & "facility.OtherFact1N, facility.OtherFact1, facility.OtherFact2N, facility.OtherFact2, facility.OtherFact3N, facility.OtherFact3"
-            End If
+            tempsql = tempsql & ", facility.PriorityMultiplier, facility.RPF50m, facility.PopDenFact, facility.AnnualOpHour, "
+            tempsql = tempsql & "facility.OtherFact1N, facility.OtherFact1, facility.OtherFact2N, facility.OtherFact2, facility.OtherFact3N, facility.OtherFact3"
             tempsql = tempsql & ", emission.pol, pollutant.polabbrev "
             tempsql = tempsql & "ORDER BY facility.dis, facility.ab, facility.co, "
             If Me.rbtSortByScore.Checked = True Then
@@ -415,10 +420,8 @@ Partial Public Class Priority
             End If
             tempsql = tempsql & "facility.FNAME, facility.Proximity, facility.ProximityMethod, facility.CANCEREPP, facility.NONCANCEREPP, facility.ACUTEEPP, facility.CHRONICEPP, "
             tempsql = tempsql & "facility.CANCERDAP, facility.NONCANCERDAP, facility.ACUTEDAP, facility.CHRONICDAP"
-            If Me.chkSchema.Checked = True And Me.chkFactors.Checked = True Then
-                tempsql = tempsql & ", facility.PriorityMultiplier, facility.RPF50m, facility.PopDenFact, facility.AnnualOpHour, "
-                tempsql = tempsql & "facility.OtherFact1N, facility.OtherFact1, facility.OtherFact2N, facility.OtherFact2, facility.OtherFact3N, facility.OtherFact3"
-            End If
+            tempsql = tempsql & ", facility.PriorityMultiplier, facility.RPF50m, facility.PopDenFact, facility.AnnualOpHour, "
+            tempsql = tempsql & "facility.OtherFact1N, facility.OtherFact1, facility.OtherFact2N, facility.OtherFact2, facility.OtherFact3N, facility.OtherFact3"
             ' Jet does not accept SELECT aliases in GROUP BY, so the device columns are grouped
             ' under their table names while the SELECT list exposes them as DEVCANCEREPP and so
             ' on.
