@@ -20,10 +20,10 @@ Partial Public Class Priority
 
 
         Dim selectSQL As String = ""
-        Dim sw As StreamWriter
+        Dim sw As StreamWriter = Nothing
 
         Dim rsACCESSData As OleDbDataReader, cmdCoordinateACCESS As OleDbCommand
-        Dim cnADOX As OleDbConnection, cnADOXRange As OleDbConnection
+        Dim cnADOX As OleDbConnection = Nothing, cnADOXRange As OleDbConnection = Nothing, cnMDB As OleDbConnection = Nothing
 
         Dim isData As Boolean
         Dim lFirstDev As Boolean
@@ -56,7 +56,7 @@ Partial Public Class Priority
 
             ' The health database opens with the password from GlobalVariables. The other two
             ' databases open without one.
-            Dim cnMDB As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & HealthDatabase & ";Jet OLEDB:Database Password=" & GlobalVariables.HDBPassword & ";")
+            cnMDB = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & HealthDatabase & ";Jet OLEDB:Database Password=" & GlobalVariables.HDBPassword & ";")
             cnMDB.Open()
 
 
@@ -974,7 +974,7 @@ Partial Public Class Priority
                                             FormatTextRight("POLLUTANT", 10)
                                         End If
 
-                                        If ByEMSRB = True Then
+                                        If ByDevRB And ByEMSRB = True Then
                                             ReportTextBox.Text += " " & FormatTextRight("ANNUAL EMS", 10) & " " &
                                                 FormatTextRight("HR MAX EMS", 10)
                                         End If
@@ -1319,7 +1319,7 @@ Partial Public Class Priority
                             For columnindex = 0 To rsACCESSData.VisibleFieldCount - 1
                                 ' Every value is wrapped in quotes so commas inside names or notes
                                 ' stay in one field. TrimEnd then drops the final separator.
-                                SortingOrder = SortingOrder & """" & rsACCESSData.Item(columnindex).ToString() & ""","
+                                SortingOrder = SortingOrder & """" & rsACCESSData.Item(columnindex).ToString().Replace("""", """""") & ""","
                             Next
                             SortingOrder = SortingOrder.TrimEnd(","c)
                             sw.WriteLine(SortingOrder)
@@ -1359,7 +1359,7 @@ Partial Public Class Priority
                         Do While rsACCESSData.Read
                             SortingOrder = ""
                             For columnindex = 0 To rsACCESSData.VisibleFieldCount - 1
-                                SortingOrder = SortingOrder & """" & rsACCESSData.Item(columnindex).ToString() & ""","
+                                SortingOrder = SortingOrder & """" & rsACCESSData.Item(columnindex).ToString().Replace("""", """""") & ""","
                             Next
                             SortingOrder = SortingOrder.TrimEnd(","c)
                             sw.WriteLine(SortingOrder)
@@ -1424,7 +1424,7 @@ Partial Public Class Priority
 
                                 SortingOrder = ""
                                 For columnindex = 0 To rsACCESSData.VisibleFieldCount - 1
-                                    SortingOrder = SortingOrder & """" & rsACCESSData.Item(columnindex).ToString() & ""","
+                                    SortingOrder = SortingOrder & """" & rsACCESSData.Item(columnindex).ToString().Replace("""", """""") & ""","
                                 Next
                                 SortingOrder = SortingOrder.TrimEnd(","c)
                                 sw.WriteLine(SortingOrder)
@@ -1486,7 +1486,7 @@ Partial Public Class Priority
 
                             SortingOrder = ""
                             For columnindex = 0 To rsACCESSData.VisibleFieldCount - 1
-                                SortingOrder = SortingOrder & """" & rsACCESSData.Item(columnindex).ToString() & ""","
+                                SortingOrder = SortingOrder & """" & rsACCESSData.Item(columnindex).ToString().Replace("""", """""") & ""","
                             Next
                             SortingOrder = SortingOrder.TrimEnd(","c)
                             sw.WriteLine(SortingOrder)
@@ -1547,7 +1547,7 @@ Partial Public Class Priority
 
                                     SortingOrder = ""
                                     For columnindex = 0 To rsACCESSData.VisibleFieldCount - 1
-                                        SortingOrder = SortingOrder & """" & rsACCESSData.Item(columnindex).ToString() & ""","
+                                        SortingOrder = SortingOrder & """" & rsACCESSData.Item(columnindex).ToString().Replace("""", """""") & ""","
                                     Next
 
                                     SortingOrder = SortingOrder.TrimEnd(","c)
@@ -1601,6 +1601,11 @@ Partial Public Class Priority
             ' Any exception in either branch ends the report here with the full exception text. No
             ' step after the failing one runs.
             MsgBox("Failed creating prioritization report: " & ex.ToString)
+        Finally
+            If sw IsNot Nothing Then sw.Close()
+            If cnMDB IsNot Nothing Then cnMDB.Close()
+            If cnADOXRange IsNot Nothing Then cnADOXRange.Close()
+            If cnADOX IsNot Nothing Then cnADOX.Close()
         End Try
 
     End Sub
