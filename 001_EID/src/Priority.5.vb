@@ -159,9 +159,9 @@ Partial Public Class Priority
 
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         Dim myDisplay As New DisplayForm
-        Dim OleDbReader As System.Data.OleDb.OleDbDataReader
+        Dim OleDbReader As System.Data.OleDb.OleDbDataReader = Nothing
         Dim mySQLCmd As System.Data.OleDb.OleDbCommand
-        Dim myConnection As System.Data.OleDb.OleDbConnection
+        Dim myConnection As System.Data.OleDb.OleDbConnection = Nothing
         Dim DeletedCount As Integer
         Dim dt As New DataTable
         Dim strSQL As String = ""
@@ -261,6 +261,9 @@ Partial Public Class Priority
             myDisplay.ShowDialog()
         Catch ex As Exception
             MsgBox("Failed checking facilities: " & ex.ToString)
+        Finally
+            If OleDbReader IsNot Nothing Then OleDbReader.Close()
+            If myConnection IsNot Nothing Then myConnection.Dispose()
         End Try
 
     End Sub
