@@ -1,5 +1,6 @@
 Imports System.Data.OleDb
 Imports System.IO
+Imports System.Globalization
 
 Partial Public Class Priority
     Inherits System.Windows.Forms.Form
@@ -19,9 +20,9 @@ Partial Public Class Priority
         Dim DIS As String = ""
         Dim PROID As Double
         Dim SQL As String = ""
-        Dim rdr As OleDbDataReader
+        Dim rdr As OleDbDataReader = Nothing
         Dim cmd As New OleDbCommand
-        Dim Conn_O As OleDbConnection, Conn_H As OleDbConnection
+        Dim Conn_O As OleDbConnection = Nothing, Conn_H As OleDbConnection = Nothing
         Dim cnst As Double
         Dim FAC As Long, DEV As Long, POL As Long
         Dim STACK As Long
@@ -462,6 +463,8 @@ Partial Public Class Priority
                         If ACUTERELF = 0 Then
                             ' A zero REL would divide by zero below, so no acute scores are
                             ' computed for this row.
+                            ACUTEEPPCALC = 0
+                            ACUTEDAPCALC = 0
                             GoTo skipas
                         End If
 
@@ -503,6 +506,8 @@ skipas:
                         CHRONICRELF = CHRONICRELF / cnst
                         If CHRONICRELF = 0 Then
                             ' Same zero-REL guard for the chronic scores.
+                            CHRONICEPPCALC = 0
+                            CHRONICDAPCALC = 0
                             GoTo skipass
                         End If
 
@@ -553,10 +558,10 @@ skipass:
                     End If
 
                     SQL = "UPDATE EMISSION "
-                    SQL &= "SET CANCEREPP = " & CANCEREPPCALC & ", NONCANCEREPP = " & ACUTECHRONICNONCANCEREPPCALC & ", ACUTEEPP = " & _
-                            ACUTEEPPCALC & ", CHRONICEPP = " & CHRONICEPPCALC & _
-                            ", CANCERDAP = " & CANCERDAPCALC & ", NONCANCERDAP = " & ACUTECHRONICNONCANCERDAPCALC & _
-                            ", ACUTEDAP = " & ACUTEDAPCALC & ", CHRONICDAP = " & CHRONICDAPCALC
+                    SQL &= "SET CANCEREPP = " & CANCEREPPCALC.ToString(CultureInfo.InvariantCulture) & ", NONCANCEREPP = " & ACUTECHRONICNONCANCEREPPCALC.ToString(CultureInfo.InvariantCulture) & ", ACUTEEPP = " & _
+                            ACUTEEPPCALC.ToString(CultureInfo.InvariantCulture) & ", CHRONICEPP = " & CHRONICEPPCALC.ToString(CultureInfo.InvariantCulture) & _
+                            ", CANCERDAP = " & CANCERDAPCALC.ToString(CultureInfo.InvariantCulture) & ", NONCANCERDAP = " & ACUTECHRONICNONCANCERDAPCALC.ToString(CultureInfo.InvariantCulture) & _
+                            ", ACUTEDAP = " & ACUTEDAPCALC.ToString(CultureInfo.InvariantCulture) & ", CHRONICDAP = " & CHRONICDAPCALC.ToString(CultureInfo.InvariantCulture)
                     ' OLE DB binds "?" by position, not by name. AB must be added before DIS here
                     ' and in every update below, whatever the parameter names say.
                     SQL &= " WHERE FACID = " & FAC & " AND CO = " & CO & " AND AB = ? AND DIS = ?" & _
@@ -618,10 +623,10 @@ skipass:
                 If (LAST_PROCESS = True) Then
                     'update process
                     SQL = "UPDATE PROCESS "
-                    SQL &= "SET CANCEREPP = " & CANCEREPP_PRO & ", NONCANCEREPP = " & NONCANCEREPP_PRO & ", ACUTEEPP = " & _
-                            ACUTEEPP_PRO & ", CHRONICEPP = " & CHRONICEPP_PRO & _
-                            ", CANCERDAP = " & CANCERDAP_PRO & ", NONCANCERDAP = " & NONCANCERDAP_PRO & _
-                            ", ACUTEDAP = " & ACUTEDAP_PRO & ", CHRONICDAP = " & CHRONICDAP_PRO
+                    SQL &= "SET CANCEREPP = " & CANCEREPP_PRO.ToString(CultureInfo.InvariantCulture) & ", NONCANCEREPP = " & NONCANCEREPP_PRO.ToString(CultureInfo.InvariantCulture) & ", ACUTEEPP = " & _
+                            ACUTEEPP_PRO.ToString(CultureInfo.InvariantCulture) & ", CHRONICEPP = " & CHRONICEPP_PRO.ToString(CultureInfo.InvariantCulture) & _
+                            ", CANCERDAP = " & CANCERDAP_PRO.ToString(CultureInfo.InvariantCulture) & ", NONCANCERDAP = " & NONCANCERDAP_PRO.ToString(CultureInfo.InvariantCulture) & _
+                            ", ACUTEDAP = " & ACUTEDAP_PRO.ToString(CultureInfo.InvariantCulture) & ", CHRONICDAP = " & CHRONICDAP_PRO.ToString(CultureInfo.InvariantCulture)
                     SQL &= " WHERE FACID = " & FAC & " AND CO = " & CO & " AND AB = ? AND DIS = ?" & _
                             " AND YEAR= " & YEAR & " AND DEV = " & DEV & " AND PROID = " & PROID
                     cmd.Connection = Conn_O
@@ -652,10 +657,10 @@ skipass:
                 If LAST_DEVICE Then
 
                     SQL = "UPDATE DEVICE "
-                    SQL &= "SET CANCEREPP = " & CANCEREPP_DEV & ", NONCANCEREPP = " & NONCANCEREPP_DEV & ", ACUTEEPP = " & _
-                            ACUTEEPP_DEV & ", CHRONICEPP = " & CHRONICEPP_DEV & _
-                            ", CANCERDAP = " & CANCERDAP_DEV & ", NONCANCERDAP = " & NONCANCERDAP_DEV & _
-                            ", ACUTEDAP = " & ACUTEDAP_DEV & ", CHRONICDAP = " & CHRONICDAP_DEV
+                    SQL &= "SET CANCEREPP = " & CANCEREPP_DEV.ToString(CultureInfo.InvariantCulture) & ", NONCANCEREPP = " & NONCANCEREPP_DEV.ToString(CultureInfo.InvariantCulture) & ", ACUTEEPP = " & _
+                            ACUTEEPP_DEV.ToString(CultureInfo.InvariantCulture) & ", CHRONICEPP = " & CHRONICEPP_DEV.ToString(CultureInfo.InvariantCulture) & _
+                            ", CANCERDAP = " & CANCERDAP_DEV.ToString(CultureInfo.InvariantCulture) & ", NONCANCERDAP = " & NONCANCERDAP_DEV.ToString(CultureInfo.InvariantCulture) & _
+                            ", ACUTEDAP = " & ACUTEDAP_DEV.ToString(CultureInfo.InvariantCulture) & ", CHRONICDAP = " & CHRONICDAP_DEV.ToString(CultureInfo.InvariantCulture)
                     SQL &= " WHERE FACID = " & FAC & " AND CO = " & CO & " AND AB = ? AND DIS = ?" & _
                             " AND YEAR= " & YEAR & " AND DEV = " & DEV
                     cmd.Connection = Conn_O
@@ -703,10 +708,10 @@ skipass:
                     ' 30. A method that is switched off adds 0.
                     MaxFacilityScore = Maximum(MaxEPPFactiliyScore, MaxDAPFactiliyScore)
                     SQL = "UPDATE FACILITY "
-                    SQL &= "SET CANCEREPP = " & CANCEREPP_FAC & ", NONCANCEREPP = " & NONCANCEREPP_FAC & ", ACUTEEPP = " & _
-                            ACUTEEPP_FAC & ", CHRONICEPP = " & CHRONICEPP_FAC & _
-                            ", CANCERDAP = " & CANCERDAP_FAC & ", NONCANCERDAP = " & NONCANCERDAP_FAC & _
-                            ", ACUTEDAP = " & ACUTEDAP_FAC & ", CHRONICDAP = " & CHRONICDAP_FAC & ", TS = " & MaxFacilityScore
+                    SQL &= "SET CANCEREPP = " & CANCEREPP_FAC.ToString(CultureInfo.InvariantCulture) & ", NONCANCEREPP = " & NONCANCEREPP_FAC.ToString(CultureInfo.InvariantCulture) & ", ACUTEEPP = " & _
+                            ACUTEEPP_FAC.ToString(CultureInfo.InvariantCulture) & ", CHRONICEPP = " & CHRONICEPP_FAC.ToString(CultureInfo.InvariantCulture) & _
+                            ", CANCERDAP = " & CANCERDAP_FAC.ToString(CultureInfo.InvariantCulture) & ", NONCANCERDAP = " & NONCANCERDAP_FAC.ToString(CultureInfo.InvariantCulture) & _
+                            ", ACUTEDAP = " & ACUTEDAP_FAC.ToString(CultureInfo.InvariantCulture) & ", CHRONICDAP = " & CHRONICDAP_FAC.ToString(CultureInfo.InvariantCulture) & ", TS = " & MaxFacilityScore.ToString(CultureInfo.InvariantCulture)
                     ' NOTE_FAC is written only for a user-defined health table. An existing note
                     ' is otherwise left as it is.
                     If HealthOfficial = False Then
@@ -733,6 +738,10 @@ skipass:
             ' updates.
             MsgBox("Failed calculating priority scores: " & ex.ToString)
             Return True
+        Finally
+            If rdr IsNot Nothing Then rdr.Close()
+            If Conn_O IsNot Nothing Then Conn_O.Close()
+            If Conn_H IsNot Nothing Then Conn_H.Close()
         End Try
 
     End Function
