@@ -145,6 +145,7 @@ Public Class QAReport
                     ' as an empty string. The last pass does not throw, and the loop then ends.
                     If TextLine1 = openFileDiag1.FileName Then 'file selected is in the list of opened files
                         FileReader2.Close()
+                        strmReader.Close()
                         SelectList = Path.GetFileName(openFileDiag1.FileName)
                         Return SelectList
                     End If
@@ -162,6 +163,7 @@ Public Class QAReport
                             ' whole selection.
                             If MsgBox("Select the list already in the project folder: " + Path.GetDirectoryName(GlobalVariables.ProjectPath) + "\" + Path.GetFileName(openFileDiag1.FileName) + "?", MsgBoxStyle.YesNo, Nothing) = MsgBoxResult.No Then
                                 FileReader2.Close()
+                                strmReader.Close()
                                 SelectList = "None"
                                 Return SelectList
                             End If
@@ -185,6 +187,8 @@ Public Class QAReport
                     CreateListFile()
 
                 End If
+                strmReader.Close()
+                FileReader2.Close()
 
                 SelectList = Path.GetFileName(openFileDiag1.FileName)
                 Return SelectList
@@ -266,10 +270,11 @@ Public Class QAReport
                 'Add the current year to the list box.
                 ComboBox5.Items.Add(YearField)
             End While
+            Reader.Close()
+            conn.Close()
             ' With no matching year this line throws. The catch then reports it and returns True.
             ComboBox5.SelectedIndex = 0
 
-            Reader.Close()
             Return False
 
         Catch ex As Exception
@@ -567,6 +572,8 @@ Public Class QAReport
         If Not Reader.HasRows Then
             Outtext("No data found for this report")
             Reader.Close()
+            conn.Close()
+            conn2.Close()
             Outtext("")
             Outtext("")
             Outtext(Chr(12))
@@ -844,6 +851,9 @@ Public Class QAReport
 
         Outtext("")
         Outtext("")
+        Reader.Close()
+        conn.Close()
+        conn2.Close()
 
     End Sub
 
@@ -1018,6 +1028,7 @@ Public Class QAReport
         If Not Reader.HasRows Then
             Outtext("No data found for this report")
             Reader.Close()
+            conn.Close()
             Outtext("")
             Outtext("")
             Outtext(Chr(12))
@@ -1291,6 +1302,8 @@ Public Class QAReport
         Outtext("")
         ' Chr(12) is a form feed, so the next section starts on a new page when printed.
         Outtext(Chr(12))
+        Reader.Close()
+        conn.Close()
 
     End Sub
 
@@ -1382,6 +1395,7 @@ Public Class QAReport
         If Not Reader.HasRows Then
             Outtext("No data found for this report")
             Reader.Close()
+            conn.Close()
             Outtext("")
             Outtext("")
             Outtext(Chr(12))
@@ -1428,6 +1442,8 @@ Public Class QAReport
             RepHDR &= "  " & FormatTextRight("" & f_DIS, RepFields(2))
             Outtext(RepHDR)
         Loop
+        Reader.Close()
+        conn.Close()
         Outtext("")
         Outtext("")
         Outtext(Chr(12))
@@ -1550,6 +1566,7 @@ Public Class QAReport
         If Not Reader.HasRows Then
             Outtext("No data found for this report")
             Reader.Close()
+            conn.Close()
             Outtext("")
             Outtext("")
             Outtext(Chr(12))
@@ -1619,6 +1636,8 @@ Public Class QAReport
             Outtext(RepHDR)
 
         Loop
+        Reader.Close()
+        conn.Close()
         Outtext("")
         Outtext("")
         Outtext(Chr(12))
@@ -1722,6 +1741,7 @@ Public Class QAReport
         If Not Reader.HasRows Then
             Outtext("No data found for this report")
             Reader.Close()
+            conn.Close()
             Outtext("")
             Outtext("")
             Outtext(Chr(12))
@@ -1762,6 +1782,8 @@ Public Class QAReport
             Outtext(RepHDR)
 
         Loop
+        Reader.Close()
+        conn.Close()
         Outtext("")
         Outtext("")
         Outtext(Chr(12))
@@ -1843,7 +1865,7 @@ Public Class QAReport
         s &= " f.ab=outr.ab and "
         s &= " f.dis=outr.dis and "
         s &= " f.year=outr.year and "
-        s &= " f.year=" & SqlNumber(ComboBox5.Text) & " and "
+        If RadioButton5.Checked = True Then s &= " f.year=" & SqlNumber(ComboBox5.Text) & " and "
         s &= " not exists"
         s &= " (select * from emission as inr where"
         s &= " outr.facid=inr.facid and"
@@ -1867,6 +1889,7 @@ Public Class QAReport
         If Not Reader.HasRows Then
             Outtext("No data found for this report")
             Reader.Close()
+            conn.Close()
             Outtext("")
             Outtext("")
             Outtext(Chr(12))
@@ -1907,6 +1930,8 @@ Public Class QAReport
             Outtext(RepHDR)
 
         Loop
+        Reader.Close()
+        conn.Close()
         Outtext("")
         Outtext("")
         Outtext(Chr(12))
@@ -2015,6 +2040,7 @@ Public Class QAReport
         If Not Reader.HasRows Then
             Outtext("No data found for this report")
             Reader.Close()
+            conn.Close()
             Outtext("")
             Outtext("")
             Outtext(Chr(12))
@@ -2090,6 +2116,8 @@ Public Class QAReport
             Outtext(RepHDR)
 
         Loop
+        Reader.Close()
+        conn.Close()
         Outtext("")
         Outtext("")
         Outtext(Chr(12))
@@ -2192,7 +2220,7 @@ Public Class QAReport
         s &= " and facility.ab=process.ab "
         s &= " and facility.dis=process.dis "
         s &= " and facility.year=process.year "
-        s &= " and facility.year= " & SqlNumber(ComboBox5.Text)
+        If RadioButton5.Checked = True Then s &= " and facility.year= " & SqlNumber(ComboBox5.Text)
         s &= " and facility.facid=emission.facid "
         s &= " and facility.co=emission.co "
         s &= " and facility.ab=emission.ab "
@@ -2247,6 +2275,7 @@ Public Class QAReport
         If Not Reader.HasRows Then
             Outtext("No data found for this report")
             Reader.Close()
+            conn.Close()
             Outtext("")
             Outtext("")
             Outtext(Chr(12))
@@ -2294,7 +2323,7 @@ Public Class QAReport
                 ' pair, so no comparison is made.
                 If (CEFFMAX <> 0) Then
                     If pccPol > CEFFMAX Then
-                        err(1) = 1
+                        err(1) = True
                         EmsError = -1
                     End If
                 End If
@@ -2481,6 +2510,8 @@ Public Class QAReport
             End If
 
         Loop
+        Reader.Close()
+        conn.Close()
         Outtext("")
         Outtext("")
         Outtext(Chr(12))
@@ -2767,6 +2798,8 @@ Public Class QAReport
 
         Catch ex As Exception
             MsgBox("Failed checking facilities: " & ex.ToString)
+            If reader IsNot Nothing Then reader.Close()
+            If conn IsNot Nothing Then conn.Close()
         End Try
 
     End Sub
