@@ -14,6 +14,9 @@ Public Class QueryPage
             Exit Sub
         End If
         LoadFile(QueryFile)
+        If SetFile <> QueryFile Then
+            Exit Sub
+        End If
         GlobalVariables.QuerySQL = Trim(RichTextBox1.Text)
         RunQuery()
     End Sub
@@ -35,14 +38,15 @@ Public Class QueryPage
         'Allow user to preview the number
         'of records pulled without needing to return
         'the results to the datagrid
+        Dim NewConn As OleDbConnection = Nothing
+        Dim NewConn2 As OleDbConnection = Nothing
+        Dim MyReader As OleDbDataReader = Nothing
         Try
 
             Dim CNT As Integer = 0
-            Dim NewConn As OleDbConnection
-            Dim MyReader As OleDbDataReader
             If ComboBox1.Text = "Project Database" Then
                 NewConn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & GlobalVariables.CDatabase & "")
-                Dim NewConn2 As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & GlobalVariables.CCEIDARSUtilityTables & "")
+                NewConn2 = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & GlobalVariables.CCEIDARSUtilityTables & "")
                 NewConn2.Open()
                 Dim NewCmd = New OleDbCommand
                 NewCmd.CommandText = RichTextBox1.Text
@@ -54,7 +58,7 @@ Public Class QueryPage
                     CNT = CNT + 1
                 Loop
             Else
-                Dim NewConn2 As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & GlobalVariables.CDatabase & "")
+                NewConn2 = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & GlobalVariables.CDatabase & "")
                 NewConn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & GlobalVariables.CCEIDARSUtilityTables & "")
                 NewConn2.Open()
                 Dim NewCmd = New OleDbCommand
@@ -70,11 +74,16 @@ Public Class QueryPage
 
             If CNT = 0 Then
                 MsgBox("The following query will result in 0 records.  Please check the SQL statement", MsgBoxStyle.Information, "Information")
+                MyReader.Close()
+                NewConn.Close()
                 Exit Sub
             End If
 
             NewConn.Close()
         Catch ex As Exception
+            If MyReader IsNot Nothing Then MyReader.Close()
+            If NewConn IsNot Nothing Then NewConn.Close()
+            If NewConn2 IsNot Nothing Then NewConn2.Close()
             MsgBox("The following query will result in an error.  Please check the SQL statement", MsgBoxStyle.Critical, "SQL Error")
             Exit Sub
         End Try
@@ -84,10 +93,12 @@ Public Class QueryPage
     End Sub
 
     Sub RunQuery()
+        Dim NewConn As OleDbConnection = Nothing
+        Dim NewConn2 As OleDbConnection = Nothing
+        Dim NewConn3 As OleDbConnection = Nothing
         Try
             Dim Datatab As New DataTable
             Dim SQL As Object
-            Dim NewConn As OleDbConnection
             Dim BindingSrc As BindingSource
             Dim Dataadapter As OleDbDataAdapter
             Dim Dataset As DataSet
@@ -95,7 +106,7 @@ Public Class QueryPage
 
             If ComboBox1.SelectedIndex = 0 Then 'Project Database
                 NewConn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & CDatabase & "")
-                Dim NewConn3 As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & CCEIDARSUtilityTables & "")
+                NewConn3 = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & CCEIDARSUtilityTables & "")
                 NewConn3.Open()
                 NewConn.Open()
                 SQL = QuerySQL
@@ -109,7 +120,7 @@ Public Class QueryPage
                 NewConn3.Close()
                 NewConn.Close()
             Else
-                Dim NewConn2 As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & CDatabase & "")
+                NewConn2 = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & CDatabase & "")
                 NewConn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" & "Data Source=" & CCEIDARSUtilityTables & "")
                 NewConn2.Open()
                 NewConn.Open()
@@ -129,7 +140,12 @@ Public Class QueryPage
 
             StatusLabel1.Text = "Number of Records: " & DataGridView1.RowCount
         Catch ex As Exception
-
+            If NewConn3 IsNot Nothing Then NewConn3.Close()
+            If NewConn2 IsNot Nothing Then NewConn2.Close()
+            If NewConn IsNot Nothing Then NewConn.Close()
+            DataGridView1.DataSource = Nothing
+            StatusLabel1.Text = "Number of Records: " & DataGridView1.RowCount
+            MsgBox("The query could not be run.  Please check the SQL statement and the database." & vbCrLf & ex.Message, MsgBoxStyle.Critical, "SQL Error")
         End Try
     End Sub
 
@@ -259,6 +275,10 @@ QueryAgain:
     End Sub
 
     Private Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveToolStripMenuItem.Click
+        If String.IsNullOrEmpty(SetFile) Then
+            SaveAsToolStripMenuItem1_Click(sender, e)
+            Exit Sub
+        End If
         SaveListFile(SetFile)
     End Sub
 
@@ -267,9 +287,10 @@ QueryAgain:
     End Sub
 
     Public Sub LoadFile(ByVal Filename As String)
+        Dim LoadList As StreamReader = Nothing
         Try
 
-            Dim LoadList As New StreamReader(Filename)
+            LoadList = New StreamReader(Filename)
             Dim Line As String = LoadList.ReadLine
             GlobalVariables.PrimeDatabase = CInt(Line)
             If GlobalVariables.PrimeDatabase = 0 Then
@@ -284,7 +305,8 @@ QueryAgain:
             SetFile = Filename
             LoadList.Close()
         Catch ex As Exception
-
+            If LoadList IsNot Nothing Then LoadList.Close()
+            MsgBox("The query file could not be loaded." & vbCrLf & ex.Message, MsgBoxStyle.Critical, "Load Error")
         End Try
 
     End Sub
