@@ -90,7 +90,7 @@ Public Class ReceptorExplorer
         ' equals the number of records loaded.
         StatusLabel.Text = "Number of Records: " & DataGridView1.Rows.Count
     End Sub
-    Private Sub ToolStripTextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ToolStripTextBox1.KeyDown
+    Private Sub ToolStripTextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ToolStripTextBox1.KeyUp
         SearchDatabase()
     End Sub
 
@@ -167,7 +167,7 @@ pick:
             MsgBox("No records were selected.  Please select the records you want to export.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "No Records Selected")
         Else
             SaveFileAs.Filter = "HARP Receptor List (*.rec)|*.rec"
-            SaveFileAs.DefaultExt = ".fac"
+            SaveFileAs.DefaultExt = ".rec"
             SaveFileAs.Title = "Save List"
             SaveFileAs.OverwritePrompt = False
             SaveFileAs.InitialDirectory = System.IO.Path.GetDirectoryName(ProjectPath)
@@ -257,13 +257,17 @@ generr:
         ' in double quotes, while RECID, CO, XWORK and YWORK are written bare.
         swERR.WriteLine("RECID,RECNAME,RECTYPE,RECGROUP,CO,AB,DIS,XWORK,YWORK")
         For i = DataGridView1.SelectedRows.Count - 1 To 0 Step -1
-            Dim s As String = DataGridView1.SelectedRows(i).Cells(0).Value & "," & Chr(34) & DataGridView1.SelectedRows(i).Cells(1).Value & Chr(34) & "," & Chr(34) & DataGridView1.SelectedRows(i).Cells(2).Value & Chr(34) & "," & Chr(34) & DataGridView1.SelectedRows(i).Cells(3).Value & Chr(34) & "," & DataGridView1.SelectedRows(i).Cells(4).Value & "," & Chr(34) & DataGridView1.SelectedRows(i).Cells(5).Value & Chr(34) & "," & Chr(34) & DataGridView1.SelectedRows(i).Cells(6).Value & Chr(34) & "," & DataGridView1.SelectedRows(i).Cells(7).Value & "," & DataGridView1.SelectedRows(i).Cells(8).Value
+            Dim s As String = DataGridView1.SelectedRows(i).Cells(0).Value & "," & Chr(34) & CsvText(DataGridView1.SelectedRows(i).Cells(1).Value) & Chr(34) & "," & Chr(34) & CsvText(DataGridView1.SelectedRows(i).Cells(2).Value) & Chr(34) & "," & Chr(34) & CsvText(DataGridView1.SelectedRows(i).Cells(3).Value) & Chr(34) & "," & DataGridView1.SelectedRows(i).Cells(4).Value & "," & Chr(34) & CsvText(DataGridView1.SelectedRows(i).Cells(5).Value) & Chr(34) & "," & Chr(34) & CsvText(DataGridView1.SelectedRows(i).Cells(6).Value) & Chr(34) & "," & DataGridView1.SelectedRows(i).Cells(7).Value & "," & DataGridView1.SelectedRows(i).Cells(8).Value
             swERR.WriteLine(s)
         Next
 
         swERR.Close()
 
     End Sub
+
+    Private Function CsvText(ByVal v As Object) As String
+        Return CStr(v & "").Replace(Chr(34), Chr(34) & Chr(34))
+    End Function
 
 
 
@@ -308,6 +312,7 @@ generr:
 
             ldtbCommand = New OleDb.OleDbCommand
             ldtbCommand.Connection = ldtbConnection
+            Try
             ldtbCommand.Connection.Open()
             ProgressForm.Show()
             GProgress.Text = "Deleting Status"
@@ -361,8 +366,10 @@ generr:
 
             Next
 
-            ProgressForm.Close()
-            ldtbConnection.Close()
+            Finally
+                ProgressForm.Close()
+                ldtbConnection.Close()
+            End Try
             LoadProjectTreeview()
             MsgBox("Finished", vbOKOnly + vbInformation, "Records Deleted")
         End If
@@ -412,6 +419,7 @@ generr:
     Private Sub DataGridView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridView1.KeyDown
         If e.KeyCode = Keys.Delete Then
             DeleteRecords()
+            ListItemsCount()
         End If
     End Sub
 
