@@ -58,8 +58,10 @@ Public Class ReportPage
         ' The footer is drawn at fixed positions in the default hundredths of an inch, 0.7 inch
         ' above the bottom edge, so page setup margins do not move it.
         e.Graphics.DrawLine(Pens.Gray, 100, e.PageBounds.Height - 70, 985, e.PageBounds.Height - 70)
-        e.Graphics.DrawString(ReportFile & pagenumber, New Font("Courier New", 9, FontStyle.Regular), Brushes.Black, 100, e.PageBounds.Height - 65)
-        e.Graphics.DrawString("Page " & pagenumber, New Font("Courier New", 9, FontStyle.Regular), Brushes.Black, 900, e.PageBounds.Height - 65)
+        Using footerFont As New Font("Courier New", 9, FontStyle.Regular)
+            e.Graphics.DrawString(ReportFile, footerFont, Brushes.Black, 100, e.PageBounds.Height - 65)
+            e.Graphics.DrawString("Page " & pagenumber, footerFont, Brushes.Black, 900, e.PageBounds.Height - 65)
+        End Using
     End Sub
 
     Private Sub ToolStripButton3_Click(sender As Object, e As EventArgs) Handles ToolStripButton3.Click
@@ -207,7 +209,7 @@ dialog:
         ReportSaveAs.Filter = "HARP Report (*.rtf)|*.rtf"
         ReportSaveAs.DefaultExt = ".rtf"
         ReportSaveAs.Title = "Save Report"
-        ' The system prompt is off because the project check below asks its own overwrite
+        ' The system prompt is off because the checks below ask their own overwrite
         ' question.
         ReportSaveAs.OverwritePrompt = False
         ReportSaveAs.InitialDirectory = IO.Path.GetDirectoryName(ProjectPath)
@@ -216,9 +218,9 @@ dialog:
         ' Cancelling leaves FileName empty, so nothing is saved.
         If ReportSaveAs.FileName = "" Then
         Else
-            ReportFile = ReportSaveAs.FileName
             If ChkIfFileExistsInProject(ReportSaveAs.FileName) = True Then
                 If MsgBox("The filename " + IO.Path.GetFileName(ReportSaveAs.FileName) + " already exists in the project.  Do you want to replace the existing file?", vbYesNo, "Overwrite Warning") = vbYes Then
+                    ReportFile = ReportSaveAs.FileName
                     CloseOpenTab(ReportSaveAs.FileName)
                     If NewReport = True Then
                         ' This renames whichever main tab is selected, which assumes it is this
@@ -237,6 +239,12 @@ dialog:
                     GoTo dialog
                 End If
             Else
+                If IO.File.Exists(ReportSaveAs.FileName) Then
+                    If MsgBox("The file " + IO.Path.GetFileName(ReportSaveAs.FileName) + " already exists.  Do you want to replace the existing file?", vbYesNo, "Overwrite Warning") <> vbYes Then
+                        GoTo dialog
+                    End If
+                End If
+                ReportFile = ReportSaveAs.FileName
                 If NewReport = True Then
                     FMain.TabControl1.TabPages.Item(FMain.TabControl1.SelectedIndex).Text = IO.Path.GetFileName(ReportSaveAs.FileName)
                     UpdateTabList("CHANGE", IO.Path.GetFileName(ReportSaveAs.FileName))
@@ -251,9 +259,11 @@ dialog:
     End Sub
 
     Public Sub SaveListFile(Filename As String)
-        ' This replaces up to the first 100 characters with the file name line, both in the view
+        ' This replaces the first line with the file name line, both in the view
         ' and in the saved file.
-        RichTextBoxPrintCtrl1.Select(0, 100)
+        Dim headerLength As Integer = RichTextBoxPrintCtrl1.Text.IndexOf(vbLf)
+        If headerLength < 0 Then headerLength = RichTextBoxPrintCtrl1.TextLength
+        RichTextBoxPrintCtrl1.Select(0, headerLength)
         RichTextBoxPrintCtrl1.SelectedText = "File name: " + Filename
         RichTextBoxPrintCtrl1.SaveFile(Filename, RichTextBoxStreamType.RichText)
     End Sub
