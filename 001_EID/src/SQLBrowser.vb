@@ -67,8 +67,8 @@ Public Class SQLBrowser
     End Sub
     Sub PopulateQueryList()
 
-        Dim dataread As OleDbDataReader
-        Dim dbConnect As OleDbConnection
+        Dim dataread As OleDbDataReader = Nothing
+        Dim dbConnect As OleDbConnection = Nothing
 
         Try
 
@@ -105,18 +105,21 @@ Public Class SQLBrowser
             dbConnect.Close()
 
         Catch ex As Exception
+            If dataread IsNot Nothing Then dataread.Close()
+            If dbConnect IsNot Nothing Then dbConnect.Close()
             StatusLabel1.Text = "Number of Records:  0"
             MsgBox("No records found.", MsgBoxStyle.Information, "No Records Found")
         End Try
     End Sub
     Sub GetQueryInfo()
 
-        ' Any read error is swallowed, so the boxes keep showing the previously loaded query.
+        ' Any read error is reported, and the boxes keep showing the previously loaded query.
+        Dim dbConnect As OleDbConnection = Nothing
         Try
 
             If ListBox1.Text <> "" Then
 
-                Dim dbConnect As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase)
+                dbConnect = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase)
                 Dim dbCommand As New OleDbCommand
                 dbCommand.CommandText = "SELECT * FROM QUERIES WHERE SQLNAME=?"
                 dbCommand.Parameters.AddWithValue("@SQLNAME", ListBox1.Text)
@@ -128,7 +131,7 @@ Public Class SQLBrowser
                     RichTextBox1.Text = dataread("Description").ToString
                     RichTextBox2.Text = dataread("sqlsmt").ToString
                     ' Any Type other than 0 selects the utility database.
-                    If dataread("Type").ToString = 0 Then
+                    If dataread("Type").ToString = "0" Then
                         ComboBox1.SelectedIndex = 0
                     Else
                         ComboBox1.SelectedIndex = 1
@@ -142,7 +145,8 @@ Public Class SQLBrowser
 
 
         Catch ex As Exception
-
+            If dbConnect IsNot Nothing Then dbConnect.Close()
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
         End Try
 
     End Sub
@@ -206,6 +210,8 @@ Public Class SQLBrowser
 
         If num <> 0 Then
             MsgBox("The query name " & QueryName & " already exists.  Please enter a unique name.", MsgBoxStyle.Exclamation, "Duplicate Query Name")
+            dataread.Close()
+            dbConnect.Close()
             QueryInput()
             Exit Sub
         End If
@@ -238,7 +244,8 @@ Public Class SQLBrowser
             ' query. For example, "  select * from T" passes. Anything else runs as an action
             ' statement after confirmation.
             If Microsoft.VisualBasic.Left(Trim(RichTextBox2.Text), 6).ToUpper = "SELECT" Then
-                Dim mydb As OleDbConnection
+                Dim mydb As OleDbConnection = Nothing
+                Dim dbCEIDARSUtility As OleDbConnection = Nothing
                 Try
 
                     Dim dataread As OleDbDataReader
@@ -246,7 +253,7 @@ Public Class SQLBrowser
 
                     If ComboBox1.SelectedIndex = 0 Then
                         mydb = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase)
-                        Dim dbCEIDARSUtility As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CCEIDARSUtilityTables)
+                        dbCEIDARSUtility = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CCEIDARSUtilityTables)
                         dbCEIDARSUtility.Open()
 
                         Dim dbCommand1 As New OleDbCommand
@@ -274,7 +281,7 @@ Public Class SQLBrowser
                             mydb.Close()
                         End If
                     Else
-                        Dim dbCEIDARSUtility As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase)
+                        dbCEIDARSUtility = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase)
                         mydb = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CCEIDARSUtilityTables)
                         dbCEIDARSUtility.Open()
                         Dim dbCommand1 As New OleDbCommand
@@ -304,6 +311,9 @@ Public Class SQLBrowser
                 Catch ex As Exception
                     MsgBox("The following query will result in an error.  Please check the SQL statement", MsgBoxStyle.Critical, "SQL Error")
                     Exit Sub
+                Finally
+                    If dbCEIDARSUtility IsNot Nothing Then dbCEIDARSUtility.Close()
+                    If mydb IsNot Nothing Then mydb.Close()
                 End Try
 
                 ' These are set before Show, so they already hold this statement's name and
@@ -316,13 +326,14 @@ Public Class SQLBrowser
                 SQLOut.MdiParent = SSQLMDI
                 SQLOut.Show()
             Else
+                Dim mydb As OleDbConnection = Nothing
+                Dim myCeidarsUtility As OleDbConnection = Nothing
                 Try
                     ' The action statement runs only on Yes.
                     If MsgBox("Are you sure you want to proceed?", MsgBoxStyle.YesNo, "Warning") = MsgBoxResult.Yes Then
-                        Dim mydb As OleDbConnection
                         If ComboBox1.SelectedIndex = 0 Then
                             mydb = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase)
-                            Dim myCeidarsUtility As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CCEIDARSUtilityTables)
+                            myCeidarsUtility = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CCEIDARSUtilityTables)
                             myCeidarsUtility.Open()
                             Dim mycommand As New OleDbCommand
                             mycommand.Connection = mydb
@@ -333,7 +344,7 @@ Public Class SQLBrowser
                             mydb.Close()
 
                         Else
-                            Dim myCeidarsUtility As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase)
+                            myCeidarsUtility = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase)
                             mydb = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CCEIDARSUtilityTables)
                             myCeidarsUtility.Open()
                             Dim mycommand As New OleDbCommand
@@ -351,6 +362,8 @@ Public Class SQLBrowser
                 Catch ex As Exception
                     ' For action statements the full exception text is shown, unlike the generic
                     ' message used for queries.
+                    If myCeidarsUtility IsNot Nothing Then myCeidarsUtility.Close()
+                    If mydb IsNot Nothing Then mydb.Close()
                     MsgBox(ex.ToString, MsgBoxStyle.Critical, "Error")
                 End Try
             End If
@@ -428,6 +441,8 @@ Public Class SQLBrowser
                 ' The list is not rebuilt here because the name is already in it. Selecting it
                 ' reloads the row just written.
                 ListBox1.Text = queryname
+            Else
+                dbConnect.Close()
             End If
         Else
             querydesc = Replace(RichTextBox1.Text, "'", "''")
