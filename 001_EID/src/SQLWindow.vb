@@ -29,6 +29,7 @@ Public Class SQLWindow
                 cnadodb = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & (GlobalVariables.CDatabase) & "")
                 sourceConn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & (GlobalVariables.CCEIDARSUtilityTables) & "")
 
+                Try
                 sourceConn.Open()
                 cnadodb.Open()
                 sql = GlobalVariables.QuerySQL
@@ -37,14 +38,17 @@ Public Class SQLWindow
                 sqlA.Fill(dt)
                 bs.DataSource = dt
                 DataGridView1.DataSource = bs
+                Finally
                 sourceConn.Close()
                 cnadodb.Close()
+                End Try
             Else
                 Dim sourceConn2 As OleDbConnection
                 sourceConn2 = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & (GlobalVariables.CDatabase) & "")
 
                 cnadodb = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & (GlobalVariables.CCEIDARSUtilityTables) & "")
 
+                Try
                 sourceConn2.Open()
                 cnadodb.Open()
                 sql = GlobalVariables.QuerySQL
@@ -53,15 +57,17 @@ Public Class SQLWindow
                 sqlA.Fill(dt)
                 bs.DataSource = dt
                 DataGridView1.DataSource = bs
+                Finally
                 sourceConn2.Close()
                 cnadodb.Close()
+                End Try
             End If
 
             ' AllowUserToAddRows is False, so RowCount holds only result rows.
             StatusLabel1.Text = "Number of Records: " & DataGridView1.RowCount
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Error")
         End Try
     End Sub
 
