@@ -304,7 +304,11 @@ Public Class SelectForm
                 ' file must be reachable from the health connection. Fill opens ConnDB itself when
                 ' it is closed and closes it again afterwards.
                 ADPT = New OleDb.OleDbDataAdapter(SQL, ConnDB)
-                ADPT.Fill(DT)
+                Try
+                    ADPT.Fill(DT)
+                Finally
+                    ConnUD.Close()
+                End Try
                 SOURCE.DataSource = DT
                 DataGridView1.ResumeLayout()
                 DataGridView1.DataSource = SOURCE
@@ -811,7 +815,7 @@ Public Class SelectForm
                 CONN.Open()
                 SQL = "SELECT SIC.SIC, SIC.SICN, SIC.SIC2N, SIC.SIC3N, SIC.SIC4N"
                 SQL += " FROM SIC"
-                SQL += " WHERE (((SIC.SIC)<10000) AND ((SIC.SICDEL) Is Null)) AND ((SIC.SIC) Like ?" &
+                SQL += " WHERE (((SIC.SIC)<10000) AND ((SIC.DELSIC) Is Null)) AND ((SIC.SIC) Like ?" &
                       " OR (SIC.SICN) Like ?" &
                       " OR (SIC.SIC2N) Like ?" &
                       " OR (SIC.SIC3N) Like ?" &
@@ -1168,25 +1172,31 @@ Public Class SelectForm
     End Sub
 
     ''' <summary>
-    ''' KeyDown fires before the typed character reaches the text box, so an instant search runs on
-    ''' the text as it was before this key. For every form type except SCC, NAICS and SIC, each key
-    ''' press runs a full query against the database, including arrows, Shift and Backspace.
+    ''' KeyDown runs the search on Enter for SCC, NAICS and SIC. For every other form type the
+    ''' instant search runs from TextChanged, after the key has changed the text, so keys that do
+    ''' not edit the text, such as arrows and Shift, run no query.
     ''' </summary>
     Private Sub ToolStripTextBox1_KeyDown(sender As Object, e As KeyEventArgs) Handles ToolStripTextBox1.KeyDown
         Dim blacklist As Boolean = False
         ' For SCC, NAICS and SIC the query runs only when Enter is pressed. Any other form type
-        ' searches on every key.
+        ' searches from TextChanged whenever the text changes.
         If FormType = FormTyp.SCC Or FormType = FormTyp.NAICS Or FormType = FormTyp.SIC Then
             blacklist = True
         End If
         If blacklist = False Then
-            SearchDatabase()
+            ' TextChanged runs the search once the typed key has changed the text.
         Else
             If e.KeyCode = Keys.Enter Then
                 SearchDatabase()
             End If
         End If
 
+    End Sub
+
+    Private Sub ToolStripTextBox1_TextChanged(sender As Object, e As EventArgs) Handles ToolStripTextBox1.TextChanged
+        If Not (FormType = FormTyp.SCC Or FormType = FormTyp.NAICS Or FormType = FormTyp.SIC) Then
+            SearchDatabase()
+        End If
     End Sub
 
     Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles ToolStripButton1.Click
@@ -1743,7 +1753,7 @@ Public Class SelectForm
     Public Sub setCoord2Fac(ByVal index As Integer)
         Try
             Dim read As OleDb.OleDbDataReader
-            Dim conn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase)
+            Using conn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase)
             Dim search As New OleDb.OleDbCommand
 
             With DataGridView1
@@ -1791,6 +1801,7 @@ Public Class SelectForm
             GlobalForms.FfacByRange.ComboBox1.Text = read("YEAR").ToString
 
             read.Close()
+            End Using
         Catch ex As Exception
             ' ex.ToString puts the full exception text, including the stack trace, into the
             ' message.
@@ -1801,7 +1812,7 @@ Public Class SelectForm
     Public Sub setCoord2Recep(ByVal index As Integer)
         Try
             Dim read As OleDb.OleDbDataReader
-            Dim conn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase)
+            Using conn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase)
             Dim search As New OleDb.OleDbCommand
 
             With DataGridView1
@@ -1842,6 +1853,7 @@ Public Class SelectForm
             GlobalForms.FfacByRange.TextBox8.Text = read("X_USERCOORD").ToString
             ' Receptors carry no YEAR here, so the target form's year box keeps whatever it held.
             read.Close()
+            End Using
         Catch ex As Exception
             MsgBox("Failed setting origin to receptor: " & ex.ToString)
         End Try
