@@ -125,6 +125,7 @@ Public Class TableFieldViewer
                     i += 1
                 Loop
                 dbrdr.Close()
+                dbcnn.Close()
             Case Is = "1"
                 dbcnn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CCEIDARSUtilityTables & "")
                 cmd = New OleDbCommand()
@@ -141,6 +142,7 @@ Public Class TableFieldViewer
                     i += 1
                 Loop
                 dbrdr.Close()
+                dbcnn.Close()
         End Select
 
         If ListBox1.Items.Count = 0 Then
@@ -175,7 +177,7 @@ Public Class TableFieldViewer
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -204,16 +206,19 @@ Public Class TableFieldViewer
         cmd.Parameters.AddWithValue("@TABLEN", If(TblName, ""))
         cmd.Connection = dbcnn
         cmd.Connection.Open()
-        ' When no row matches, ExecuteScalar returns Nothing, and in VB Nothing = "" is True, so
-        ' the fallback text is shown.
-        description = cmd.ExecuteScalar()
+        Try
+        ' When no row matches, ExecuteScalar returns Nothing, and a NULL description DBNull; both
+        ' become "", so the fallback text is shown.
+        description = Convert.ToString(cmd.ExecuteScalar())
 
         If description = "" Then
             description = "There is no table description available"
         End If
         RichTextBox2.Text = description
 
-        dbcnn.Close()
+        Finally
+            dbcnn.Close()
+        End Try
     End Sub
 
     Public Sub FieldDesc(ByVal x As String, ByVal TblName As String, ByVal FldName As String)
@@ -242,14 +247,17 @@ Public Class TableFieldViewer
         cmd.Parameters.AddWithValue("@NAME", If(FldName, ""))
         cmd.Connection = dbcnn
         cmd.Connection.Open()
-        description = cmd.ExecuteScalar()
+        Try
+        description = Convert.ToString(cmd.ExecuteScalar())
 
         If description = "" Then
             description = "There is no field description available"
         End If
         RichTextBox1.Text = description
 
-        dbcnn.Close()
+        Finally
+            dbcnn.Close()
+        End Try
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Me.Close()
