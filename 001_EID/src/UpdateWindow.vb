@@ -136,6 +136,7 @@ Public Class UpdateWindow
             'Int Total
             Dim read As Integer
 
+            Try
             Do
                 If BackgroundWorker1.CancellationPending = True Then
                     Exit Do
@@ -154,7 +155,7 @@ Public Class UpdateWindow
 
                 'Call Change Texts every iteration through
                 'Actual Percentage of how much has been downloaded
-                Dim Percent As Short = CShort(bytesSoFar / fileSize * 100)
+                Dim Percent As Short = If(fileSize > 0, CShort(bytesSoFar / fileSize * 100), 0S)
                 Me.Invoke(ChangeTextsSafe, Array(iX, 0), CLng(fileSize), bytesSoFar, Percent)
 
                 If read = 0 Then
@@ -182,10 +183,12 @@ Public Class UpdateWindow
                 End If
 
             Loop
-
+            Finally
             'Disable and close everything
             webResponse.GetResponseStream().Close()
             fileStream.Close()
+            webResponse.Close()
+            End Try
 
             If BackgroundWorker1.CancellationPending = True Then
 
@@ -268,7 +271,7 @@ Public Class UpdateWindow
         StatusLabel3.Visible = True
         ProgressBar1.Visible = True
         StatusLabel1.Text = "Downloading: " & Filename
-        StatusLabel3.Text = "Status " & Math.Round(position / 1024, 2) & " KB of " & Math.Round(length / 1024, 2) & "KB (" & ProgressBar1.Value & "%)"
+        StatusLabel3.Text = "Status " & Math.Round(position / 1024, 2) & " KB of " & Math.Round(length / 1024, 2) & "KB (" & percent & "%)"
         ProgressBar1.Value = percent
     End Sub
 
@@ -289,6 +292,8 @@ Public Class UpdateWindow
         StatusLabel1.Visible = True
         ProgressBar1.Visible = True
         StatusLabel3.Visible = True
+
+        btnDownload.Enabled = False
 
         'Collect the listed updates
         PopArray()
