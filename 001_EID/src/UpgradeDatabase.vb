@@ -16,9 +16,9 @@ Public Class UpgradeDatabase
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
-        ' The comparison is exact and case-sensitive, and only the names are compared, not the
+        ' The comparison ignores letter case, and only the names are compared, not the
         ' folders.
-        If TextBox1.Text = TextBox2.Text Then
+        If String.Equals(TextBox1.Text, TextBox2.Text, StringComparison.OrdinalIgnoreCase) Then
             MsgBox("You must enter a filename that is different from the old filename.", MsgBoxStyle.Exclamation, "Filename Error")
             Exit Sub
         End If
@@ -123,6 +123,7 @@ Public Class UpgradeDatabase
 
         oConn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + SrcFile & ""
         oleCmd.Connection = oConn
+        Try
         oleCmd.Connection.Open()
 
         TargetConnection = New OleDb.OleDbConnection
@@ -195,8 +196,13 @@ Public Class UpgradeDatabase
         TargetCommand.CommandText = "INSERT INTO [" & DestFile & "].S_UP SELECT CO, FACID, AB, DIS, POL, YEAR, USED, PRODUCED, PRESENT, HOW_PRESENT, S_UPU, NOTE_SUP FROM [" & SrcFile & "].S_UP"
         TargetCommand.ExecuteNonQuery()
 
-        TargetConnection.Close()
-        oConn.Close()
+        Catch
+            ProgressWindow.Close()
+            Throw
+        Finally
+            If TargetConnection IsNot Nothing Then TargetConnection.Close()
+            oConn.Close()
+        End Try
 
         ProgressUpdate(120, "Updating Data...")
 
