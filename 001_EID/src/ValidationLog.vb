@@ -8,9 +8,9 @@ Imports System.Data.OleDb
 Public Class ValidationLog
 
     ''' <summary>
-    ''' Set only by Cancel while an import is running. It is read at the checkpoints in
-    ''' btnImport_Click and inside the tempRSK loop, so it never stops a step that is already
-    ''' running.
+    ''' Set by Cancel while an import is running and cleared by each Import click. It is read at
+    ''' the checkpoints in btnImport_Click and inside the tempRSK loop, so it never stops a step
+    ''' that is already running.
     ''' </summary>
     Private cancelPressed As Boolean
 
@@ -32,6 +32,7 @@ Public Class ValidationLog
         Dim GProgress As New ProgressBar
         btnCancel.Visible = True
         started = True
+        cancelPressed = False
         Try
             GProgress.Show()
             GlobalForms.GProgress.Text = "Importing Status"
@@ -250,6 +251,8 @@ Public Class ValidationLog
             MsgBox("Importing transaction file failed: " + ex.ToString, _
              MsgBoxStyle.OkOnly)
             Exit Sub
+        Finally
+            GProgress.Close()
         End Try
 
     End Sub
@@ -260,7 +263,7 @@ Public Class ValidationLog
     ''' </summary>
     Private Sub AppendRiskFields()
         Dim connetionString As String
-        Dim tempConnection As OleDbConnection
+        Dim tempConnection As OleDbConnection = Nothing
         Dim dbCommand As OleDbCommand
         Dim TransDataAdapter As OleDbDataAdapter
         Dim dataReader As OleDbDataReader
@@ -363,7 +366,9 @@ Public Class ValidationLog
         Catch ex As Exception
             MsgBox("Appending Risk fields to tempFACILITY tables failed: " + ex.ToString, _
              MsgBoxStyle.Critical)
-            Exit Sub
+            Throw
+        Finally
+            If tempConnection IsNot Nothing Then tempConnection.Close()
         End Try
 
     End Sub
@@ -419,6 +424,7 @@ Public Class ValidationLog
         ' The DELETE has to run before the INSERT. Reversed, it would remove the rows just
         ' inserted. A key column that is NULL never matches with =, so the old copy of such a row
         ' is not deleted.
+        Try
         DbCommand.CommandText = _
         "DELETE * FROM RECEP WHERE EXISTS " & _
         "(SELECT * FROM TempRECEP WHERE " & _
@@ -471,7 +477,9 @@ Public Class ValidationLog
          "UN_WGS84 " & _
         "FROM TEMPRECEP"
         DbCommand.ExecuteNonQuery()
-        tempConnection.Close()
+        Finally
+            tempConnection.Close()
+        End Try
 
     End Sub
 
@@ -490,6 +498,7 @@ Public Class ValidationLog
         DbCommand.Connection = tempConnection
         DbCommand.Connection.Open()
 
+        Try
         DbCommand.CommandText = _
         "DELETE * FROM PROPPNTS WHERE EXISTS " & _
         "(SELECT * FROM TempPROPPNTS WHERE " & _
@@ -522,7 +531,9 @@ Public Class ValidationLog
          "UN_WGS84 " & _
         "FROM TEMPPROPPNTS"
         DbCommand.ExecuteNonQuery()
-        tempConnection.Close()
+        Finally
+            tempConnection.Close()
+        End Try
 
     End Sub
     ''' <summary>
@@ -539,6 +550,7 @@ Public Class ValidationLog
         DbCommand = New OleDb.OleDbCommand
         DbCommand.Connection = tempConnection
         DbCommand.Connection.Open()
+        Try
         DbCommand.CommandText = _
         "DELETE * FROM PROP WHERE EXISTS " & _
         "(SELECT * FROM TempPROP WHERE " & _
@@ -565,7 +577,9 @@ Public Class ValidationLog
         "GEOID " & _
         "FROM TEMPPROP"
         DbCommand.ExecuteNonQuery()
-        tempConnection.Close()
+        Finally
+            tempConnection.Close()
+        End Try
 
     End Sub
     ''' <summary>
@@ -582,6 +596,7 @@ Public Class ValidationLog
         DbCommand = New OleDb.OleDbCommand
         DbCommand.Connection = tempConnection
         DbCommand.Connection.Open()
+        Try
         DbCommand.CommandText = _
         "DELETE * FROM BLDGPNTS WHERE EXISTS " & _
         "(SELECT * FROM TempBLDGPNTS WHERE " & _
@@ -616,7 +631,9 @@ Public Class ValidationLog
        "UN_WGS84 " & _
        "FROM TEMPBLDGPNTS"
         DbCommand.ExecuteNonQuery()
-        tempConnection.Close()
+        Finally
+            tempConnection.Close()
+        End Try
 
     End Sub
 
@@ -635,6 +652,7 @@ Public Class ValidationLog
         DbCommand = New OleDb.OleDbCommand
         DbCommand.Connection = tempConnection
         DbCommand.Connection.Open()
+        Try
         DbCommand.CommandText = _
         "DELETE * FROM BLDG WHERE EXISTS " & _
         "(SELECT * FROM TempBLDG WHERE " & _
@@ -665,7 +683,9 @@ Public Class ValidationLog
          "GEOID " & _
          "FROM TEMPBLDG"
         DbCommand.ExecuteNonQuery()
-        tempConnection.Close()
+        Finally
+            tempConnection.Close()
+        End Try
 
     End Sub
 
@@ -683,6 +703,7 @@ Public Class ValidationLog
         DbCommand = New OleDb.OleDbCommand
         DbCommand.Connection = tempConnection
         DbCommand.Connection.Open()
+        Try
         DbCommand.CommandText = _
         "DELETE * FROM S_UP WHERE EXISTS " & _
         "(SELECT * FROM TempS_UP WHERE " & _
@@ -712,7 +733,9 @@ Public Class ValidationLog
          "GEOID " & _
          "FROM TEMPS_UP"
         DbCommand.ExecuteNonQuery()
-        tempConnection.Close()
+        Finally
+            tempConnection.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -730,6 +753,7 @@ Public Class ValidationLog
         DbCommand = New OleDb.OleDbCommand
         DbCommand.Connection = tempConnection
         DbCommand.Connection.Open()
+        Try
         DbCommand.CommandText = _
         "DELETE * FROM EXCESS WHERE EXISTS " & _
         "(SELECT * FROM TempEXCESS WHERE " & _
@@ -763,7 +787,9 @@ Public Class ValidationLog
          "FROM TEMPEXCESS"
 
         DbCommand.ExecuteNonQuery()
-        tempConnection.Close()
+        Finally
+            tempConnection.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -785,6 +811,7 @@ Public Class ValidationLog
         DbCommand.Connection.Open()
         ' Same delete-then-insert pattern as the other Save methods. The exception from a failed
         ' statement is not caught here; it reaches the Catch in btnImport_Click.
+        Try
         DbCommand.CommandText = _
         "DELETE * FROM FACILITY WHERE EXISTS " & _
         "(SELECT * FROM TempFACILITY WHERE " & _
@@ -897,7 +924,9 @@ Public Class ValidationLog
 
 
         DbCommand.ExecuteNonQuery()
-        tempConnection.Close()
+        Finally
+            tempConnection.Close()
+        End Try
 
     End Sub
 
@@ -916,6 +945,7 @@ Public Class ValidationLog
         DbCommand = New OleDb.OleDbCommand
         DbCommand.Connection = tempConnection
         DbCommand.Connection.Open()
+        Try
         DbCommand.CommandText = _
         "DELETE * FROM STACK WHERE EXISTS " & _
         "(SELECT * FROM TempSTACK WHERE " & _
@@ -980,7 +1010,9 @@ Public Class ValidationLog
         "FROM TEMPSTACK"
 
         DbCommand.ExecuteNonQuery()
-        tempConnection.Close()
+        Finally
+            tempConnection.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -996,6 +1028,7 @@ Public Class ValidationLog
         DbCommand = New OleDb.OleDbCommand
         DbCommand.Connection = tempConnection
         DbCommand.Connection.Open()
+        Try
         DbCommand.CommandText = _
         "DELETE * FROM DEVICE WHERE EXISTS " & _
         "(SELECT * FROM TempDEVICE WHERE " & _
@@ -1045,7 +1078,9 @@ Public Class ValidationLog
          "GEOID " & _
          "FROM TEMPDEVICE"
         DbCommand.ExecuteNonQuery()
-        tempConnection.Close()
+        Finally
+            tempConnection.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -1062,6 +1097,7 @@ Public Class ValidationLog
         DbCommand = New OleDb.OleDbCommand
         DbCommand.Connection = tempConnection
         DbCommand.Connection.Open()
+        Try
         DbCommand.CommandText = _
         "DELETE * FROM PROCESS WHERE EXISTS " & _
         "(SELECT * FROM TempPROCESS WHERE " & _
@@ -1129,7 +1165,9 @@ Public Class ValidationLog
          "GEOID " & _
          "FROM TEMPPROCESS"
         DbCommand.ExecuteNonQuery()
-        tempConnection.Close()
+        Finally
+            tempConnection.Close()
+        End Try
 
     End Sub
 
@@ -1147,6 +1185,7 @@ Public Class ValidationLog
         DbCommand = New OleDb.OleDbCommand
         DbCommand.Connection = tempConnection
         DbCommand.Connection.Open()
+        Try
         DbCommand.CommandText = _
         "DELETE * FROM EMISSION WHERE EXISTS " & _
         "(SELECT * FROM TempEMISSION WHERE " & _
@@ -1203,7 +1242,9 @@ Public Class ValidationLog
          "GEOID " & _
          "FROM TEMPEMISSION"
         DbCommand.ExecuteNonQuery()
-        tempConnection.Close()
+        Finally
+            tempConnection.Close()
+        End Try
 
     End Sub
 
