@@ -10,19 +10,19 @@ Public Class adeEmissionAll
     Private DtEMISSION As New DataTable
     Public Shared DaEMISSION As OleDbDataAdapter
     ''' <summary>
-    ''' Indexes 8 and 9 assume the reordered column layout. The values come from FacDataEntry, not
-    ''' from this class's shared fields. The new row stays pending until EndEdit.
+    ''' Indexes 8 and 9 assume the reordered column layout. The key values come from this class's
+    ''' shared fields set by SetPROID. The new row stays pending until EndEdit.
     ''' </summary>
     Public Sub NewRecord(PROID As String, POL As String)
         Dim drv As DataRowView = SourceEMISSION.AddNew
-        drv.Item(0) = FacDataEntry.CO
+        drv.Item(0) = CO
         drv.Item(1) = 0
-        drv.Item(2) = FacDataEntry.AB
-        drv.Item(3) = FacDataEntry.DIS
+        drv.Item(2) = AB
+        drv.Item(3) = DIS
         drv.Item(4) = 0
         drv.Item(5) = PROID
         drv.Item(6) = POL
-        drv.Item(7) = FacDataEntry.YEAR
+        drv.Item(7) = YEAR
         drv.Item(8) = fdeAddFormPanels.GetPollutantABBREVName(POL)
         drv.Item(9) = fdeAddFormPanels.GetPollutantCategory(POL)
     End Sub
@@ -251,7 +251,7 @@ Public Class adeEmissionAll
     Private Sub DeleteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeleteToolStripMenuItem.Click
         ' An existing row stays in the table as deleted until it is saved, so Undo All can bring
         ' it back.
-        SourceEMISSION.RemoveCurrent()
+        If SourceEMISSION.Count > 0 Then SourceEMISSION.RemoveCurrent()
         If SourceEMISSION.Count = 0 Then
             Dim Form113 As New adeNoRecordEmission
             Form113.ShowDialog()
