@@ -30,8 +30,7 @@ Public Class adeNewAreaRecord
         Const sSourceTable As String = "PROCESS"
 
         Try
-            Dim thisDBCon As OleDb.OleDbConnection
-            thisDBCon = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase)
+            Using thisDBCon As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase)
 
             Dim thisDBCmd As New OleDb.OleDbCommand
             thisDBCmd.CommandText = "SELECT YEAR FROM " & sSourceTable & " WHERE FACID <> 0 GROUP BY YEAR"
@@ -53,6 +52,7 @@ Public Class adeNewAreaRecord
             ComboBox2.SelectedIndex = 0
 
             thisDBreader.Close()
+            End Using
         Catch ex As Exception
 
         End Try
@@ -79,8 +79,13 @@ Public Class adeNewAreaRecord
 
     Public Sub updateCOABDIS()
         If txtCO.Text <> "" Then
-            ' CInt needs a numeric county code and throws on anything else.
-            TextBox2.Text = GetCON(CInt(txtCO.Text))
+            ' Only a whole-number county code is looked up; anything else leaves the name blank.
+            Dim coNum As Integer
+            If Integer.TryParse(txtCO.Text, coNum) Then
+                TextBox2.Text = GetCON(coNum)
+            Else
+                TextBox2.Text = ""
+            End If
         Else
             TextBox2.Text = ""
         End If
