@@ -1,6 +1,12 @@
 Public Class adeNewEmissionRecord
 
 
+    Private Sub adeNewEmissionRecord_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' Mono validates the boxes on close even with AutoValidate off, so an entry left invalid
+        ' would keep Cancel and the X from closing the dialog.
+        e.Cancel = False
+    End Sub
+
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Me.Close()
 
@@ -14,6 +20,7 @@ Public Class adeNewEmissionRecord
     Private Sub adeNewEmissionRecord_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Registers this dialog so other forms can reach it.
         GlobalForms.ADENewEmission = Me
+        Button2.CausesValidation = False
         TextBox2.Text = fdeAddFormPanels.GetPollutantName(TextBox1.Text)
 
     End Sub
