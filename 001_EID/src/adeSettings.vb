@@ -1,4 +1,10 @@
 Public Class adeSettings
+    Private Sub adeSettings_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' Mono validates the boxes on close even with AutoValidate off, so an entry left invalid
+        ' would keep Cancel and the X from closing the dialog.
+        e.Cancel = False
+    End Sub
+
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Me.Close()
     End Sub
@@ -57,6 +63,9 @@ Public Class adeSettings
     Private Sub adeSettings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Set before LoadForm so the shared ASettings reference points at this open instance.
         ASettings = Me
+        ' Mono skips validation only when both the button and the panel holding it skip it.
+        Button5.CausesValidation = False
+        Panel1.CausesValidation = False
         LoadForm()
     End Sub
 
