@@ -77,7 +77,7 @@ Public Class AreawideExplorer
 
         StatusLabel.Text = "Number of Records: " & DataGridView1.Rows.Count
     End Sub
-    Private Sub ToolStripTextBox1_KeyDown(sender As Object, e As KeyEventArgs) Handles ToolStripTextBox1.KeyDown
+    Private Sub ToolStripTextBox1_KeyDown(sender As Object, e As KeyEventArgs) Handles ToolStripTextBox1.KeyUp
         SearchDatabase()
     End Sub
 
@@ -368,6 +368,7 @@ Step1:  FilePathSelect = New SaveFileDialog
     Private Sub DataGridView1_KeyDown(sender As Object, e As KeyEventArgs) Handles DataGridView1.KeyDown
         If e.KeyCode = Keys.Delete Then
             DeleteRecords()
+            ListItemsCount()
         End If
     End Sub
 
