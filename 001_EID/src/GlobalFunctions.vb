@@ -523,8 +523,8 @@ Module GlobalFunctions
     End Sub
 
     ''' <summary>
-    ''' OpenedTabs is a comma-separated list of tab names kept in tab order for printing, so tab
-    ''' names must not contain commas. Split of an empty string gives one empty element, which is
+    ''' OpenedTabs is a "/"-separated list of tab names kept in tab order for printing; no file
+    ''' name or fixed title contains "/". Split of an empty string gives one empty element, which is
     ''' why delim(0) = "" marks an empty list.
     ''' </summary>
     Public Sub UpdateTabList(ByVal Type As String, ByVal TabName As String)
@@ -532,7 +532,7 @@ Module GlobalFunctions
         Dim count As Integer = 0
         Dim delim() As String
         'below is for the summary reports to make sure that the order is kept when printing reports.
-        delim = Split(OpenedTabs, ",")
+        delim = Split(OpenedTabs, "/")
 
         Select Case Type
 
@@ -540,7 +540,7 @@ Module GlobalFunctions
                 If delim(0) = "" Then
                     OpenedTabs = TabName
                 Else
-                    OpenedTabs = OpenedTabs & "," & TabName
+                    OpenedTabs = OpenedTabs & "/" & TabName
                 End If
 
             Case "CHANGE"
@@ -553,7 +553,7 @@ Module GlobalFunctions
                     If OpenedTabs = "" Then
                         OpenedTabs = delim(count)
                     Else
-                        OpenedTabs = OpenedTabs & "," & delim(count)
+                        OpenedTabs = OpenedTabs & "/" & delim(count)
                     End If
 
                     count += 1
@@ -568,7 +568,7 @@ Module GlobalFunctions
                         If OpenedTabs = "" Then
                             OpenedTabs = delim(count)
                         Else
-                            OpenedTabs = OpenedTabs & "," & delim(count)
+                            OpenedTabs = OpenedTabs & "/" & delim(count)
                         End If
                     End If
                     count += 1

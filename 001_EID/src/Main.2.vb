@@ -12,10 +12,10 @@ Partial Public Class Main
         Dim i As Integer = 0
         Dim tmp As String
         Dim s() As String
-        ' OpenedTabs is a comma-separated list of tab names, and a leading "*" marks unsaved
+        ' OpenedTabs is a "/"-separated list of tab names, and a leading "*" marks unsaved
         ' changes.
         tmp = GlobalVariables.OpenedTabs
-        s = Split(tmp, ",")
+        s = Split(tmp, "/")
         For i = 0 To UBound(s)
             ' An empty entry ends the function with False. Splitting an empty list gives one empty
             ' entry, so this includes the case of no open tabs.

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Opens each kind of page as a tab in FMain.TabControl1. The comma-separated OpenedTabs list is
+''' Opens each kind of page as a tab in FMain.TabControl1. The "/"-separated OpenedTabs list is
 ''' the only record used to find or close a tab. Its position i is taken as tab index i, so both
 ''' must be added to and removed from in the same order.
 ''' </summary>
@@ -24,9 +24,9 @@ Module TabPages
             FileName = "*New Report " & NewReportCount
             NewReportCount = NewReportCount + 1
 
-            ' Titles are matched by position after splitting on commas. A title containing a comma
-            ' would split into two entries and shift every later index off its tab.
-            tmpArr = Split(OpenedTabs, ",")
+            ' Titles are matched by position after splitting on "/", which no file name or fixed
+            ' title contains, so a title containing a comma stays one entry.
+            tmpArr = Split(OpenedTabs, "/")
             Dim tmpsize As Object = UBound(tmpArr)
             For Each tmpx As String In tmpArr
                 If tmpArr(cnt) = FileName Then
@@ -68,7 +68,7 @@ Module TabPages
             If FileExists(FileName) Then
                 ' Opened files are matched by file name only. Two files with the same name in
                 ' different folders therefore share one tab, and the second opens nothing.
-                tmpArr = Split(OpenedTabs, ",")
+                tmpArr = Split(OpenedTabs, "/")
                 Dim tmpsize As Object = UBound(tmpArr)
                 For Each tmpx As String In tmpArr
                     If tmpArr(cnt) = System.IO.Path.GetFileName(FileName) Then
@@ -117,7 +117,7 @@ Module TabPages
             FileName = "*New List " & NewListCount
             NewListCount = NewListCount + 1
 
-            tmpArr = Split(OpenedTabs, ",")
+            tmpArr = Split(OpenedTabs, "/")
             Dim tmpsize As Object = UBound(tmpArr)
             For Each tmpx As String In tmpArr
                 If tmpArr(cnt) = FileName Then
@@ -149,7 +149,7 @@ Module TabPages
         Else
             ' See if file exists
             If FileExists(FileName) Then
-                tmpArr = Split(OpenedTabs, ",")
+                tmpArr = Split(OpenedTabs, "/")
                 Dim tmpsize As Object = UBound(tmpArr)
                 For Each tmpx As String In tmpArr
                     If tmpArr(cnt) = System.IO.Path.GetFileName(FileName) Then
@@ -197,7 +197,7 @@ Module TabPages
         Dim tmpArr() As String
         Dim cnt As Integer = 0
 
-        tmpArr = Split(OpenedTabs, ",")
+        tmpArr = Split(OpenedTabs, "/")
         Dim tmpsize As Object = UBound(tmpArr)
         For Each tmpx As String In tmpArr
             If tmpArr(cnt) = FileName Then
@@ -230,7 +230,7 @@ Module TabPages
     Public Sub CloseOpenTab(Filename As String)
         Dim tmpArr() As String
         Dim cnt As Integer = 0
-        tmpArr = Split(OpenedTabs, ",")
+        tmpArr = Split(OpenedTabs, "/")
         Dim tmpsize As Object = UBound(tmpArr)
         For Each tmpx As String In tmpArr
             If tmpArr(cnt) = System.IO.Path.GetFileName(Filename) Then
@@ -257,7 +257,7 @@ Module TabPages
         Dim tmpArr() As String
         Dim cnt As Integer = 0
 
-        tmpArr = Split(OpenedTabs, ",")
+        tmpArr = Split(OpenedTabs, "/")
         Dim tmpsize As Object = UBound(tmpArr)
         For Each tmpx As String In tmpArr
             If tmpArr(cnt) = Title Then
@@ -290,7 +290,7 @@ Module TabPages
         Dim tmpArr() As String
         Dim cnt As Integer = 0
 
-        tmpArr = Split(OpenedTabs, ",")
+        tmpArr = Split(OpenedTabs, "/")
         Dim tmpsize As Object = UBound(tmpArr)
         For Each tmpx As String In tmpArr
             If tmpArr(cnt) = Title Then
@@ -323,7 +323,7 @@ Module TabPages
         Dim tmpArr() As String
         Dim cnt As Integer = 0
 
-        tmpArr = Split(OpenedTabs, ",")
+        tmpArr = Split(OpenedTabs, "/")
         Dim tmpsize As Object = UBound(tmpArr)
         For Each tmpx As String In tmpArr
             If tmpArr(cnt) = Title Then
@@ -361,7 +361,7 @@ Module TabPages
         If FileName = "New" Then
             FileName = "*New Query " & NewQueryCount
             NewQueryCount = NewQueryCount + 1
-            tmpArr = Split(OpenedTabs, ",")
+            tmpArr = Split(OpenedTabs, "/")
             Dim tmpsize As Object = UBound(tmpArr)
             For Each tmpx As String In tmpArr
                 If tmpArr(cnt) = FileName Then
@@ -393,7 +393,7 @@ Module TabPages
         Else
             ' See if file exists
             If FileExists(FileName) Then
-                tmpArr = Split(OpenedTabs, ",")
+                tmpArr = Split(OpenedTabs, "/")
                 Dim tmpsize As Object = UBound(tmpArr)
                 For Each tmpx As String In tmpArr
                     If tmpArr(cnt) = System.IO.Path.GetFileName(FileName) Then
