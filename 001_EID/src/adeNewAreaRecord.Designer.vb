@@ -50,6 +50,7 @@ Partial Class adeNewAreaRecord
         Me.Button2.Size = New System.Drawing.Size(75, 23)
         Me.Button2.TabIndex = 25
         Me.Button2.Text = "Cancel"
+        Me.Button2.CausesValidation = False
         Me.Button2.UseVisualStyleBackColor = True
         '
         'Button1

@@ -6,6 +6,9 @@ Public Class adeNewAreaRecord
     Dim okclose As Boolean = False
 
     Private Sub adeNewAreaRecord_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' Mono validates the boxes on close even with AutoValidate off, so an entry left invalid
+        ' would keep Cancel and the X from closing the dialog.
+        e.Cancel = False
 
         ' Closing this dialog any other way during a new-record start also closes the data entry
         ' form.

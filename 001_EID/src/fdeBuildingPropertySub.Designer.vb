@@ -253,6 +253,7 @@ Partial Class fdeBuildingPropertySub
         Me.Button3.Size = New System.Drawing.Size(112, 35)
         Me.Button3.TabIndex = 8
         Me.Button3.Text = "Cancel"
+        Me.Button3.CausesValidation = False
         Me.Button3.UseVisualStyleBackColor = True
         '
         'TextBox1

@@ -863,6 +863,12 @@ Public Class fdeBuildingPropertySub
 
     End Sub
 
+    Private Sub fdeBuildingPropertySub_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' Mono validates the boxes on close even with AutoValidate off, so an entry left invalid
+        ' would keep Cancel and the X from closing the dialog.
+        e.Cancel = False
+    End Sub
+
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
 
         Me.Close()

@@ -395,6 +395,7 @@ Partial Class fdeChangeKeyFieldsAll
         Me.Button2.Size = New System.Drawing.Size(75, 23)
         Me.Button2.TabIndex = 0
         Me.Button2.Text = "Cancel"
+        Me.Button2.CausesValidation = False
         Me.Button2.UseVisualStyleBackColor = True
         '
         'fdeChangeKeyFieldsAll

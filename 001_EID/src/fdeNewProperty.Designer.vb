@@ -33,6 +33,7 @@ Partial Class fdeNewProperty
         Me.Button2.Size = New System.Drawing.Size(75, 23)
         Me.Button2.TabIndex = 2
         Me.Button2.Text = "Cancel"
+        Me.Button2.CausesValidation = False
         Me.Button2.UseVisualStyleBackColor = True
         '
         'Button1

@@ -96,6 +96,7 @@ Partial Class fdeSettings
         Me.Button5.Size = New System.Drawing.Size(75, 23)
         Me.Button5.TabIndex = 18
         Me.Button5.Text = "Cancel"
+        Me.Button5.CausesValidation = False
         Me.Button5.UseVisualStyleBackColor = True
         '
         'Panel1
@@ -105,6 +106,7 @@ Partial Class fdeSettings
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.Panel1.Location = New System.Drawing.Point(0, 300)
         Me.Panel1.Name = "Panel1"
+        Me.Panel1.CausesValidation = False
         Me.Panel1.Size = New System.Drawing.Size(432, 32)
         Me.Panel1.TabIndex = 20
         '

@@ -30,6 +30,12 @@ Public Class fdeSettings
         updateCOABDIS()
     End Sub
 
+    Private Sub fdeSettings_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' Mono validates the boxes on close even with AutoValidate off, so an entry left invalid
+        ' would keep Cancel and the X from closing the dialog.
+        e.Cancel = False
+    End Sub
+
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Me.Close()
     End Sub

@@ -206,6 +206,7 @@ Partial Class rdeNewReceptor
         Me.Button3.Size = New System.Drawing.Size(100, 28)
         Me.Button3.TabIndex = 320
         Me.Button3.Text = "Cancel"
+        Me.Button3.CausesValidation = False
         Me.Button3.UseVisualStyleBackColor = True
         '
         'Button2

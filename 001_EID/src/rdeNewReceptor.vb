@@ -12,6 +12,9 @@ Public Class rdeNewReceptor
     End Sub
 
     Private Sub rdeNewReceptor_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' Mono validates the boxes on close even with AutoValidate off, so an entry left invalid
+        ' would keep Cancel and the X from closing the dialog.
+        e.Cancel = False
         ' okclose is False unless OK added a row, so closing any other way also closes
         ' RDERecDataEntry while a new record is being started.
         If RecDataEntry.NewRecordStart And okclose = False Then
