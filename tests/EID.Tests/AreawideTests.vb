@@ -115,6 +115,14 @@ Public Class AreawideTests
         Dialogs.Answer(Sub() Copy.Button1.PerformClick(), Dialogs.Press(Windows.Forms.DialogResult.Yes))
         Assert.Equal(2L, TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM PROCESS WHERE YEAR=2020"))
         Assert.Equal(1L, TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM EMISSION WHERE YEAR=2020"))
+
+        ' A year copied onto itself is refused and keeps its sources.
+        Copy = New EID.CopyYearAreawide
+        Copy.Show()
+        Copy.ComboBox1.Text = "2019"
+        Copy.TextBox1.Text = "2019"
+        Dialogs.Answer(Sub() Copy.Button1.PerformClick(), Dialogs.Press(Windows.Forms.DialogResult.Yes))
+        Assert.Equal(2L, TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM PROCESS WHERE YEAR=2019"))
     End Sub
 
     <Fact>
@@ -243,6 +251,12 @@ Public Class AreawideTests
         Settings.TextBox5.Text = "2021"
         Settings.Button4.PerformClick()
         Assert.Contains("DVCO=30", File.ReadAllText(EID.ProjectPath))
+        ' Cancel closes the window over a year that is not a number, after its notice.
+        Dim Cancelled As New EID.adeSettings
+        Cancelled.Show()
+        Cancelled.TextBox5.Text = "x"
+        Dialogs.Answer(Sub() Cancelled.Button5.PerformClick(), Dialogs.Press(Windows.Forms.DialogResult.OK))
+        Assert.False(Cancelled.Visible)
 
         Dim NewSource As New EID.adeNewAreaRecord
         NewSource.Show()

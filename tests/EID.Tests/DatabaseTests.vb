@@ -22,11 +22,14 @@ Public Class DatabaseTests
         Dim Frm As New EID.ConvertDatabase
         Frm.Show()
         ' To HARP 1.x, where the areawide facility row is named.
-        SetField(Frm, "SrcFile", EID.CDatabase) : SetField(Frm, "DestFile", V1) : Frm.TextBox3.Text = V1
+        Frm.TextBox3.Text = V1
         Dialogs.Answer(Sub() Frm.Button3.PerformClick(), Dialogs.Press(DialogResult.OK))
         Assert.Equal("AREA WIDE", TestDb.Sql(V1, "SELECT FNAME FROM FACILITY WHERE FACID = 0 AND YEAR = 2019"))
+        ' Its device comes from the project's areawide processes.
+        Assert.Equal("AREA WIDE", TestDb.Sql(V1, "SELECT DEVNM FROM DEVICE WHERE FACID = 0 AND DEV = 0 AND YEAR = 2019"))
         ' And back: that row goes; the facility gets its GEOID and WGS84 location.
-        SetField(Frm, "SrcFile", V1) : SetField(Frm, "DestFile", V2) : Frm.TextBox1.Text = V1 : Frm.TextBox2.Text = V2
+        ' Each button reads the paths shown in its own boxes.
+        Frm.TextBox1.Text = V1 : Frm.TextBox2.Text = V2
         Dialogs.Answer(Sub() Frm.Button4.PerformClick(), Dialogs.Press(DialogResult.OK))
         Assert.Equal(1, TestDb.Count(V2, "FACILITY"))
         Assert.Equal(1, TestDb.Count(V2, "PROCESS WHERE FACID = 0"))

@@ -50,12 +50,15 @@ Public Class ImportTests
     Public Sub TransactionFileImportLandsInThePermanentTables()
         TestProject.Create()
         ' An emission whose process is not in the file is an orphan: reported, not imported.
-        Dim Log = ImportTransactionFile(TransactionFile("1.5", {"1001", "1002"}, Rec("ems", "EMS", "CO=19", "FACID=1001", "AB=SC", "DIS=SC", "DEV=1", "PROID=9", "POL=71432", "EMS=2")))
+        ' A property with its point is not an orphan.
+        Dim Log = ImportTransactionFile(TransactionFile("1.5", {"1001", "1002"}, Rec("ems", "EMS", "CO=19", "FACID=1001", "AB=SC", "DIS=SC", "DEV=1", "PROID=9", "POL=71432", "EMS=2"),
+            Rec("Prop", "PRT", "CO=19", "FACID=1001", "AB=SC", "DIS=SC", "ID=1"), Rec("Proppnts", "PRP", "CO=19", "FACID=1001", "AB=SC", "DIS=SC", "ID=1", "POINTID=1")))
 
         Assert.Contains("Orphan Record Detected - Type: Emission Record (FACID:1001", Log)
         Assert.Contains("Finished", Log)
         Assert.Equal("2,2,2,2,2", Rows(" WHERE YEAR = 2019"))
         Assert.Equal(1, TestDb.Count(EID.CDatabase, "RECEP"))
+        Assert.Equal(1, TestDb.Count(EID.CDatabase, "PROPPNTS"))
         ' The WGS84 recompute filled the derived coordinates.
         Assert.Equal(2, TestDb.Count(EID.CDatabase, "FACILITY WHERE LAT_WGS84 > 34"))
     End Sub

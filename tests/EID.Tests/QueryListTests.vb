@@ -35,6 +35,25 @@ Public Class QueryListTests
     End Sub
 
     <Fact>
+    Public Sub NewQuerySavedAfterACsvExportAsksForItsFile()
+        TestProject.Create()
+        AddFacility(1, "Plant A", "DD", -118.25, 34.05)
+        ' The tab a new query opens in; the main window is not shown in tests, so the page is shown on its own.
+        EID.FMain.TabControl1.TabPages.Add("*New Query 1")
+        EID.UpdateTabList("ADD", "*New Query 1")
+        EID.QueryFile = "New"
+        Dim Query As New EID.QueryPage
+        Query.SetNewQuery(True)
+        Query.Show()
+        Query.RichTextBox1.Text = "SELECT FACID FROM FACILITY"
+        Query.ToolStripButton3.PerformClick()
+        Dim Folder As String = Path.GetDirectoryName(EID.ProjectPath)
+        Dialogs.Answer(Sub() Query.ExportToACSVFileToolStripMenuItem.PerformClick(), PickFile(Path.Combine(Folder, "a.csv")))
+        Dialogs.Answer(Sub() Query.SaveToolStripMenuItem.PerformClick(), PickFile(Path.Combine(Folder, "a.qry")))
+        Assert.Contains("SELECT FACID FROM FACILITY", File.ReadAllText(Path.Combine(Folder, "a.qry")))
+    End Sub
+
+    <Fact>
     Public Sub PrebuiltQueryGoesIntoTheQueryTab()
         TestProject.Create()
         TestDb.Sql(EID.CDatabase, "INSERT INTO QUERIES VALUES (?, ?, ?, 1)", "Pollutants", "Every pollutant", "SELECT * FROM POLLUTANT")

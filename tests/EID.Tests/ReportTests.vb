@@ -70,6 +70,21 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub TwoYearReportKeepsTheFacilityWhenAPollutantOfOneYearOnlyComesFirst()
+        ReportData.Create()
+        TestDb.Sql(EID.CDatabase, "INSERT INTO EMISSION (CO, FACID, AB, DIS, DEV, PROID, POL, YEAR, EMS, HRMAXEMS) VALUES (19, 102, 'SC', 'SC', 1, 1, 75070, 2020, 1, 0.1)")
+        Dim Form As New EID.EmissionReport
+        EID.FEmissionReport = Form
+        Form.Show()
+        CType(Form.Controls.Find("RadioButton7", True)(0), RadioButton).Checked = True
+        Form.ComboBox5.Text = "2019"
+        Form.ComboBox6.Text = "2020"
+        Dim Text As String = ReportData.Run(Form.Button3)
+        ' Acetaldehyde, in 2020 only, is left out; Bay Plating's benzene line still names it.
+        Assert.Matches("102 Bay Plating\s+19 SC\s+SC\s+Benzene\s+71432\s+2.000\s+3.000", Text)
+    End Sub
+
+    <Fact>
     Public Sub FacilityEmissionsCsvRowsSumOneFacilityYearAndListedPollutants()
         ReportData.Create()
         Dim Form As New EID.EmissionReport
@@ -158,6 +173,19 @@ Public Class ReportTests
         Dim Report As New Button
         AddHandler Report.Click, Sub() Form.GetType().GetMethod("DoReport", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form, Nothing)
         Assert.Matches("101 19 SC  SC\s+9.67E-02\s+1.33", ReportData.Run(Report))
+
+        ' A pollutant with no acute REL adds no acute score of its own.
+        Dim Health As String = EID.HealthDatabase
+        EID.HealthDatabase = Path.Combine(Path.GetDirectoryName(EID.ProjectPath), "health.mdb")
+        File.Copy(Health, EID.HealthDatabase)
+        TestDb.Sql(EID.HealthDatabase, "UPDATE HEALTHVALUES SET ACUTEREL = 0 WHERE POL = 71432")
+        Try
+            Assert.False(Form.CalculateScores())
+        Finally
+            EID.HealthDatabase = Health
+        End Try
+        Assert.Equal(0.2 / 55 * 0.04 * 1500, TestDb.Sql(EID.CDatabase, "SELECT ACUTEEPP FROM FACILITY WHERE FACID = 101 AND YEAR = 2019"), 9)
+        Assert.Equal(0.0, TestDb.Sql(EID.CDatabase, "SELECT ACUTEEPP FROM EMISSION WHERE FACID = 101 AND YEAR = 2019 AND POL = 71432"))
     End Sub
 
     <Fact>
