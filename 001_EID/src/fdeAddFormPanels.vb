@@ -707,8 +707,8 @@ Module fdeAddFormPanels
                 ' throws and the Catch turns an unknown ID into "UNKNOWN POLLUTANT". A Null POLN
                 ' arrives as DBNull, whose ToString is "", and that case is handled just below.
                 Dim result = oAdptr.ExecuteScalar
-                Dim sNum As String = result.ToString
                 oDs.Close()
+                Dim sNum As String = result.ToString
                 If sNum <> "" Then
                     Return sNum
                 Else
@@ -775,8 +775,8 @@ Module fdeAddFormPanels
                 oAdptr.Connection = oDs
                 oAdptr.Connection.Open()
                 Dim result = oAdptr.ExecuteScalar
-                Dim sNum As String = result.ToString
                 oDs.Close()
+                Dim sNum As String = result.ToString
                 If sNum <> "" Then
                     Return sNum
                 Else
@@ -809,8 +809,8 @@ Module fdeAddFormPanels
                 oAdptr.Connection = oDs
                 oAdptr.Connection.Open()
                 Dim result = oAdptr.ExecuteScalar
-                Dim sNum As String = result.ToString
                 oDs.Close()
+                Dim sNum As String = result.ToString
                 If sNum <> "" Then
                     Return sNum
                 Else
@@ -843,8 +843,8 @@ Module fdeAddFormPanels
                 oAdptr.Connection = oDs
                 oAdptr.Connection.Open()
                 Dim result = oAdptr.ExecuteScalar
-                Dim sNum As String = result.ToString
                 oDs.Close()
+                Dim sNum As String = result.ToString
                 If sNum <> "" Then
                     Return sNum
                 Else
@@ -876,8 +876,8 @@ Module fdeAddFormPanels
                 oAdptr.Connection = oDs
                 oAdptr.Connection.Open()
                 Dim result = oAdptr.ExecuteScalar
-                Dim sNum As String = result.ToString
                 oDs.Close()
+                Dim sNum As String = result.ToString
                 If sNum <> "" Then
                     Return sNum
                 Else
@@ -911,8 +911,8 @@ Module fdeAddFormPanels
                 oAdptr.Connection = oDs
                 oAdptr.Connection.Open()
                 Dim result = oAdptr.ExecuteScalar
-                Dim sCat As String = result.ToString
                 oDs.Close()
+                Dim sCat As String = result.ToString
                 ' The comparison is exact, so a padded value such as "CRIT " falls through to
                 ' "Toxics".
                 If sCat = "CRIT" Then
@@ -953,8 +953,9 @@ Module fdeAddFormPanels
                 ' CLng rounds a fractional value to the nearest whole number with ties to even, so
                 ' a stored 12.5 becomes 12 and 13.5 becomes 14. A Null REIC gives "" here, and
                 ' CLng("") throws into the Catch. A value beyond the Long range also throws.
-                result = CLng(oAdptr.ExecuteScalar.ToString)
+                Dim value = oAdptr.ExecuteScalar
                 oDs.Close()
+                result = CLng(value.ToString)
                 If result = 0 Then
                     Return "N/A"
                 Else
@@ -987,8 +988,9 @@ Module fdeAddFormPanels
                 oAdptr.Parameters.AddWithValue("SCC", SCC)
                 oAdptr.Connection = oDs
                 oAdptr.Connection.Open()
-                result = CLng(oAdptr.ExecuteScalar.ToString)
+                Dim value = oAdptr.ExecuteScalar
                 oDs.Close()
+                result = CLng(value.ToString)
                 If result = 0 Then
                     Return "N/A"
                 Else
@@ -1138,8 +1140,9 @@ Module fdeAddFormPanels
                 oAdptr.Connection.Open()
                 ' CSng(Nothing) is 0, so a missing row returns 0. A Null EMS arrives as DBNull,
                 ' which CSng cannot convert, so it throws and the Catch returns 0.
-                result = CSng(oAdptr.ExecuteScalar)
+                Dim value = oAdptr.ExecuteScalar
                 oDs.Close()
+                result = CSng(value)
                 If result = 0 Then
                     Return 0
                 Else
