@@ -185,7 +185,7 @@ Public Class fdeAnnualEmsCalc
       ' Returns "" when DEV or PROID is blank or on any error, and the caller turns that into S =
       ' 1.
       If DEV <> "" And PROID <> "" Then
-        Dim DBConn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
+        Using DBConn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
         Dim cmd As New OleDb.OleDbCommand()
         Dim QueryString As String
 
@@ -207,6 +207,7 @@ Public Class fdeAnnualEmsCalc
         Dim retval As String = cmd.ExecuteScalar.ToString
         DBConn.Close()
         Return retval
+        End Using
       Else
         Return ""
       End If
@@ -218,7 +219,7 @@ Public Class fdeAnnualEmsCalc
   Public Function GetPercentMAXPRORATE() As String
     Try
       If DEV <> "" And PROID <> "" Then
-        Dim DBConn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
+        Using DBConn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
         Dim cmd As New OleDb.OleDbCommand()
         Dim QueryString As String
 
@@ -236,6 +237,7 @@ Public Class fdeAnnualEmsCalc
         Dim retval As String = cmd.ExecuteScalar.ToString
         DBConn.Close()
         Return retval
+        End Using
       Else
         Return ""
       End If
@@ -247,7 +249,7 @@ Public Class fdeAnnualEmsCalc
   Public Function GetSCC() As String
     Try
       If DEV <> "" And PROID <> "" Then
-        Dim DBConn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
+        Using DBConn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
         Dim cmd As New OleDb.OleDbCommand()
         Dim QueryString As String
 
@@ -265,6 +267,7 @@ Public Class fdeAnnualEmsCalc
         Dim retval As String = cmd.ExecuteScalar.ToString
         DBConn.Close()
         Return retval
+        End Using
       Else
         Return ""
       End If
@@ -276,7 +279,7 @@ Public Class fdeAnnualEmsCalc
 
     Try
       If DEV <> "" And PROID <> "" Then
-        Dim DBConn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
+        Using DBConn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
         Dim cmd As New OleDb.OleDbCommand()
         Dim QueryString As String
 
@@ -300,6 +303,7 @@ Public Class fdeAnnualEmsCalc
         Else
           Return "Units are missing"
         End If
+        End Using
       Else
         Return "Units are missing"
       End If
@@ -310,7 +314,7 @@ Public Class fdeAnnualEmsCalc
   Public Function GetPROCESSRATE2() As String
     Try
       If DEV <> "" And PROID <> "" Then
-        Dim DBConn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
+        Using DBConn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
         Dim cmd As New OleDb.OleDbCommand()
         Dim QueryString As String
 
@@ -329,6 +333,7 @@ Public Class fdeAnnualEmsCalc
         Dim retval As String = cmd.ExecuteScalar.ToString
         DBConn.Close()
         Return retval
+        End Using
       Else
         ' Returns "0" rather than "", and Val treats both as 0, which Load then shows as Missing.
         Return "0"
