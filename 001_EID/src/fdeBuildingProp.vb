@@ -766,8 +766,8 @@ Public Class fdeBuildingProp
         NorthArrayList.Clear()
 
         Do While d.Read
-            If IsDBNull(d("UTME").ToString) Or IsDBNull(d("UTMN").ToString) Then
-                GoTo NextPoint
+            If IsDBNull(d("UTME")) Or IsDBNull(d("UTMN")) Then
+                Continue Do
             End If
             Dim EastCoord As Single = Val(d("UTME").ToString)
             Dim NorthCoord As Single = Val(d("UTMN").ToString)
@@ -882,8 +882,8 @@ NextPoint:
         NorthArrayList.Clear()
 
         Do While d.Read
-            If IsDBNull(d("UTME").ToString) Or IsDBNull(d("UTMN").ToString) Then
-                GoTo NextPoint
+            If IsDBNull(d("UTME")) Or IsDBNull(d("UTMN")) Then
+                Continue Do
             End If
             Dim EastCoord As Single = Val(d("UTME").ToString)
             Dim NorthCoord As Single = Val(d("UTMN").ToString)
@@ -1118,11 +1118,11 @@ NextPoint:
         Zi = 1
         Select Case TabControl1.SelectedIndex
             Case 0
-                BackgroundWorker1.RunWorkerAsync()
+                If Not BackgroundWorker1.IsBusy Then BackgroundWorker1.RunWorkerAsync()
             Case 1
-                BackgroundWorker2.RunWorkerAsync()
+                If Not BackgroundWorker2.IsBusy Then BackgroundWorker2.RunWorkerAsync()
             Case Else
-                BackgroundWorker3.RunWorkerAsync()
+                If Not BackgroundWorker3.IsBusy Then BackgroundWorker3.RunWorkerAsync()
         End Select
     End Sub
 
@@ -1134,11 +1134,11 @@ NextPoint:
         Zi = Zi * 1.5
         Select Case TabControl1.SelectedIndex
             Case 0
-                BackgroundWorker1.RunWorkerAsync()
+                If Not BackgroundWorker1.IsBusy Then BackgroundWorker1.RunWorkerAsync()
             Case 1
-                BackgroundWorker2.RunWorkerAsync()
+                If Not BackgroundWorker2.IsBusy Then BackgroundWorker2.RunWorkerAsync()
             Case Else
-                BackgroundWorker3.RunWorkerAsync()
+                If Not BackgroundWorker3.IsBusy Then BackgroundWorker3.RunWorkerAsync()
         End Select
     End Sub
 
@@ -1155,11 +1155,11 @@ NextPoint:
 
         Select Case TabControl1.SelectedIndex
             Case 0
-                BackgroundWorker1.RunWorkerAsync()
+                If Not BackgroundWorker1.IsBusy Then BackgroundWorker1.RunWorkerAsync()
             Case 1
-                BackgroundWorker2.RunWorkerAsync()
+                If Not BackgroundWorker2.IsBusy Then BackgroundWorker2.RunWorkerAsync()
             Case Else
-                BackgroundWorker3.RunWorkerAsync()
+                If Not BackgroundWorker3.IsBusy Then BackgroundWorker3.RunWorkerAsync()
         End Select
     End Sub
 
@@ -1172,11 +1172,11 @@ NextPoint:
 
         Select Case TabControl1.SelectedIndex
             Case 0
-                BackgroundWorker1.RunWorkerAsync()
+                If Not BackgroundWorker1.IsBusy Then BackgroundWorker1.RunWorkerAsync()
             Case 1
-                BackgroundWorker2.RunWorkerAsync()
+                If Not BackgroundWorker2.IsBusy Then BackgroundWorker2.RunWorkerAsync()
             Case Else
-                BackgroundWorker3.RunWorkerAsync()
+                If Not BackgroundWorker3.IsBusy Then BackgroundWorker3.RunWorkerAsync()
         End Select
     End Sub
 
@@ -1188,11 +1188,11 @@ NextPoint:
         End If
         Select Case TabControl1.SelectedIndex
             Case 0
-                BackgroundWorker1.RunWorkerAsync()
+                If Not BackgroundWorker1.IsBusy Then BackgroundWorker1.RunWorkerAsync()
             Case 1
-                BackgroundWorker2.RunWorkerAsync()
+                If Not BackgroundWorker2.IsBusy Then BackgroundWorker2.RunWorkerAsync()
             Case Else
-                BackgroundWorker3.RunWorkerAsync()
+                If Not BackgroundWorker3.IsBusy Then BackgroundWorker3.RunWorkerAsync()
         End Select
     End Sub
 
@@ -1204,11 +1204,11 @@ NextPoint:
         End If
         Select Case TabControl1.SelectedIndex
             Case 0
-                BackgroundWorker1.RunWorkerAsync()
+                If Not BackgroundWorker1.IsBusy Then BackgroundWorker1.RunWorkerAsync()
             Case 1
-                BackgroundWorker2.RunWorkerAsync()
+                If Not BackgroundWorker2.IsBusy Then BackgroundWorker2.RunWorkerAsync()
             Case Else
-                BackgroundWorker3.RunWorkerAsync()
+                If Not BackgroundWorker3.IsBusy Then BackgroundWorker3.RunWorkerAsync()
         End Select
     End Sub
 
@@ -1220,11 +1220,11 @@ NextPoint:
         End If
         Select Case TabControl1.SelectedIndex
             Case 0
-                BackgroundWorker1.RunWorkerAsync()
+                If Not BackgroundWorker1.IsBusy Then BackgroundWorker1.RunWorkerAsync()
             Case 1
-                BackgroundWorker2.RunWorkerAsync()
+                If Not BackgroundWorker2.IsBusy Then BackgroundWorker2.RunWorkerAsync()
             Case Else
-                BackgroundWorker3.RunWorkerAsync()
+                If Not BackgroundWorker3.IsBusy Then BackgroundWorker3.RunWorkerAsync()
         End Select
     End Sub
 
@@ -1236,11 +1236,11 @@ NextPoint:
         End If
         Select Case TabControl1.SelectedIndex
             Case 0
-                BackgroundWorker1.RunWorkerAsync()
+                If Not BackgroundWorker1.IsBusy Then BackgroundWorker1.RunWorkerAsync()
             Case 1
-                BackgroundWorker2.RunWorkerAsync()
+                If Not BackgroundWorker2.IsBusy Then BackgroundWorker2.RunWorkerAsync()
             Case Else
-                BackgroundWorker3.RunWorkerAsync()
+                If Not BackgroundWorker3.IsBusy Then BackgroundWorker3.RunWorkerAsync()
         End Select
     End Sub
 
@@ -1774,8 +1774,8 @@ NextPoint:
                 rdrd = cmd.ExecuteReader
                 ReferenceZone = CInt(Val(FDEFacDataEntry.TextBox12.Text))
                 Do While rdrd.Read
-                    If IsDBNull(rdrd("UTME").ToString) Or IsDBNull(rdrd("UTMN").ToString) Then
-                        GoTo NextBuildingPoint
+                    If IsDBNull(rdrd("UTME")) Or IsDBNull(rdrd("UTMN")) Then
+                        Continue Do
                     End If
                     ReferenceEastUTM = CSng(Val(rdrd("UTME").ToString))
                     ReferenceNorthUTM = CSng(Val(rdrd("UTMN").ToString))
@@ -1860,9 +1860,10 @@ NextPoint:
                 Dim rdrd As OleDb.OleDbDataReader
                 rdrd = cmd.ExecuteReader
                 ReferenceZone = CInt(Val(FDEFacDataEntry.TextBox12.Text))
+                Dim Reference83elev As Single = 0
                 Do While rdrd.Read
-                    If IsDBNull(rdrd("UTME").ToString) Or IsDBNull(rdrd("UTMN").ToString) Then
-                        GoTo NextBuildingPoint
+                    If IsDBNull(rdrd("UTME")) Or IsDBNull(rdrd("UTMN")) Then
+                        Continue Do
                     End If
                     ReferenceEastUTM = CSng(Val(rdrd("UTME").ToString))
                     ReferenceNorthUTM = CSng(Val(rdrd("UTMN").ToString))
@@ -1873,6 +1874,7 @@ NextPoint:
                     If First Then
                         Reference83lat = ReferenceEastUTM
                         Reference83lon = ReferenceNorthUTM
+                        Reference83elev = ReferenceElevation
                     End If
                     GeoTrans.GeoInitialize()
                     GeoTrans.SetDatumInputOutput("WGS84", "WGS84")
@@ -1885,15 +1887,14 @@ NextPoint:
                 GeoTrans.GeoInitialize()
                 GeoTrans.SetDatumInputOutput("WGS84", "WGS84")
                 GeoTrans.ConvertUTMToGeodetic(Reference83lat, Reference83lon, ReferenceZone, DD83lat, DD83lon)
-                sw.WriteLine(CStr(DD83lon) & "," & CStr(DD83lat) & ",0 </coordinates>")
+                sw.WriteLine(CStr(DD83lon) & "," & CStr(DD83lat) & "," & CStr(Reference83elev) & " </coordinates>")
                 sw.WriteLine("		        </LinearRing>")
                 sw.WriteLine("	          </outerBoundaryIs>")
                 sw.WriteLine("          </Polygon>")
                 sw.WriteLine("        </Placemark>")
             Next
-
+            sw.WriteLine("    </Folder>")
         End If
-        sw.WriteLine("    </Folder>")
         sw.WriteLine("  </Document>")
         sw.WriteLine("</kml>")
         sw.Close()
