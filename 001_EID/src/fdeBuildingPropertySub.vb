@@ -659,29 +659,29 @@ Public Class fdeBuildingPropertySub
             xaxis1.Add(VariableX)
             yaxis1.Add(VariableY)
 
-            ' A bound that still equals 0 is treated as unset and takes the current value. For X
+            ' The first point sets every bound, and later points widen them. For X
             ' values -3 and 4, minX ends at -3 and maxX at 4.
             If minX > VariableX Then
                 minX = VariableX
-            ElseIf minX = 0 Then
+            ElseIf i = 0 Then
                 minX = VariableX
             End If
 
             If minY > VariableY Then
                 minY = VariableY
-            ElseIf minY = 0 Then
+            ElseIf i = 0 Then
                 minY = VariableY
             End If
 
             If maxX < VariableX Then
                 maxX = VariableX
-            ElseIf maxX = 0 Then
+            ElseIf i = 0 Then
                 maxX = VariableX
             End If
 
             If maxY < VariableY Then
                 maxY = VariableY
-            ElseIf maxY = 0 Then
+            ElseIf i = 0 Then
                 maxY = VariableY
             End If
 
@@ -1067,7 +1067,7 @@ Public Class fdeBuildingPropertySub
 
         Try
 
-            Dim sr As IO.StreamReader = New IO.StreamReader(filepath)
+            Using sr As IO.StreamReader = New IO.StreamReader(filepath)
             Dim line As String
 
             Dim xTemp, yTemp As Double
@@ -1143,7 +1143,7 @@ Public Class fdeBuildingPropertySub
 
             Loop Until line Is Nothing
 
-            sr.Close()
+            End Using
 
             Dim iCtr As Integer = DataGridView1.CurrentRow.Index
 
