@@ -56,6 +56,21 @@ Public Class fdeChangeEmissionID
 
         GlobalForms.FDEFacDataEntry.StatusLabel1.Text = "Saving record..."
 
+        'Check every selected row for a duplicate key before any record is changed.
+        GlobalForms.FDEFacDataEntry.StatusLabel1.Text = "Check for duplicate records..."
+        For Each Row As DataGridViewRow In GlobalForms.FDEFacDataEntry.DataGridView4.SelectedRows
+            If Row.Cells(3).Value = ComboBox1.Text And Row.Cells(4).Value = ComboBox2.Text Then
+
+            Else
+                If fdeAddFormPanels.CheckIfEMSExists(ComboBox1.Text, ComboBox2.Text, _
+                  CStr(Row.Cells(0).Value), FacDataEntry.FACID, FacDataEntry.CO, FacDataEntry.AB, FacDataEntry.DIS, FacDataEntry.YEAR) = True Then
+                    MsgBox("Operation stopped.  Adding this record will create a record with duplicate primary key fields.", MsgBoxStyle.Exclamation, "Duplicate Primary Keys")
+                    GlobalForms.FDEFacDataEntry.UPDATEStatusbar()
+                    Exit Sub
+                End If
+            End If
+        Next
+
 
         'Loop through each of the selected rows and perform an update to all the associated records.
         For I As Integer = GlobalForms.FDEFacDataEntry.DataGridView4.SelectedRows.Count - 1 To 0 Step -1
@@ -73,8 +88,11 @@ Public Class fdeChangeEmissionID
                   CStr(GlobalForms.FDEFacDataEntry.DataGridView4.SelectedRows(I).Cells(0).Value), FacDataEntry.FACID, FacDataEntry.CO, FacDataEntry.AB, FacDataEntry.DIS, FacDataEntry.YEAR) = True Then
 
                     ' The loop stops at the first conflict. Rows handled before it stay moved, and
-                    ' the grid is not refreshed.
+                    ' the grid is refreshed to show them.
                     MsgBox("Operation stopped.  Adding this record will create a record with duplicate primary key fields.", MsgBoxStyle.Exclamation, "Duplicate Primary Keys")
+                    GlobalForms.FDEFacDataEntry.EmsDataBind()
+                    GlobalForms.FDEFacDataEntry.SetCRecord()
+                    GlobalForms.FDEFacDataEntry.UPDATEStatusbar()
                     Exit Sub
 
                 End If
