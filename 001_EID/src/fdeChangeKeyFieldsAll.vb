@@ -114,6 +114,11 @@ Public Class fdeChangeKeyFieldsAll
             Exit Sub
         End If
 
+        If txtFACIDNew.Text = "" Or TextBox4.Text = "" Then
+            MsgBox("The new facility ID and year fields cannot be empty. The update operation has stopped.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Missing Key Fields")
+            Exit Sub
+        End If
+
         'Check and see if the combination already exists
         If fdeAddFormPanels.CheckIfFACExists(txtFACIDNew.Text, txtCONew.Text, txtABNew.Text, txtDISNew.Text, TextBox4.Text) Then MsgBox("Operation stopped.  Copying this record will create a record with duplicate primary key fields.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Duplicate Primary Keys") : Exit Sub
 
