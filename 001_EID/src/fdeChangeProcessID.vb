@@ -65,6 +65,7 @@ Public Class fdeChangeProcessID
         'Database Connection Open
         ECnn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
         ECnn.Open()
+        Try
 
         'Get the parent record (process record) using the old Device ID and Process ID parameters passed by the routine
         sql = "SELECT * FROM PROCESS WHERE FACID=" & FacDataEntry.FACID & " AND CO=" & FacDataEntry.CO & " AND AB=? AND DIS=? AND YEAR=" & FacDataEntry.YEAR & " AND DEV=" & oldDEVID & " AND PROID=" & oldPROID
@@ -145,7 +146,9 @@ Public Class fdeChangeProcessID
         tChild2DA.Update(tChild2)
         tChild2.AcceptChanges()
 
-        ECnn.Close()
+        Finally
+            ECnn.Close()
+        End Try
     End Sub
 
 End Class
