@@ -18,9 +18,9 @@ Partial Public Class fdeEmissionsSub
                 Case "1"
                     e.Value = "1 - Calculation from PM/TOG"
                 Case "2"
-                    e.Value = "Calculation from PM10/ROG"
+                    e.Value = "2 - Calculation from PM10/ROG"
                 Case "3"
-                    e.Value = "Calculation from PM2.5/VOC"
+                    e.Value = "3 - Calculation from PM2.5/VOC"
                 Case Else
                     e.Value = ""
             End Select
@@ -65,7 +65,7 @@ Partial Public Class fdeEmissionsSub
             connection.Open()
             ' YEAR=0 rows apply to every year for the category, and rows with the process's year
             ' are matched alongside them.
-            sSQL = "SELECT * FROM FRACTION WHERE SCC=? AND (YEAR=0 OR YEAR=?)"
+            sSQL = "SELECT * FROM FRACTION WHERE SCC=? AND (YEAR=0 OR YEAR=?) ORDER BY YEAR"
             Dim ada As New OleDbDataAdapter(sSQL, connection)
             ' OLE DB binds the ? placeholders by position, not by name, so these Add calls must
             ' stay in the same order as SCC and YEAR in the SQL text.
@@ -76,7 +76,8 @@ Partial Public Class fdeEmissionsSub
             connection.Close()
             If RecordTbl.Rows.Count <> 0 Then
                 ' Each matching row overwrites the boxes, so the last row returned wins. Rows for
-                ' YEAR=0 and for the exact year both match, and the query does not order them.
+                ' YEAR=0 and for the exact year both match, and the query orders them by YEAR so
+                ' the exact-year row comes last.
                 For Each Row In RecordTbl.Rows
                     ' Pollutant codes outside these two families leave the fraction boxes and
                     ' labels as they were.
@@ -111,6 +112,8 @@ Partial Public Class fdeEmissionsSub
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            If connection IsNot Nothing Then connection.Close()
         End Try
     End Sub
     ''' <summary>
