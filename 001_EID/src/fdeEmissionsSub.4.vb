@@ -118,7 +118,7 @@ Partial Public Class fdeEmissionsSub
             If DEV <> "" And PROID <> "" Then
                 Dim conString As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase & ""
 
-                Dim dbcon As New OleDbConnection(conString)
+                Using dbcon As New OleDbConnection(conString)
                 Dim cmd As New OleDbCommand()
                 Dim SQLClause As String
                 ' OLE DB ignores parameter names and binds "?" markers by position, so the
@@ -141,6 +141,7 @@ Partial Public Class fdeEmissionsSub
                 PERCENTS = cmd.ExecuteScalar().ToString()
                 dbcon.Close()
                 Return PERCENTS
+                End Using
 
             Else
                 Return ""
@@ -163,7 +164,7 @@ Partial Public Class fdeEmissionsSub
 
                 Dim conString As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase & ""
 
-                Dim dbcon As New OleDbConnection(conString)
+                Using dbcon As New OleDbConnection(conString)
                 Dim cmd As New OleDbCommand()
                 Dim SQLClause As String
                 ' Parameter order must match the marker order here, as in GetPercentS.
@@ -184,6 +185,7 @@ Partial Public Class fdeEmissionsSub
 
                 dbcon.Close()
                 Return MAXPRORATE
+                End Using
 
             Else
 
@@ -454,7 +456,7 @@ Partial Public Class fdeEmissionsSub
                 Dim conString As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase & ""
 
 
-                Dim dbcon As New OleDbConnection(conString)
+                Using dbcon As New OleDbConnection(conString)
                 Dim cmd As New OleDbCommand()
                 Dim SQLClause As String
                 ' Marker order is FACID, CO, AB, DIS, YEAR, DEV, PROID. The DEV and PROID values
@@ -475,6 +477,7 @@ Partial Public Class fdeEmissionsSub
 
                 dbcon.Close()
                 Return PR
+                End Using
 
             Else
                 Return "0"
@@ -497,6 +500,8 @@ Partial Public Class fdeEmissionsSub
     Private Sub PreviousToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PreviousToolStripMenuItem.Click
 
         SourceEMISSION.MovePrevious()
+        DEV = Val(txtDIV.Text)
+        PROID = Val(TextBox2.Text)
         UPDATEStatusbar()
         UpdateEmsCalc()
     End Sub
@@ -617,6 +622,7 @@ Partial Public Class fdeEmissionsSub
     Private Sub Button10_Click_1(sender As Object, e As EventArgs) Handles Button10.Click
         Select Case txtPOL.Text
             Case "11101"
+                If Val(txtFRAC_1.Text) = 0 Then Return
                 txtEMS.Text = PM10 / Val(txtFRAC_1.Text)
                 ' TextBox11 records which calculation method produced the value. Codes not listed
                 ' here leave both boxes unchanged.
@@ -628,6 +634,7 @@ Partial Public Class fdeEmissionsSub
                 txtEMS.Text = PM * Val(txtFRAC_2.Text)
                 TextBox11.Text = "1 - Calculation from PM/TOG"
             Case "43101"
+                If Val(txtFRAC_2.Text) = 0 Then Return
                 txtEMS.Text = VOC / Val(txtFRAC_2.Text)
                 TextBox11.Text = "3 - Calculation from PM2.5/VOC"
             Case "16113"
