@@ -9,25 +9,30 @@ Partial Public Class fdeEmissionsSub
     Private Sub Button14_Click(sender As Object, e As EventArgs) Handles Button14.Click
         Select Case txtPOL.Text
             Case "11101"
-                ' Val returns 0 for an empty or non-numeric fraction. Dividing by that gives
-                ' Infinity or NaN here rather than an error.
+                ' Val returns 0 for an empty or non-numeric fraction, which is not divided by.
+                If Val(txtFRAC_1.Text) = 0 Then Return
                 txtEMS.Text = PM10 / Val(txtFRAC_1.Text)
                 TextBox11.Text = "3 - Calculation from PM2.5/VOC"
             Case "85101"
                 ' Worked example: PM = 4, FRAC_2 = 0.8 and FRAC_1 = 0.25 give (4 / 0.8) * 0.25 =
                 ' 1.25.
+                If Val(txtFRAC_2.Text) = 0 Then Return
                 txtEMS.Text = (PM / Val(txtFRAC_2.Text)) * Val(txtFRAC_1.Text)
                 TextBox11.Text = "3 - Calculation from PM2.5/VOC"
             Case "88101"
-                txtEMS.Text = PM / Val(txtFRAC_1.Text) * Val(txtFRAC_1.Text)
+                If Val(txtFRAC_1.Text) = 0 Then Return
+                txtEMS.Text = PM / Val(txtFRAC_1.Text) * Val(txtFRAC_2.Text)
                 TextBox11.Text = "2 - Calculation from PM10/ROG"
             Case "43101"
+                If Val(txtFRAC_1.Text) = 0 Then Return
                 txtEMS.Text = ROG / Val(txtFRAC_1.Text)
                 TextBox11.Text = "2 - Calculation from PM10/ROG"
             Case "16113"
+                If Val(txtFRAC_2.Text) = 0 Then Return
                 txtEMS.Text = (TOG / Val(txtFRAC_2.Text)) * Val(txtFRAC_1.Text)
                 TextBox11.Text = "3 - Calculation from PM2.5/VOC"
             Case "43104"
+                If Val(txtFRAC_1.Text) = 0 Then Return
                 txtEMS.Text = (TOG / Val(txtFRAC_1.Text)) * Val(txtFRAC_2.Text)
                 TextBox11.Text = "2 - Calculation from PM10/ROG"
         End Select
@@ -134,6 +139,7 @@ Partial Public Class fdeEmissionsSub
 
         DBConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & cDatabase & "")
         DBConnection.Open()
+        Try
         ' This check runs before anything is written, so a rejected copy leaves the table
         ' untouched.
         If fdeAddFormPanels.CheckIfEMSExists(dDEV, dPRO, "7439921", FACID, CO, AB, DIS, YEAR) Then
@@ -211,7 +217,9 @@ Partial Public Class fdeEmissionsSub
         daEMDestination.UpdateCommand = emcbDESTINATION.GetUpdateCommand
         daEMDestination.Update(dsEMDestination)
         dsEMDestination.AcceptChanges()
-        DBConnection.Close()
+        Finally
+            DBConnection.Close()
+        End Try
         MsgBox("Pb toxics record has been successfully created.", MsgBoxStyle.Information, "Record Created")
     End Sub
 
@@ -235,6 +243,7 @@ Partial Public Class fdeEmissionsSub
 
         DBConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & cDatabase & "")
         DBConnection.Open()
+        Try
 
         ' The duplicate check looks at the target code, not the source code passed in dPOL.
         If fdeAddFormPanels.CheckIfEMSExists(dDEV, dPRO, "7664417", FACID, CO, AB, DIS, YEAR) Then
@@ -295,7 +304,9 @@ Partial Public Class fdeEmissionsSub
         daEMDestination.UpdateCommand = emcbDESTINATION.GetUpdateCommand
         daEMDestination.Update(dsEMDestination)
         dsEMDestination.AcceptChanges()
-        DBConnection.Close()
+        Finally
+            DBConnection.Close()
+        End Try
         MsgBox("NH3 toxics record has been successfully created.", MsgBoxStyle.Information, "Record Created")
     End Sub
 
@@ -319,6 +330,7 @@ Partial Public Class fdeEmissionsSub
 
         DBConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & cDatabase & "")
         DBConnection.Open()
+        Try
 
         If fdeAddFormPanels.CheckIfEMSExists(dDEV, dPRO, "12128", FACID, CO, AB, DIS, YEAR) Then
             MsgBox("Operation stopped.  Adding Pb (12128) will create a duplicate record.", MsgBoxStyle.Exclamation, "Duplicate Record")
@@ -380,7 +392,9 @@ Partial Public Class fdeEmissionsSub
         daEMDestination.UpdateCommand = emcbDESTINATION.GetUpdateCommand
         daEMDestination.Update(dsEMDestination)
         dsEMDestination.AcceptChanges()
-        DBConnection.Close()
+        Finally
+            DBConnection.Close()
+        End Try
         MsgBox("Pb criteria record has been successfully created.", MsgBoxStyle.Information, "Record Created")
     End Sub
 
@@ -404,6 +418,7 @@ Partial Public Class fdeEmissionsSub
 
         DBConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & cDatabase & "")
         DBConnection.Open()
+        Try
 
         If fdeAddFormPanels.CheckIfEMSExists(dDEV, dPRO, "42604", FACID, CO, AB, DIS, YEAR) Then
             MsgBox("Operation stopped.  Adding NH3 (42604) will create a duplicate record.", MsgBoxStyle.Exclamation, "Duplicate Record")
@@ -465,7 +480,9 @@ Partial Public Class fdeEmissionsSub
         daEMDestination.UpdateCommand = emcbDESTINATION.GetUpdateCommand
         daEMDestination.Update(dsEMDestination)
         dsEMDestination.AcceptChanges()
-        DBConnection.Close()
+        Finally
+            DBConnection.Close()
+        End Try
         MsgBox("Nh3 criteria record has been successfully created.", MsgBoxStyle.Information, "Record Created")
     End Sub
 End Class
