@@ -67,8 +67,8 @@ Public Class fdeEmsProcessInfo
         ' If several rows match, the last one wins. If none match, every box stays blank.
         For Each row In tblGeneric.Rows
             ' Setting the code boxes raises TextChanged, which fills the descriptions and REIC.
-            txtSIC.Text = row.Item("SIC")
-            txtSCC.Text = row.Item("SCC")
+            txtSIC.Text = row.Item("SIC").ToString
+            txtSCC.Text = row.Item("SCC").ToString
 
             If IsDBNull(row.Item("PR")) = False AndAlso String.IsNullOrEmpty(row.Item("PR").ToString) = False Then
                 txtPR.Text = row.Item("PR").ToString
