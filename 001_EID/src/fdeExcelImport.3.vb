@@ -17,8 +17,11 @@ Partial Public Class fdeExcelImport
         Dim sql As String = "select * from [" & CellName & "]"
 
         Dim da As New OleDbDataAdapter(sql, oCon)
-        da.Fill(oDataTable)
-        oCon.Close()
+        Try
+            da.Fill(oDataTable)
+        Finally
+            oCon.Close()
+        End Try
         ' A nonzero row count counts as True. An empty range returns an empty string.
         If oDataTable.Rows.Count Then
             GetValue = oDataTable.Rows(0).Item(0).ToString
@@ -48,8 +51,11 @@ Partial Public Class fdeExcelImport
                 SQLString = "DELETE * FROM TempEMISSION"
         End Select
         cmd.CommandText = SQLString
-        cmd.ExecuteNonQuery()
-        DBConnection.Close()
+        Try
+            cmd.ExecuteNonQuery()
+        Finally
+            DBConnection.Close()
+        End Try
     End Sub
 
 End Class
