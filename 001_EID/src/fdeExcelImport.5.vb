@@ -142,13 +142,14 @@ Partial Public Class fdeExcelImport
                 Next J
             Next I
         Catch ex As Exception
-            ' After an error no further rows or columns are processed, but execution continues to
-            ' the key-field check below.
+            ' After an error no further rows or columns are processed, saving is disabled and the
+            ' key-field check below is skipped.
             MsgBox(ex.ToString)
+            SaveToDatabaseToolStripMenuItem.Enabled = False
+            Exit Sub
         End Try
 
-        ' The check runs even after an exception, so it sees whatever rows were added before the
-        ' failure.
+        ' The check runs only when every row was read without an exception.
         If NullKeyFields() Then
             SaveToDatabaseToolStripMenuItem.Enabled = False
             MsgBox("One or more key fields are missing.  Release records must include a stack ID (STK).", MsgBoxStyle.Exclamation, "Invalid key fields detected")
