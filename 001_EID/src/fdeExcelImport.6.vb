@@ -1,10 +1,12 @@
 Imports System.Data.OleDb
+Imports System.Collections.Generic
 
 
 Partial Public Class fdeExcelImport
     Inherits System.Windows.Forms.Form
 
     Public Sub CreateDeviceRecords()
+        Dim addedRows As New List(Of DataRowView)
         Try
             Dim colname As String
             Dim icolmax As Integer
@@ -14,6 +16,7 @@ Partial Public Class fdeExcelImport
                 ' Each grid row adds one new staging row through SourceTEMP, so running this twice
                 ' adds the rows twice.
                 Dim Newrow As DataRowView = CType(SourceTEMP.AddNew(), DataRowView)
+                addedRows.Add(Newrow)
                 ' Slots 0 to 3 and slot 5 always take the current facility's values. Slot 4 is
                 ' left for DEV, which comes from the spreadsheet.
                 Newrow.Item(0) = FacDataEntry.CO
@@ -128,9 +131,12 @@ Partial Public Class fdeExcelImport
             Next
 
         Catch ex As Exception
-            ' After an error the rows added so far remain, and the key check below still runs on
-            ' them.
+            ' After an error the rows added so far are removed, and the key check below is skipped.
+            For Each addedRow As DataRowView In addedRows
+                addedRow.Delete()
+            Next
             MsgBox(ex.ToString)
+            Exit Sub
         End Try
 
         ' While NullKeyFields returns True, saving stays disabled and nothing is written.
