@@ -149,9 +149,10 @@ Partial Public Class fdeExcelImport
                 Next
             Next
         Catch Ex As Exception
-            ' Execution continues to the key check after an error, using only the rows added
-            ' before it.
+            ' After an error the import stops here and nothing is saved.
             MsgBox(Ex.ToString)
+            SaveToDatabaseToolStripMenuItem.Enabled = False
+            Exit Sub
         End Try
 
         ' Saving stays disabled until this check passes, so SaveTEMPData never runs with a missing
