@@ -144,9 +144,11 @@ Partial Public Class fdeExcelImport
                 Next
             Next
         Catch ex As Exception
-            ' Rows added before the failure stay in the table. The key check below still runs on
-            ' them.
+            ' Rows added before the failure stay in the table. The key check and save below are
+            ' skipped for them.
             MsgBox(ex.ToString)
+            SaveToDatabaseToolStripMenuItem.Enabled = False
+            Exit Sub
         End Try
         ' The save runs only when every row has its key fields. Otherwise the menu item is
         ' disabled. SaveTEMPData is outside the Try, so its exceptions reach the handler in
@@ -163,6 +165,10 @@ Partial Public Class fdeExcelImport
 
     Public Function NullKeyFields() As Boolean
         Dim MsgFlag As Boolean = False
+        ' The row still pending from the last AddNew is committed first, as in SaveTEMPData, so its
+        ' key fields are checked too.
+        SourceTEMP.MoveLast()
+        SourceTEMP.EndEdit()
         ' Every row is scanned with no early exit. An empty table returns False, so an empty sheet
         ' enables saving and writes nothing.
         For Each row As DataRow In DtTEMP.Rows()
@@ -263,9 +269,9 @@ Partial Public Class fdeExcelImport
 
     Public Sub LoadSheet()
         Dim BindSource As New BindingSource
-        ' Errors here are swallowed. The caller then proceeds with whatever DtImport holds.
+        ' Errors here are passed on to the caller, which then stops before using DtImport.
         Try
-            Dim ExcelConnection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Filename & ";Extended Properties=Excel 8.0;")
+            Using ExcelConnection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Filename & ";Extended Properties=Excel 8.0;")
             ExcelConnection.Open()
             Dim SQLString As String
             ' Brackets let a sheet name such as "Sheet1$" or one with spaces be used as a table,
@@ -282,8 +288,9 @@ Partial Public Class fdeExcelImport
             BindSource.DataSource = DtImport
             DataGridView1.DataSource = BindSource
             ExcelConnection.Close()
+            End Using
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
@@ -292,10 +299,10 @@ Partial Public Class fdeExcelImport
     ''' the key columns once the grid has its columns.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
-        LoadSheet()
-        DeleteRecords()
-        DtTEMP.Clear()
         Try
+            LoadSheet()
+            DeleteRecords()
+            DtTEMP.Clear()
             Select Case TargetCtrl
                 Case 0
                     CreateFACRecords()
@@ -314,8 +321,8 @@ Partial Public Class fdeExcelImport
                     ReadOnlyCols()
             End Select
         Catch ex As Exception
-            ' Any exception from building, validating or saving ends up here with this general
-            ' message.
+            ' Any exception from loading, building, validating or saving ends up here with this
+            ' general message.
             MsgBox("Unable to load the data.  Please make sure the worksheet is in the right format and contains data for the required fields.", MsgBoxStyle.Exclamation, "Operation Stopped")
         End Try
 
