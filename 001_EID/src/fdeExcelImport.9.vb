@@ -17,6 +17,7 @@ Partial Public Class fdeExcelImport
         ' Each Update* call stamps the staging rows (and for stacks fills the converted
         ' coordinates) and writes them back to the Temp table. The matching Save* call then copies
         ' the Temp table into the real one, so reversing the two would copy unstamped rows.
+        Try
         Select Case TargetCtrl
             Case 0
                 UpdateFACILITYRecords()
@@ -49,8 +50,13 @@ Partial Public Class fdeExcelImport
                 ' staging table as that step left it.
                 EmissionRecordCount()
         End Select
-        StatusLabel1.Text = "Ready"
-        Me.Cursor = Cursors.Arrow
+        Catch ex As Exception
+            MsgBox(ex.Message, vbExclamation, "Save Failed")
+            Exit Sub
+        Finally
+            StatusLabel1.Text = "Ready"
+            Me.Cursor = Cursors.Arrow
+        End Try
 
         ' The project-level Excel import (ExcelImport) runs with no facility data entry window.
         If FDEFacDataEntry IsNot Nothing AndAlso Not FDEFacDataEntry.IsDisposed Then
@@ -141,6 +147,8 @@ Partial Public Class fdeExcelImport
         }
 
         FACCommand.Connection.Open()
+        FACCommand.Transaction = FACConnection.BeginTransaction()
+        Try
 
         ' Overwrite is delete-then-insert. Every FACILITY row whose full key (FACID, CO, AB, DIS,
         ' YEAR) appears in TempFACILITY is removed first. A staging row with a NULL key field
@@ -156,12 +164,14 @@ Partial Public Class fdeExcelImport
         FACCommand.ExecuteNonQuery()
 
         ' SELECT * with no target column list maps by position, so TempFACILITY must have
-        ' FACILITY's columns in the same order and number. The two statements run without a
-        ' transaction, so if this INSERT fails the matched rows are already deleted.
+        ' FACILITY's columns in the same order and number. The two statements share one
+        ' transaction, so if this INSERT fails the delete is rolled back when the connection closes.
         FACCommand.CommandText = "INSERT INTO FACILITY SELECT * FROM TEMPFACILITY"
         FACCommand.ExecuteNonQuery()
-
-        FACConnection.Close()
+        FACCommand.Transaction.Commit()
+        Finally
+            FACConnection.Close()
+        End Try
 
     End Sub
 
@@ -200,6 +210,7 @@ Partial Public Class fdeExcelImport
 
         Dim releaseRecord As DataRow
         Dim releaseTempTable As New DataTable
+        Try
         releaseSQLString = "SELECT * FROM TempSTACK"
         Dim releaseDataAdapter As New OleDb.OleDbDataAdapter(releaseSQLString, releaseConnection)
         'Clear the table because we want all of the data fresh from the DB.
@@ -429,10 +440,13 @@ Partial Public Class fdeExcelImport
                         SetDatumInputOutput(ZoneNo, "WGS84")
                         ConvertUTMToGeodetic(InitialX * 1000, InitialY * 1000, UTMZONE, WGS84_Lon, WGS84_Lat)
 
+                    Case Else
+                        releaseRecord.Item(41) = releaseTimeStamp
+                        Continue For
                 End Select
                 ' The coordinate variables are declared outside the loop. An InitialDatum other
-                ' than DD, TA, U10 or U11 matches no Case, and these assignments then write the
-                ' values left by the previous converted row, or zero for the first. The zone
+                ' than DD, TA, U10 or U11 goes to Case Else, which only stamps the row and keeps
+                ' its coordinates. The zone
                 ' written is whatever ZoneOut held after the last UTM step of the branch.
                 releaseRecord.Item(21) = ZoneOut
                 releaseRecord.Item(22) = NAD27_X
@@ -470,7 +484,9 @@ Partial Public Class fdeExcelImport
         releaseTempTable.AcceptChanges()
 
         'Close DB connection
-        releaseConnection.Close()
+        Finally
+            releaseConnection.Close()
+        End Try
 
         ' The count is the number of rows read from TempSTACK, not releaseAffectedRows.
         MsgBox(releaseTempTable.Rows.Count.ToString + " records have been saved to your database.  Use the Data Entry Form to edit the records.", vbInformation, "Data Saved")
@@ -488,6 +504,8 @@ Partial Public Class fdeExcelImport
         }
 
         releaseCommand.Connection.Open()
+        releaseCommand.Transaction = releaseConnection.BeginTransaction()
+        Try
 
         ' The STACK key is the facility key plus STK.
         releaseCommand.CommandText = "DELETE * FROM STACK WHERE EXISTS " &
@@ -509,8 +527,10 @@ Partial Public Class fdeExcelImport
                 & "SUTME_NAD83, SUTMN_NAD83, SLAT_NAD83, SLON_NAD83, XSTK_TA83, YSTK_TA83, XWORK, YWORK, ARB_LOC_METH, ELEV, SRCTYP, SYINIT, " _
                 & "SZINIT, XINIT, YINIT, ANGLE, PITVOL, STKU_D, NOTE_STK, ISDEFAULT, LON_WGS84, LAT_WGS84, UE_WGS84, UN_WGS84 FROM TEMPSTACK"
         releaseCommand.ExecuteNonQuery()
-
-        releaseConnection.Close()
+        releaseCommand.Transaction.Commit()
+        Finally
+            releaseConnection.Close()
+        End Try
 
     End Sub
 
@@ -581,6 +601,8 @@ Partial Public Class fdeExcelImport
         }
 
         deviceCommand.Connection.Open()
+        deviceCommand.Transaction = deviceConnection.BeginTransaction()
+        Try
 
         ' The DEVICE key is the facility key plus DEV.
         deviceCommand.CommandText = "DELETE * FROM DEVICE WHERE EXISTS " &
@@ -599,8 +621,10 @@ Partial Public Class fdeExcelImport
                 & "TWNSHP, TWNSHPB, RANGE, RANGEB, DEVD1, DEVD2, PERID, EQSIZE, EQSIZE_CF, EQUNITC, EQTYPEC, CANCEREPP, NONCANCEREPP, ACUTEEPP, CHRONICEPP, " _
                 & "CANCERDAP, NONCANCERDAP, ACUTEDAP, CHRONICDAP, DEVU_D, NOTE_DEV FROM TEMPDEVICE"
         deviceCommand.ExecuteNonQuery()
-
-        deviceConnection.Close()
+        deviceCommand.Transaction.Commit()
+        Finally
+            deviceConnection.Close()
+        End Try
 
     End Sub
 
@@ -706,6 +730,8 @@ Partial Public Class fdeExcelImport
 
         'Open DB connection:
         processCommand.Connection.Open()
+        processCommand.Transaction = processConnection.BeginTransaction()
+        Try
 
         ' The PROCESS key is the facility key plus DEV and PROID.
         processCommand.CommandText = "DELETE * FROM PROCESS WHERE EXISTS " &
@@ -739,8 +765,10 @@ Partial Public Class fdeExcelImport
                 & "MART, APRT, MAYT, JUNT, JULT, AUGT, SEPT, OCTT, NOVT, DECT, DPWK, HPDY, WPYR, PR, PRUNITS, OUTPUT, UPR, MAXD, HEAT, ASH, " _
                 & "MAXHR_PR, S, PRUP, PRUPID, YREST, SEST, PROD1, PROD2, CONF, PRDESC, PRORIG, PRREL, SPATIAL, PR_FORECAST, PRUP_D, NOTE_PRO, ISDEFAULT FROM TEMPPROCESS"
         processCommand.ExecuteNonQuery()
-
-        processConnection.Close()
+        processCommand.Transaction.Commit()
+        Finally
+            processConnection.Close()
+        End Try
 
     End Sub
 
