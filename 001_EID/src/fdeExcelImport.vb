@@ -150,8 +150,11 @@ Partial Public Class fdeExcelImport
             DtImportForm.Clear()
 
             Dim dataAdapter As New OleDb.OleDbDataAdapter(sql, iConnect)
-            dataAdapter.Fill(DtFormScheme)
-            iConnect.Close()
+            Try
+                dataAdapter.Fill(DtFormScheme)
+            Finally
+                iConnect.Close()
+            End Try
 
             ' An empty FormScheme range counts as missing, just like a failed open or query caught
             ' below.
