@@ -24,7 +24,9 @@ Partial Public Class fdeExcelImport
         Dim SQLCmd As New OleDb.OleDbCommand
         Dim selectCommandText As String
         SQLCmd.Connection = fdeConnection
+        Try
         SQLCmd.Connection.Open()
+        SQLCmd.Transaction = fdeConnection.BeginTransaction()
         ' A record matches only when all eight key fields agree: FACID, CO, AB, DIS, YEAR, DEV,
         ' PROID and POL.
         selectCommandText = "DELETE * FROM EMISSION WHERE EXISTS (SELECT * FROM TempEMISSION WHERE (EMISSION.FACID = TempEMISSION.FACID) AND (EMISSION.CO = TempEMISSION.CO) AND (EMISSION.AB = TempEMISSION.AB) AND (EMISSION.DIS = TempEMISSION.DIS) AND (EMISSION.YEAR = TempEMISSION.YEAR) AND (EMISSION.DEV = TempEMISSION.DEV) AND (EMISSION.PROID = TempEMISSION.PROID) AND (EMISSION.POL = TempEMISSION.POL))"
@@ -39,7 +41,11 @@ Partial Public Class fdeExcelImport
         selectCommandText = "INSERT INTO EMISSION SELECT CO, FACID, AB, DIS, DEV, PROID, POL, YEAR, CR_FLAG, FRAC_1, FRAC_2, FRAC_3, EMFACT, UEMFACT, EMS, EXEMS, UNREMS, EMORIG, EMREL, EMFACUP, EMFACUPID, EMSUP, EMSUPID, CNTL1, CNTL2, REASCH, METH, HRMAXEMS, CNTLEFF, EMS_FORECAST, POTENTIAL, MAINTAINED, ARBFR1, ARBFR2, EMSUP_D, NOTE_EMS FROM TEMPEMISSION"
         SQLCmd.CommandText = selectCommandText
         SQLCmd.ExecuteNonQuery()
+        SQLCmd.Transaction.Commit()
+        Finally
         fdeConnection.Close()
+        SQLCmd.Dispose()
+        End Try
     End Sub
 
     Private Sub InsertUDPollutantTags()
@@ -48,8 +54,9 @@ Partial Public Class fdeExcelImport
         Dim updateCommandText As String
         Dim fdeConnection As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
 
-        fdeConnectionUD.Open()
         Dim SQLCmd As New OleDb.OleDbCommand
+        Try
+        fdeConnectionUD.Open()
         SQLCmd.Connection = fdeConnection
         SQLCmd.Connection.Open()
 
@@ -58,8 +65,11 @@ Partial Public Class fdeExcelImport
         updateCommandText = "UPDATE TempEMISSION SET Note_ems=" & Chr(39) & "USER-DEFINED POLLUTANT" & Chr(39) & " WHERE EXISTS (SELECT * FROM " & Chr(91) & UDDatabase & "].POLLUTANT WHERE POLLUTANT.POL = TempEMISSION.POL)"
         SQLCmd.CommandText = updateCommandText
         SQLCmd.ExecuteNonQuery()
+        Finally
         fdeConnectionUD.Close()
         fdeConnection.Close()
+        SQLCmd.Dispose()
+        End Try
         ' Tagging is the last step, so the form closes here.
         Me.Close()
     End Sub
@@ -84,10 +94,10 @@ Partial Public Class fdeExcelImport
     End Sub
 
     ''' <summary>
-    ''' Saving is offered only while DataGridView2 has rows.
+    ''' Saving stays offered only while DataGridView2 has rows and the import left it enabled.
     ''' </summary>
     Public Sub ONOFFSaveData()
-        If DataGridView2.Rows.Count <> 0 Then
+        If DataGridView2.Rows.Count <> 0 AndAlso SaveToDatabaseToolStripMenuItem.Enabled Then
             SaveToDatabaseToolStripMenuItem.Enabled = True
         Else
             SaveToDatabaseToolStripMenuItem.Enabled = False
