@@ -41,23 +41,25 @@ Public Class fdeExcelOrphanRecords
                 StrSelectCommandText = "SELECT * FROM FACILITY WHERE NOT EXISTS (SELECT * FROM TempSTACK WHERE (FACILITY.FACID = TempSTACK.FACID) AND (FACILITY.CO = TempSTACK.CO) AND (FACILITY.AB = TempSTACK.AB) AND (FACILITY.DIS = TempSTACK.DIS) AND (FACILITY.YEAR = TempSTACK.YEAR))"
 
             Case 1
-                StrSelectCommandText = "SELECT * FROM DEVICE WHERE NOT EXISTS (SELECT * FROM TempDEVICE WHERE (FACILITY.FACID = TempDEVICE.FACID) AND (FACILITY.CO = TempDEVICE.CO) AND (FACILITY.AB = TempDEVICE.AB) AND (FACILITY.DIS = TempDEVICE.DIS) AND (FACILITY.YEAR = TempDEVICE.YEAR))"
+                StrSelectCommandText = "SELECT * FROM DEVICE WHERE NOT EXISTS (SELECT * FROM TempDEVICE WHERE (DEVICE.FACID = TempDEVICE.FACID) AND (DEVICE.CO = TempDEVICE.CO) AND (DEVICE.AB = TempDEVICE.AB) AND (DEVICE.DIS = TempDEVICE.DIS) AND (DEVICE.YEAR = TempDEVICE.YEAR))"
             Case 2
-                StrSelectCommandText = "SELECT * FROM PROCESS WHERE NOT EXISTS (SELECT * FROM TempPROCESS WHERE (DEVICE.FACID = TempPROCESS.FACID) AND (DEVICE.CO = TempPROCESS.CO) AND (DEVICE.AB = TempPROCESS.AB) AND (DEVICE.DIS = TempPROCESS.DIS) AND (DEVICE.YEAR = TempPROCESS.YEAR) AND (DEVICE.DEV = TempPROCESS.DEV))"
+                StrSelectCommandText = "SELECT * FROM PROCESS WHERE NOT EXISTS (SELECT * FROM TempPROCESS WHERE (PROCESS.FACID = TempPROCESS.FACID) AND (PROCESS.CO = TempPROCESS.CO) AND (PROCESS.AB = TempPROCESS.AB) AND (PROCESS.DIS = TempPROCESS.DIS) AND (PROCESS.YEAR = TempPROCESS.YEAR) AND (PROCESS.DEV = TempPROCESS.DEV))"
             Case 3
-                StrSelectCommandText = "SELECT * FROM EMISSION WHERE NOT EXISTS (SELECT * FROM TempEMISSION WHERE (PROCESS.FACID = TempEMISSION.FACID) AND (PROCESS.CO = TempEMISSION.CO) AND (PROCESS.AB = TempEMISSION.AB) AND (PROCESS.DIS = TempEMISSION.DIS) AND (PROCESS.YEAR = TempEMISSION.YEAR) AND (PROCESS.DEV = TempEMISSION.DEV) AND (PROCESS.PROID = TempEMISSION.PROID))"
+                StrSelectCommandText = "SELECT * FROM EMISSION WHERE NOT EXISTS (SELECT * FROM TempEMISSION WHERE (EMISSION.FACID = TempEMISSION.FACID) AND (EMISSION.CO = TempEMISSION.CO) AND (EMISSION.AB = TempEMISSION.AB) AND (EMISSION.DIS = TempEMISSION.DIS) AND (EMISSION.YEAR = TempEMISSION.YEAR) AND (EMISSION.DEV = TempEMISSION.DEV) AND (EMISSION.PROID = TempEMISSION.PROID))"
         End Select
 
 
         DaTEMP = New OleDbDataAdapter(StrSelectCommandText, fdeConnection)
         ' Clearing first keeps a repeated load from appending to the old rows.
         DtTEMP.Clear()
-        DaTEMP.Fill(DtTEMP)
-        SourceTEMP.DataSource = DtTEMP
-
-        ' The connection was opened explicitly, and Fill leaves an open connection open, so it is
-        ' closed here.
-        fdeConnection.Close()
+        Try
+            DaTEMP.Fill(DtTEMP)
+            SourceTEMP.DataSource = DtTEMP
+        Finally
+            ' The connection was opened explicitly, and Fill leaves an open connection open, so it is
+            ' closed here.
+            fdeConnection.Close()
+        End Try
         DataGridView1.DataSource = SourceTEMP
         DataGridView1.AutoResizeColumns()
         StatusLabel1.Text = "Records: " & DataGridView1.Rows.Count.ToString
