@@ -103,21 +103,21 @@ Public Class fdeKMLGetLocation
             If flag Then
                 Select Case index
                     Case 0
-                        ' OuterXml of a text node is its escaped text, so a name containing "&"
-                        ' shows as "&amp;".
-                        TreeView1.Nodes(0).Nodes.Add(inXmlNode.OuterXml.Trim())
+                        ' InnerText is the unescaped text, so a name containing "&" shows as "&".
+                        TreeView1.Nodes(0).Nodes.Add(inXmlNode.InnerText.Trim())
                         ' folderind starts at -1, so the first folder name brings it to 0. A
                         ' placemark name before any folder name would index Nodes(-1) and throw,
                         ' which the caller's Catch reports.
                         folderind += 1
-                        ' ind counts geometries within the current folder and restarts at each
-                        ' folder. Placemark N's coordinates land under Nodes(N), so each
-                        ' placemark's name must come before its geometry, with one geometry per
-                        ' placemark.
+                        ' ind restarts at each folder and is set from the folder's placemark
+                        ' count when a geometry is read, so coordinates land under the latest
+                        ' placemark. Each placemark's name must come before its geometry.
                         ind = 0
                     Case 1
-                        TreeView1.Nodes(0).Nodes(folderind).Nodes.Add(inXmlNode.OuterXml.Trim())
+                        TreeView1.Nodes(0).Nodes(folderind).Nodes.Add(inXmlNode.InnerText.Trim())
                     Case 2
+                        ' Coordinates go to the latest placemark of the current folder.
+                        ind = TreeView1.Nodes(0).Nodes(folderind).Nodes.Count - 1
                         If pnt Then
                             TreeView1.Nodes(0).Nodes(folderind).Nodes(ind).Nodes.Add("Point")
                         Else
@@ -127,11 +127,10 @@ Public Class fdeKMLGetLocation
                         ' KML separates tuples with whitespace. "-122.08,37.42,0 -122.09,37.43,0"
                         ' gives two child nodes under the "Point" or "Polygon" node, which is
                         ' always Nodes(0) of the placemark.
-                        coords = Split(inXmlNode.OuterXml.Trim, " ")
+                        coords = inXmlNode.OuterXml.Trim().Split(New Char() {" "c, ControlChars.Tab, ControlChars.Cr, ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
                         For i As Integer = 0 To coords.Length - 1
                             TreeView1.Nodes(0).Nodes(folderind).Nodes(ind).Nodes(0).Nodes.Add(coords(i))
                         Next
-                        ind += 1
                 End Select
                 ' Clearing the flag means only the first leaf after a match is added. An empty
                 ' element such as <name/> has no children, so it never sets the flag and adds no
@@ -177,17 +176,21 @@ Public Class fdeKMLGetLocation
         ' Level 0 is the file, level 1 a folder, level 2 a placemark. Only placemarks whose first
         ' child is "Point" fill the boxes, so polygons are listed but cannot be picked.
         If nodeLevel = 2 Then
-            If TreeView1.SelectedNode.Nodes(0).Text = "Point" Then
+            If TreeView1.SelectedNode.Nodes.Count > 0 AndAlso TreeView1.SelectedNode.Nodes(0).Text = "Point" Then
                 nodeIndex = TreeView1.SelectedNode.Index      'get the index of the selected placemark
                 TextBox4.Text = TreeView1.SelectedNode.Text
                 Dim ar() As String
                 ' The first tuple is "longitude,latitude,elevation". "-122.08,37.42,15" gives
-                ' -122.08, 37.42 and 15. A tuple with fewer than three parts makes ar(2) throw
-                ' IndexOutOfRangeException.
+                ' -122.08, 37.42 and 15. A tuple without elevation leaves the elevation box
+                ' empty.
                 ar = Split(TreeView1.SelectedNode.Nodes(0).Nodes(0).Text, ",")
                 TextBox1.Text = ar(0)
                 TextBox2.Text = ar(1)
-                TextBox3.Text = ar(2)
+                If ar.Length > 2 Then
+                    TextBox3.Text = ar(2)
+                Else
+                    TextBox3.Text = ""
+                End If
             End If
         End If
         ' Runs after every selection, so the copy button follows whatever the boxes now hold,
@@ -277,10 +280,10 @@ Public Class fdeKMLGetLocation
             Selectedcoord = "DD"
             Selecteddatum = "WGS84"
             edtxcoord = 0
-            ' Implicit String to Double conversion uses the current culture. Non-numeric text
-            ' throws InvalidCastException.
-            edtx = TextBox1.Text
-            edty = TextBox2.Text
+            ' Parsed with the invariant culture, as KML uses a dot decimal separator. Non-numeric
+            ' text throws FormatException.
+            edtx = Double.Parse(TextBox1.Text, Globalization.CultureInfo.InvariantCulture)
+            edty = Double.Parse(TextBox2.Text, Globalization.CultureInfo.InvariantCulture)
 
             'Coming in all coorindates will be Decimal Degrees, UTM, and Texas Albers
             Select Case Selectedcoord
@@ -479,10 +482,10 @@ Public Class fdeKMLGetLocation
             Selectedcoord = "DD"
             Selecteddatum = "WGS84"
             edtxcoord = 0
-            ' Implicit String to Double conversion uses the current culture. Non-numeric text
-            ' throws InvalidCastException.
-            edtx = TextBox1.Text
-            edty = TextBox2.Text
+            ' Parsed with the invariant culture, as KML uses a dot decimal separator. Non-numeric
+            ' text throws FormatException.
+            edtx = Double.Parse(TextBox1.Text, Globalization.CultureInfo.InvariantCulture)
+            edty = Double.Parse(TextBox2.Text, Globalization.CultureInfo.InvariantCulture)
 
             'Coming in all coorindates will be Decimal Degrees, UTM, and Texas Albers
             Select Case Selectedcoord
