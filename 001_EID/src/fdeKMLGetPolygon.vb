@@ -35,9 +35,11 @@ Public Class fdeKMLGetPolygon
         ofd.ShowDialog()
         ' A cancelled dialog leaves FileName empty.
         If ofd.FileName = "" Then
+            ofd.Dispose()
             Exit Sub
         End If
         filename = ofd.FileName
+        ofd.Dispose()
 
         Try
             Dim doc As New XmlDocument
@@ -131,18 +133,20 @@ Public Class fdeKMLGetPolygon
             'if the flag is True then add the node as per the index value.
             If flag Then
                 ' Folder names must come before their placemarks. Placemarks attach to the latest
-                ' folder (folderind), and coordinates attach to placemark number ind within it.
+                ' folder (folderind), and coordinates attach to its latest placemark (ind).
                 Select Case index
                     '0 = Folder name
                     Case 0
-                        TreeView1.Nodes(0).Nodes.Add(inXmlNode.OuterXml.Trim())
+                        TreeView1.Nodes(0).Nodes.Add(inXmlNode.InnerText.Trim())
                         folderind += 1
                         ind = 0
                         '1 = Placemark name
                     Case 1
-                        TreeView1.Nodes(0).Nodes(folderind).Nodes.Add(inXmlNode.OuterXml.Trim())
+                        TreeView1.Nodes(0).Nodes(folderind).Nodes.Add(inXmlNode.InnerText.Trim())
                         '2 = coordinates
                     Case 2
+                        ' Coordinates go to the latest placemark of the current folder.
+                        ind = TreeView1.Nodes(0).Nodes(folderind).Nodes.Count - 1
                         If pnt Then
                             ' The Point or Polygon label is always the first child of its
                             ' placemark, and AfterSelect reads it as Nodes(0).
@@ -152,13 +156,10 @@ Public Class fdeKMLGetPolygon
                         End If
                         ' KML separates coordinate tuples with whitespace. Each tuple is
                         ' "lon,lat,elev", for example "-105.1,39.7,0".
-                        Dim temp() As String = Split(inXmlNode.OuterXml.Trim(), " ")
+                        Dim temp() As String = inXmlNode.OuterXml.Trim().Split(New Char() {" "c, ControlChars.Tab, ControlChars.Cr, ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
                         For e = 0 To temp.Length - 1
                             TreeView1.Nodes(0).Nodes(folderind).Nodes(ind).Nodes(0).Nodes.Add(temp(e))
                         Next
-                        ' This assumes one coordinates block per placemark. A second block would
-                        ' shift later geometry onto the wrong placemark.
-                        ind += 1
                 End Select
                 ' Clearing the flag means only the first leaf after a matching element is added.
                 flag = False
@@ -182,10 +183,14 @@ Public Class fdeKMLGetPolygon
                     Dim temp() As String
                     temp = Split(node2.Text, ",")
 
-                    ' Every tuple needs three parts; temp(2) is the elevation.
+                    ' temp(2) is the elevation, which KML allows to be left out (then 0).
                     Dim item1 As New ListViewItem(temp(0))
                     item1.SubItems.Add(temp(1))
-                    item1.SubItems.Add(temp(2))
+                    If temp.Length > 2 Then
+                        item1.SubItems.Add(temp(2))
+                    Else
+                        item1.SubItems.Add("0")
+                    End If
                     ListView1.Items.Add(item1)
                 Next
 
@@ -220,11 +225,11 @@ Public Class fdeKMLGetPolygon
                 For Each item In ListView1.Items
 
                     Dim LonDD, LatDD, ElevM As Double
-                    ' The text-to-Double conversion follows the current culture's decimal
-                    ' separator.
-                    LonDD = item.Text
-                    LatDD = item.SubItems(1).Text
-                    ElevM = item.SubItems(2).Text
+                    ' The text-to-Double conversion uses the invariant culture, matching the
+                    ' dot decimal separator of KML.
+                    LonDD = Double.Parse(item.Text, System.Globalization.CultureInfo.InvariantCulture)
+                    LatDD = Double.Parse(item.SubItems(1).Text, System.Globalization.CultureInfo.InvariantCulture)
+                    ElevM = Double.Parse(item.SubItems(2).Text, System.Globalization.CultureInfo.InvariantCulture)
 
                     'Convert LonDD, LatDD to UTM
                     NumCo = 0.0
@@ -245,9 +250,9 @@ Public Class fdeKMLGetPolygon
                 For Each item In ListView1.Items
 
                     Dim LonDD2, LatDD2, ElevM2 As Double
-                    LonDD2 = item.Text
-                    LatDD2 = item.SubItems(1).Text
-                    ElevM2 = item.SubItems(2).Text
+                    LonDD2 = Double.Parse(item.Text, System.Globalization.CultureInfo.InvariantCulture)
+                    LatDD2 = Double.Parse(item.SubItems(1).Text, System.Globalization.CultureInfo.InvariantCulture)
+                    ElevM2 = Double.Parse(item.SubItems(2).Text, System.Globalization.CultureInfo.InvariantCulture)
 
                     'Convert LonDD2, LatDD2 to UTM
                     NumCo = 0.0
