@@ -33,6 +33,7 @@ Partial Class fdeNewBldgRecord
         '
         'Button2
         '
+        Me.Button2.CausesValidation = False
         Me.Button2.Location = New System.Drawing.Point(132, 84)
         Me.Button2.Name = "Button2"
         Me.Button2.Size = New System.Drawing.Size(75, 23)

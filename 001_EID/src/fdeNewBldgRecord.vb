@@ -25,6 +25,11 @@ Public Class fdeNewBldgRecord
         Me.Close()
     End Sub
 
+    Private Sub fdeNewBldgRecord_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' Lets the dialog close even while a box holds text that failed validation.
+        e.Cancel = False
+    End Sub
+
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Val returns 0 for text that does not start with a number, so this rejects blank,
         ' non-numeric and zero entries alike.
@@ -73,10 +78,13 @@ Public Class fdeNewBldgRecord
         new_DtAdapter.SelectCommand.Parameters.AddWithValue("ID", TextBox1.Text)
         new_DtAdapter.SelectCommand.Parameters.AddWithValue("TIER", TextBox2.Text)
         new_Dt.Clear()
-        new_DtAdapter.Fill(new_Dt)
+        Try
+            new_DtAdapter.Fill(new_Dt)
+        Finally
+            ' Update opens the connection again by itself when it finds it closed.
+            new_DBConn.Close()
+        End Try
         new_BNDSource.DataSource = new_Dt
-        ' Update opens the connection again by itself when it finds it closed.
-        new_DBConn.Close()
         Dim newrow As DataRowView = new_BNDSource.AddNew()
         ' Columns are set by ordinal, so this relies on the BLDG column order: YEAR, CO, FACID,
         ' AB, DIS, ID, TIER, then the name and three fields defaulted to "0".
@@ -134,17 +142,20 @@ Public Class fdeNewBldgRecord
         new_CMD.Connection = new_DBConn
 
         new_CMD.Connection.Open()
-        Dim new_PointIDScalar As Object = new_CMD.ExecuteScalar()
+        Try
+            Dim new_PointIDScalar As Object = new_CMD.ExecuteScalar()
 
-        If IsDBNull(new_PointIDScalar) Then
-            GetNextPointID = 1
-        Else
+            If IsDBNull(new_PointIDScalar) Then
+                GetNextPointID = 1
+            Else
 
-            GetNextPointID = CType(new_CMD.ExecuteScalar(), Integer)
-            GetNextPointID = GetNextPointID + 1
+                GetNextPointID = CType(new_CMD.ExecuteScalar(), Integer)
+                GetNextPointID = GetNextPointID + 1
 
-        End If
-        new_DBConn.Close()
+            End If
+        Finally
+            new_DBConn.Close()
+        End Try
     End Function
     ''' <summary>
     ''' Blank text passes here; the OK handler rejects it.
