@@ -47,6 +47,7 @@ Public Class fdeNewDevice
 
                     CDForm.SetNewPol(TextBox1.Text)
                     CDForm.ShowDialog()
+                    CDForm.Dispose()
 
                 End If
                 Me.Close()
