@@ -65,8 +65,9 @@ Public Class fdeNewProcessRecord
         Me.Close()
     End Sub
     Public Sub PopulateDevice()
+        Dim ECnn As OleDbConnection = Nothing
         Try
-            Dim ECnn As OleDbConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
+            ECnn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
             Dim ECmd As OleDbCommand = New OleDbCommand
             ' GROUP BY lists each device ID once.
             ECmd.CommandText = "SELECT DEV FROM DEVICE WHERE FACID=" & FACID & " AND CO=" & CO & " AND AB=? AND DIS=? AND YEAR=" & YEAR & " GROUP BY DEV"
@@ -80,11 +81,13 @@ Public Class fdeNewProcessRecord
             Do While ed1.Read
                 ComboBox1.Items.Add(ed1.Item("DEV").ToString())
             Loop
+            ed1.Close()
             ' Selecting the first device raises SelectedIndexChanged, which fills the device name.
             ' With no devices this line throws and the Catch leaves the list empty.
             ComboBox1.SelectedIndex = 0
-            ed1.Close()
         Catch ex As Exception
+        Finally
+            If ECnn IsNot Nothing Then ECnn.Close()
         End Try
     End Sub
 
@@ -107,11 +110,15 @@ Public Class fdeNewProcessRecord
             ECmd.Parameters.AddWithValue("@DIS", "" & DIS)
             ECmd.Connection = ECnn
             ECmd.Connection.Open()
-            ' With no matching device, ExecuteScalar returns Nothing, so the name box is left
-            ' empty.
-            Dim GetResult As String = ECmd.ExecuteScalar
-            ECnn.Close()
-            Return GetResult
+            Try
+                ' With no matching device, ExecuteScalar returns Nothing, so the name box is left
+                ' empty.
+                Dim ScalarResult As Object = ECmd.ExecuteScalar
+                Dim GetResult As String = If(IsDBNull(ScalarResult), "", CStr(ScalarResult))
+                Return GetResult
+            Finally
+                ECnn.Close()
+            End Try
         Else
             Return ""
         End If
