@@ -157,9 +157,11 @@ Public Class fdeProcessSub
 
         If MsgBox("You are about to delete this process record and all associated child records.  Are you sure you want to proceed?", MsgBoxStyle.YesNo, "Warning") = vbYes Then
             ' RemoveCurrent only marks the row Deleted. The DELETE reaches the database in
-            ' SavePROCESSData.
+            ' initialSavePROCESSData.
             SourcePROCESS.RemoveCurrent()
-            SavePROCESSData()
+            initialSavePROCESSData()
+            updateSIC()
+            updateSCC()
 
             ' Delete associated emissions
             Dim cn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
@@ -548,6 +550,8 @@ Public Class fdeProcessSub
     Public Sub updateSIC()
         If txtSIC.Text <> "" Then
             descriptionSIC.Text = GetSICN(txtSIC.Text)
+        Else
+            descriptionSIC.Clear()
         End If
         ' REIC and EIC depend on both codes, so they are recomputed whenever either code changes,
         ' even while one is empty.
@@ -1023,10 +1027,13 @@ Public Class fdeProcessSub
     Private Sub PreviousToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PreviousToolStripMenuItem.Click
         SourcePROCESS.MovePrevious()
         UPDATEStatusbar()
+        DEV = Val(txtDEV.Text)
+        PROID = Val(txtPROID.Text)
     End Sub
 
     Private Sub DeleteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeleteToolStripMenuItem.Click
-        DeleteProcess(txtDEV.Text, txtPROID.Text)
+        If SourcePROCESS.Count = 0 Then Exit Sub
+        DeleteProcess(Val(txtDEV.Text), Val(txtPROID.Text))
         UPDATEStatusbar()
     End Sub
 
