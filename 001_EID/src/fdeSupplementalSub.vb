@@ -78,6 +78,7 @@ Public Class fdeSupplementalSub
             Dim ssub As String = ""
             fdeConnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
             fdeConnection.Open()
+            Try
             ssub = "SELECT * FROM S_UP WHERE" _
             & " FACID=?" _
             & " AND CO=?" _
@@ -96,7 +97,9 @@ Public Class fdeSupplementalSub
             DtSUP.Clear()
             DaSUP.Fill(DtSUP)
             SourceSUP.DataSource = DtSUP
-            fdeConnection.Close()
+            Finally
+                fdeConnection.Close()
+            End Try
         End If
     End Sub
 
@@ -345,6 +348,9 @@ Public Class fdeSupplementalSub
                 SaveSUPData()
             ElseIf response = vbNo Then
 
+                DtSUP.RejectChanges()
+            Else
+                Exit Sub
             End If
         End If
         Me.Close()
