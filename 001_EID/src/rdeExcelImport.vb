@@ -231,9 +231,16 @@ Public Class rdeExcelImport
             Next
         Catch ex As Exception
             MsgBox(ex.ToString)
+            SourceRECEP.CancelEdit()
+            DtRECEP.Clear()
+            SaveToDatabaseToolStripMenuItem.Enabled = False
+            Exit Sub
         End Try
-        ' This check still runs after an exception above, against whatever rows were added before
-        ' it.
+        ' This commits the row still pending from the last SourceRECEP.AddNew (the view's last item;
+        ' EndEdit alone ends only the current row's edit), so it appears in DtRECEP with state Added,
+        ' has its key fields checked and gets converted.
+        If SourceRECEP.Count > 0 Then CType(SourceRECEP(SourceRECEP.Count - 1), DataRowView).EndEdit()
+        ' This check runs only when every row was built without an exception.
         If NullKeyFields() Then
             SaveToDatabaseToolStripMenuItem.Enabled = False
             MsgBox("One or more key fields are missing.  Receptor records must include a RECID, CO, AB, DIS, and RECGROUP", MsgBoxStyle.Exclamation, "Invalid key fields detected")
@@ -263,10 +270,6 @@ Public Class rdeExcelImport
     ''' which is interpreted according to COORD_SYS and DATUM.
     ''' </summary>
     Sub UpdateRECEPRecords()
-        ' This commits the row still pending from the last SourceRECEP.AddNew (the view's last item;
-        ' EndEdit alone ends only the current row's edit), so it appears in DtRECEP with state Added
-        ' and gets converted.
-        If SourceRECEP.Count > 0 Then CType(SourceRECEP(SourceRECEP.Count - 1), DataRowView).EndEdit()
         SourceRECEP.EndEdit()
         Dim row As System.Data.DataRow
         Dim DatumIn As String, CoordIn As String, UTMZoneIn As Integer, UE83In As Double, UN83In As Double
@@ -499,6 +502,9 @@ Public Class rdeExcelImport
                             ConvertUTMToGeodetic(UE83In * 1000, UN83In * 1000, UTMZoneIn, GEONAD27Lon, GEONAD27Lat)
                             SetDatumInputOutput(DatumIn, "WGS84")
                             ConvertUTMToGeodetic(UE83In * 1000, UN83In * 1000, UTMZoneIn, GEOWGS84Lon, GEOWGS84Lat)
+                        Case Else
+                            ' A COORD_SYS code not handled above leaves the row as imported.
+                            Continue For
                     End Select
                     ' UTMZONE from the sheet is overwritten with the zone left in ZoneOutput by
                     ' the last conversion that set it.
@@ -580,7 +586,7 @@ Public Class rdeExcelImport
         Try
 
             strFileName = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Filename & ";Extended Properties=Excel 8.0;"
-            Dim oleExCon As New OleDb.OleDbConnection(strFileName)
+            Using oleExCon As New OleDb.OleDbConnection(strFileName)
 
             oleExCon.Open()
             Dim strSQL As String
@@ -597,6 +603,7 @@ Public Class rdeExcelImport
             bindingSourceMDB.DataSource = DtImport
             Me.DataGridView1.DataSource = bindingSourceMDB
             oleExCon.Close()
+            End Using
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -640,18 +647,27 @@ Public Class rdeExcelImport
         }
 
         cmd.Connection.Open()
-        ' An incoming record replaces an existing one only when all five keys match: RECID, CO,
-        ' AB, DIS and RECGROUP. This delete must run before the insert, or replaced records would
-        ' be duplicated.
-        SQL = "DELETE * FROM RECEP WHERE EXISTS (SELECT * FROM TempRECEP WHERE (RECEP.RECID = TempRECEP.RECID) AND (RECEP.CO = TempRECEP.CO) AND (RECEP.AB = TempRECEP.AB) AND (RECEP.DIS = TempRECEP.DIS) AND( RECEP.RECGROUP = TempRECEP.RECGROUP))"
-        cmd.CommandText = SQL
+        Try
+            cmd.Transaction = cn.BeginTransaction()
+            ' An incoming record replaces an existing one only when all five keys match: RECID, CO,
+            ' AB, DIS and RECGROUP. This delete must run before the insert, or replaced records would
+            ' be duplicated.
+            SQL = "DELETE * FROM RECEP WHERE EXISTS (SELECT * FROM TempRECEP WHERE (RECEP.RECID = TempRECEP.RECID) AND (RECEP.CO = TempRECEP.CO) AND (RECEP.AB = TempRECEP.AB) AND (RECEP.DIS = TempRECEP.DIS) AND( RECEP.RECGROUP = TempRECEP.RECGROUP))"
+            cmd.CommandText = SQL
 
-        cmd.ExecuteNonQuery()
-        SQL = "INSERT INTO RECEP SELECT RECID, CO, AB, DIS, RECGROUP, RECNAME, RECTYPE, UTMZONE, COORD_SYS, DATUM, SPHEROID, X_USERCOORD, Y_USERCOORD, UE_NAD27, UN_NAD27, UE_NAD83, UN_NAD83, LAT_NAD83, LON_NAD83, X_TA83, Y_TA83, Xwork, Ywork, ZoneWork, ELEV, POPRES, POPWORK, LOC_METH, ARB_LOC_METH FROM TEMPRECEP"
-        cmd.CommandText = SQL
+            cmd.ExecuteNonQuery()
+            SQL = "INSERT INTO RECEP SELECT RECID, CO, AB, DIS, RECGROUP, RECNAME, RECTYPE, UTMZONE, COORD_SYS, DATUM, SPHEROID, X_USERCOORD, Y_USERCOORD, UE_NAD27, UN_NAD27, UE_NAD83, UN_NAD83, LAT_NAD83, LON_NAD83, X_TA83, Y_TA83, Xwork, Ywork, ZoneWork, ELEV, POPRES, POPWORK, LOC_METH, ARB_LOC_METH FROM TEMPRECEP"
+            cmd.CommandText = SQL
 
-        cmd.ExecuteNonQuery()
-        cn.Close()
+            cmd.ExecuteNonQuery()
+            cmd.Transaction.Commit()
+        Catch
+            If cmd.Transaction IsNot Nothing Then cmd.Transaction.Rollback()
+            Throw
+        Finally
+            cn.Close()
+            Cursor = Cursors.Arrow
+        End Try
 
         StatusLabel1.Text = "Ready"
 
@@ -661,7 +677,7 @@ Public Class rdeExcelImport
         RDERecDataEntry.LoadData()
 
 
-        MsgBox((DataGridView1.Rows.Count.ToString & " " & "records have been saved to your database.  Use the Receptor Data Entry Form to edit the records."), MsgBoxStyle.Information, ("Records Saved"))
+        MsgBox((DtRECEP.Rows.Count.ToString & " " & "records have been saved to your database.  Use the Receptor Data Entry Form to edit the records."), MsgBoxStyle.Information, ("Records Saved"))
         Me.Close()
     End Sub
 
@@ -685,10 +701,11 @@ Public Class rdeExcelImport
 
     End Sub
     ''' <summary>
-    ''' A non-zero row count converts to True. With no rows, saving is disabled.
+    ''' Saving stays enabled only while rows remain and CreateRecords left it enabled. With no
+    ''' rows, saving is disabled.
     ''' </summary>
     Sub ONOFFSaveData()
-        If DataGridView2.Rows.Count Then
+        If DataGridView2.Rows.Count > 0 AndAlso SaveToDatabaseToolStripMenuItem.Enabled Then
             SaveToDatabaseToolStripMenuItem.Enabled = True
         Else
             SaveToDatabaseToolStripMenuItem.Enabled = False
