@@ -14,12 +14,13 @@ Public Class rdeKMLImport
     ''' switched off through ONOFFCreate.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim dlg As New OpenFileDialog
-        With dlg
-            .ShowDialog()
-            filename = .FileName
-            TextBox1.Text = .FileName
-        End With
+        Using dlg As New OpenFileDialog
+            With dlg
+                .ShowDialog()
+                filename = .FileName
+                TextBox1.Text = .FileName
+            End With
+        End Using
     End Sub
     ''' <summary>
     ''' Fills the name boxes from the key codes and clears a name when its code is empty. The county
@@ -141,8 +142,8 @@ Public Class rdeKMLImport
         ' order.
         For rowct As Integer = 0 To Me.DataGridView2.Rows.Count - 2
             Dim LatLng() As String
-            ' KML coordinates read "lon,lat,alt". Index 2 is read, so a point written without an
-            ' altitude throws here.
+            ' KML coordinates read "lon,lat,alt". A point written without an altitude leaves the
+            ' elevation empty.
             LatLng = Split(DataGridView3(0, rowct).Value, ",")
             ' IDs continue from the highest existing one for this county, air basin and district.
             ' With a maximum of 41, three placemarks get 42, 43 and 44.
@@ -158,7 +159,7 @@ Public Class rdeKMLImport
                 .Item(4) = txtRECGROUP.Text
                 .Item(5) = Me.DataGridView2.Item(0, rowct).Value
                 .Item(6) = txtRECTYPE.Text
-                .Item(24) = LatLng(2)
+                If LatLng.Length > 2 Then .Item(24) = LatLng(2)
                 .Item(29) = LatLng(0)
                 .Item(30) = LatLng(1)
             End With
