@@ -161,7 +161,7 @@ Public Class rdeKMLImport2
                     ' Each folder name starts a new folder node. Placemarks that follow attach to
                     ' it through folderind, and ind restarts at 0.
                     Case 0
-                        TreeView1.Nodes(0).Nodes.Add(inXmlNode.OuterXml.Trim)
+                        TreeView1.Nodes(0).Nodes.Add(inXmlNode.InnerText.Trim)
                         folderind += 1
                         ind = 0
 
@@ -169,25 +169,23 @@ Public Class rdeKMLImport2
                     Case 1
                         ' A placemark name met before any folder name indexes folder -1 and
                         ' throws. The open-file handler shows that message.
-                        TreeView1.Nodes(0).Nodes(folderind).Nodes.Add(inXmlNode.OuterXml.Trim)
+                        TreeView1.Nodes(0).Nodes(folderind).Nodes.Add(inXmlNode.InnerText.Trim)
+                        ind = TreeView1.Nodes(0).Nodes(folderind).Nodes.Count - 1
 
 
                     Case 2
                         If pnt = True Then
-                            ' ind advances only after coordinates, so it points at the current
-                            ' placemark only while every placemark has exactly one coordinates
-                            ' element.
+                            ' ind is set when the placemark name is added, so every coordinates
+                            ' element of a placemark attaches to that placemark.
                             TreeView1.Nodes(0).Nodes(folderind).Nodes(ind).Nodes.Add("Point")
                         Else
                             TreeView1.Nodes(0).Nodes(folderind).Nodes(ind).Nodes.Add("Polygon")
                         End If
-                        ' Tuples are split on single spaces. A line break or tab between tuples
-                        ' stays inside one node's text.
-                        Dim arrString() As String = Split(inXmlNode.OuterXml.Trim, " ")
+                        ' Tuples are split on any run of spaces, tabs and line breaks.
+                        Dim arrString() As String = inXmlNode.OuterXml.Trim().Split(New Char() {" "c, ControlChars.Tab, ControlChars.Cr, ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
                         For lpInd = 0 To arrString.Length - 1
                             TreeView1.Nodes(0).Nodes(folderind).Nodes(ind).Nodes(0).Nodes.Add(arrString(lpInd))
                         Next
-                        ind += 1
 
                 End Select
 
@@ -252,6 +250,14 @@ Public Class rdeKMLImport2
 
     Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
 
+        '--Drop unsaved rows of an earlier click before creating them again
+        SourceRECEP.EndEdit()
+        For iDel As Integer = DtRECEP.Rows.Count - 1 To 0 Step -1
+            If DtRECEP.Rows(iDel).RowState = DataRowState.Added Then
+                DtRECEP.Rows.RemoveAt(iDel)
+            End If
+        Next
+
         '--Get next MaxRECID value
         GetNextID()
 
@@ -259,7 +265,7 @@ Public Class rdeKMLImport2
             For Each objChildNode As TreeNode In TreeView1.Nodes(0).Nodes(idxNodeChild).Nodes
                 ' Nodes(0) under a placemark is the Point or Polygon node added by AddNode. Its
                 ' children are the coordinate tuples.
-                For Each objChildNodeName As TreeNode In TreeView1.Nodes(0).Nodes(idxNodeChild).Nodes(0).Nodes
+                For Each objChildNodeName As TreeNode In objChildNode.Nodes
                     If objChildNodeName.Text = "Point" Then
                         For Each objPointCoordnates As TreeNode In TreeView1.Nodes(0).Nodes(idxNodeChild).Nodes(objChildNode.Index).Nodes(0).Nodes
                             StatusLabel1.Text = "Creating receptor records..."
@@ -268,8 +274,8 @@ Public Class rdeKMLImport2
                             Dim rowValuesArray() As String = Split(objPointCoordnates.Text, ",")
                             ' IDs continue after the largest saved RECID for this county, air
                             ' basin and district. With a maximum of 41, three points get 42, 43
-                            ' and 44. A second click before saving reads the same maximum and
-                            ' numbers from 42 again.
+                            ' and 44. A second click before saving reads the same maximum, so the
+                            ' unsaved rows of the earlier click are dropped first.
                             MaxRecID += 1
                             Dim newRECEProw As DataRowView
                             newRECEProw = SourceRECEP.AddNew
@@ -287,8 +293,8 @@ Public Class rdeKMLImport2
                             ' latitude (Y).
                             newRECEProw.Item(11) = rowValuesArray(0) 'X_USERCOORD
                             newRECEProw.Item(12) = rowValuesArray(1) 'Y_USERCOORD
-                            ' A tuple without an altitude has no index 2 and throws here.
-                            newRECEProw.Item(24) = rowValuesArray(2) 'ELEV
+                            ' A tuple without an altitude leaves ELEV empty.
+                            If rowValuesArray.Length > 2 Then newRECEProw.Item(24) = rowValuesArray(2) 'ELEV
 
                         Next
                     End If
@@ -434,18 +440,18 @@ Public Class rdeKMLImport2
 
         Dim alternate As Boolean = False
 
-        ' These results are not reset per row. A COORD_SYS other than DD, TA, U10 or U11 therefore
-        ' writes the previous converted row's values, or zeros on the first row.
+        ' These results are not reset per row. A COORD_SYS other than DD, TA, U10 or U11 leaves
+        ' the row as it is.
         For Each iRow In DtRECEP.Rows
 
             ' Row state is read here, so this must run before SaveRECEPData, whose AcceptChanges
             ' turns every row Unchanged and would leave nothing to convert.
             If (iRow.RowState = DataRowState.Added Or iRow.RowState = DataRowState.Modified) Then
-                ' A row is converted only when UTMZONE (column 7) is set as well. Button2_Click
-                ' leaves that column empty, so it has to come from a grid edit.
+                ' A row is converted only when UTMZONE (column 7) is set as well, unless
+                ' COORD_SYS is DD, which needs no zone. Button2_Click leaves that column empty.
                 If Not IsDBNull(iRow.Item(8)) _
                         And Not IsDBNull(iRow.Item(9)) _
-                        And Not IsDBNull(iRow.Item(7)) _
+                        And (Not IsDBNull(iRow.Item(7)) Or iRow.Item(8).ToString = "DD") _
                         And Not IsDBNull(iRow.Item(11)) _
                         And Not IsDBNull(iRow.Item(12)) Then
                     '--initialize geotrans
@@ -454,7 +460,7 @@ Public Class rdeKMLImport2
                     '--GeoTrans Convert
                     COORD_SYS = iRow.Item(8) 'COORD_SYS
                     DATUM = iRow.Item(9) 'DATUM
-                    UTMZONEOUT = iRow.Item(7) 'UTMZONE
+                    If Not IsDBNull(iRow.Item(7)) Then UTMZONEOUT = iRow.Item(7) 'UTMZONE
                     X_USERCOORD = iRow.Item(11) 'X_USERCOORD ' EAST LONG
                     Y_USERCOORD = iRow.Item(12) 'Y_USERCOORD '  NORTH LAT
 
@@ -641,7 +647,8 @@ Public Class rdeKMLImport2
                             GeoTrans.ConvertUTMToGeodetic(X_USERCOORD * 1000, Y_USERCOORD * 1000, UTMZONEUSR, YLAT_NAD27, XLONG_NAD27)
                             GeoTrans.SetDatumInputOutput(DATUM, "WGS84")
                             GeoTrans.ConvertUTMToGeodetic(X_USERCOORD * 1000, Y_USERCOORD * 1000, UTMZONEUSR, YLAT_WGS84, XLONG_WGS84)
-
+                        Case Else
+                            Continue For
                     End Select
 
                     iRow.Item(7) = UTMZONE
