@@ -84,33 +84,28 @@ Public Class rdeKMLSelectLocation
             If flag Then
                 Select Case index
                     Case Is = 0
-                        TreeView1.Nodes.Item(0).Nodes.Add(inXmlNode.OuterXml.Trim)
+                        TreeView1.Nodes.Item(0).Nodes.Add(inXmlNode.InnerText.Trim)
                     Case Is = 1
-                        TreeView1.Nodes.Item(0).Nodes.Item(0).Nodes.Add(inXmlNode.OuterXml.Trim)
+                        TreeView1.Nodes.Item(0).Nodes.Item(0).Nodes.Add(inXmlNode.InnerText.Trim)
                     Case Is = 2
+                        ' Coordinates go to the latest placemark under the first folder node.
+                        ind = TreeView1.Nodes.Item(0).Nodes.Item(0).Nodes.Count - 1
                         ' make a node for point and a node for polyline or polygon
                         If pnt Then
-                            ' Nodes.Item(ind) relies on each placemark owning exactly one
-                            ' coordinates element, appearing in document order after its name.
-                            ' Then ind equals the placemark's position under the first folder
-                            ' node. A placemark without geometry, or with several rings, moves
-                            ' later coordinates onto other placemarks or past the last one.
                             TreeView1.Nodes.Item(0).Nodes.Item(0).Nodes.Item(ind).Nodes.Add("Point")
                         Else
                             TreeView1.Nodes.Item(0).Nodes.Item(0).Nodes.Item(ind).Nodes.Add("Polygon")
                         End If
                         Dim itemCordinate As String = inXmlNode.OuterXml.Trim
-                        ' Tuples are split on single spaces only. For example "-118.2,34.1,0
-                        ' -118.3,34.2,0" gives two children, while tuples separated by line breaks
-                        ' stay in one string.
-                        Dim arr() As String = Split(itemCordinate, " ")
+                        ' Tuples are split on any run of spaces, tabs and line breaks. For example
+                        ' "-118.2,34.1,0 -118.3,34.2,0" gives two children.
+                        Dim arr() As String = itemCordinate.Split(New Char() {" "c, ControlChars.Tab, ControlChars.Cr, ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
                         For ij As Integer = 0 To arr.Length - 1 Step 1
                             ' Tuples always go under the placemark's first child. That child is
                             ' the geometry node just added only when this is the placemark's first
                             ' coordinates element.
                             TreeView1.Nodes.Item(0).Nodes.Item(0).Nodes.Item(ind).Nodes.Item(0).Nodes.Add(arr(ij))
                         Next
-                        ind += 1
                 End Select
                 ' Only the first text leaf after a matched element is used; the flag then stays
                 ' cleared until the next match.
@@ -143,19 +138,19 @@ Public Class rdeKMLSelectLocation
         nodeLevel = TreeView1.SelectedNode.Level
         Dim node As TreeNode = CType(sender, TreeView).SelectedNode
         ' Level 2 holds placemark nodes, with the file node at 0 and folder nodes at 1. The
-        ' startup message nodes sit at level 0 and are ignored. Every level-2 node is expected to
-        ' have a geometry child. A placemark whose first child is Polygon leaves the previous
-        ' point's values in the boxes.
-        If nodeLevel = 2 AndAlso TreeView1.SelectedNode.Nodes.Item(0).Text = "Point" Then
+        ' startup message nodes sit at level 0 and are ignored. A level-2 node without a geometry
+        ' child, or whose first child is Polygon, leaves the previous point's values in the
+        ' boxes.
+        If nodeLevel = 2 AndAlso TreeView1.SelectedNode.Nodes.Count > 0 AndAlso TreeView1.SelectedNode.Nodes.Item(0).Text = "Point" Then
             nodeIndex = TreeView1.SelectedNode.Index
             TextBox4.Text = TreeView1.SelectedNode.Text
             ' KML tuples are longitude,latitude,altitude, and only the first tuple of the point is
-            ' read. It must have all three parts for arr(2), e.g. "-118.25,34.05,120" gives
-            ' longitude -118.25, latitude 34.05 and elevation 120.
+            ' read. Altitude is optional and leaves the elevation empty when missing, e.g.
+            ' "-118.25,34.05,120" gives longitude -118.25, latitude 34.05 and elevation 120.
             Dim arr() As String = Split(TreeView1.SelectedNode.Nodes.Item(0).Nodes.Item(0).Text, ",")
             TextBox1.Text = arr(0)
             TextBox2.Text = arr(1)
-            TextBox3.Text = arr(2)
+            TextBox3.Text = If(arr.Length > 2, arr(2), "")
         End If
         ONOFFCopyPaste()
     End Sub
