@@ -70,19 +70,24 @@ Public Class rdeKmlImportViewEditRec
         Dim cn As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
         Dim cmd As New OleDb.OleDbCommand
         cmd.Connection = cn
-        cmd.Connection.Open()
-        ' Deleting RECEP rows that match a staged row on all five of RECID, CO, AB, DIS and
-        ' RECGROUP must run before the INSERT, so each staged record replaces its match instead of
-        ' duplicating it.
-        cmd.CommandText = "DELETE * FROM RECEP WHERE EXISTS (SELECT * FROM TempRECEP WHERE (RECEP.RECID = TempRECEP.RECID) AND (RECEP.CO = TempRECEP.CO) AND (RECEP.AB = TempRECEP.AB) AND (RECEP.DIS = TempRECEP.DIS) AND( RECEP.RECGROUP = TempRECEP.RECGROUP))"
-        cmd.ExecuteNonQuery()
-        ' With no target column list, the INSERT fills RECEP by position, so this select list must
-        ' follow RECEP's column order.
-        cmd.CommandText = "INSERT INTO RECEP SELECT RECID, CO, AB, DIS, RECGROUP, RECNAME, RECTYPE, UTMZONE, COORD_SYS, DATUM, SPHEROID, X_USERCOORD, Y_USERCOORD, UE_NAD27, UN_NAD27, UE_NAD83, UN_NAD83, LAT_NAD83, LON_NAD83, X_TA83, Y_TA83, Xwork, Ywork, ZoneWork, ELEV, POPRES, POPWORK, LOC_METH, ARB_LOC_METH FROM TEMPRECEP"
-        cmd.ExecuteNonQuery()
-        cn.Close()
-        StatusLabel1.Text = "Ready"
-        Cursor = Cursors.Arrow
+        Try
+            cmd.Connection.Open()
+            cmd.Transaction = cn.BeginTransaction()
+            ' Deleting RECEP rows that match a staged row on all five of RECID, CO, AB, DIS and
+            ' RECGROUP must run before the INSERT, so each staged record replaces its match instead of
+            ' duplicating it.
+            cmd.CommandText = "DELETE * FROM RECEP WHERE EXISTS (SELECT * FROM TempRECEP WHERE (RECEP.RECID = TempRECEP.RECID) AND (RECEP.CO = TempRECEP.CO) AND (RECEP.AB = TempRECEP.AB) AND (RECEP.DIS = TempRECEP.DIS) AND( RECEP.RECGROUP = TempRECEP.RECGROUP))"
+            cmd.ExecuteNonQuery()
+            ' With no target column list, the INSERT fills RECEP by position, so this select list must
+            ' follow RECEP's column order.
+            cmd.CommandText = "INSERT INTO RECEP SELECT RECID, CO, AB, DIS, RECGROUP, RECNAME, RECTYPE, UTMZONE, COORD_SYS, DATUM, SPHEROID, X_USERCOORD, Y_USERCOORD, UE_NAD27, UN_NAD27, UE_NAD83, UN_NAD83, LAT_NAD83, LON_NAD83, X_TA83, Y_TA83, Xwork, Ywork, ZoneWork, ELEV, POPRES, POPWORK, LOC_METH, ARB_LOC_METH FROM TEMPRECEP"
+            cmd.ExecuteNonQuery()
+            cmd.Transaction.Commit()
+        Finally
+            cn.Close()
+            StatusLabel1.Text = "Ready"
+            Cursor = Cursors.Arrow
+        End Try
         RDERecDataEntry.LoadData()
         MsgBox(DataGridView1.Rows.Count.ToString & " records have been saved to your database.  Use the Receptor Data Entry Form to edit the records.", MsgBoxStyle.Information, "Records Saved")
         Me.Close()
