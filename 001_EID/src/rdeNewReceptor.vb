@@ -34,7 +34,7 @@ Public Class rdeNewReceptor
     Sub PopulateGroup()
         Dim OLEDBCOmd As OleDb.OleDbCommand
         Dim OLEDBreader As OleDb.OleDbDataReader
-        Dim OLEDbConn As OleDb.OleDbConnection
+        Dim OLEDbConn As OleDb.OleDbConnection = Nothing
         Try
             OLEDbConn = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
             OLEDBCOmd = New OleDb.OleDbCommand
@@ -46,12 +46,13 @@ Public Class rdeNewReceptor
             While OLEDBreader.Read()
                 ComboBox2.Items.Add(OLEDBreader.Item("RECGROUP").ToString)
             End While
-            ' This throws when RECEP has no groups; the empty Catch then leaves the list empty and
-            ' the reader unclosed.
+            ' This throws when RECEP has no groups; the empty Catch then leaves the list empty.
             ComboBox2.SelectedIndex = 0
             OLEDBreader.Close()
         Catch ex As Exception
 
+        Finally
+            If OLEDbConn IsNot Nothing Then OLEDbConn.Dispose()
         End Try
     End Sub
 
@@ -115,7 +116,7 @@ Public Class rdeNewReceptor
 
     Private Sub txtRECID_Validating(sender As Object, e As ComponentModel.CancelEventArgs) Handles txtRECID.Validating
         If txtRECID.Text <> "" Or Val(txtRECID.Text) = 0 Then
-            If IsNumeric(txtRECID.Text) = False Then
+            If IsNumeric(txtRECID.Text) = False OrElse Val(txtRECID.Text) < 1 Then
                 MessageBox.Show("This field only accepts numeric values greater or equal to 1.", "Input Error")
                 txtRECID.SelectionStart = 0
                 txtRECID.SelectionLength = txtRECID.Text.Length
