@@ -60,12 +60,12 @@ Public Class rdeSettings
         LoadForm()
     End Sub
     Sub PopulateGroup()
-
+        Dim reader As OleDbDataReader = Nothing
+        Dim conn As OleDbConnection = Nothing
         Try
-            Dim reader As OleDbDataReader
 
 
-            Dim conn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
+            conn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
             Dim command As OleDbCommand = New OleDbCommand()
             command.CommandText = "SELECT RECGROUP FROM RECEP GROUP BY RECGROUP"
             command.Connection = conn
@@ -77,10 +77,14 @@ Public Class rdeSettings
             While reader.Read()
                 Me.ComboBox2.Items.Add(reader("RECGROUP").ToString)
             End While
-            Me.ComboBox2.SelectedIndex = 0
+            If Me.ComboBox2.Items.Count > 0 Then Me.ComboBox2.SelectedIndex = 0
             reader.Close()
 
         Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
+            If reader IsNot Nothing Then reader.Close()
+            If conn IsNot Nothing Then conn.Dispose()
         End Try
     End Sub
     Sub LoadForm()
