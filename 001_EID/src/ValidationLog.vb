@@ -425,6 +425,7 @@ Public Class ValidationLog
         ' inserted. A key column that is NULL never matches with =, so the old copy of such a row
         ' is not deleted.
         Try
+        DbCommand.Transaction = tempConnection.BeginTransaction()
         DbCommand.CommandText = _
         "DELETE * FROM RECEP WHERE EXISTS " & _
         "(SELECT * FROM TempRECEP WHERE " & _
@@ -434,8 +435,8 @@ Public Class ValidationLog
         "(RECEP.DIS = TempRECEP.DIS) AND " & _
         "( RECEP.RECGROUP = " & _
         "TempRECEP.RECGROUP))"
-        ' No transaction wraps the two statements. If the INSERT fails, the rows deleted here stay
-        ' deleted.
+        ' Both statements run in one transaction, so if the INSERT fails, closing the connection
+        ' rolls the DELETE back.
         DbCommand.ExecuteNonQuery()
         ' No target column list is given. Every column named here must exist in TempRECEP, and
         ' RECEP must accept this set of columns.
@@ -477,6 +478,7 @@ Public Class ValidationLog
          "UN_WGS84 " & _
         "FROM TEMPRECEP"
         DbCommand.ExecuteNonQuery()
+        DbCommand.Transaction.Commit()
         Finally
             tempConnection.Close()
         End Try
@@ -499,6 +501,7 @@ Public Class ValidationLog
         DbCommand.Connection.Open()
 
         Try
+        DbCommand.Transaction = tempConnection.BeginTransaction()
         DbCommand.CommandText = _
         "DELETE * FROM PROPPNTS WHERE EXISTS " & _
         "(SELECT * FROM TempPROPPNTS WHERE " & _
@@ -531,6 +534,7 @@ Public Class ValidationLog
          "UN_WGS84 " & _
         "FROM TEMPPROPPNTS"
         DbCommand.ExecuteNonQuery()
+        DbCommand.Transaction.Commit()
         Finally
             tempConnection.Close()
         End Try
@@ -551,6 +555,7 @@ Public Class ValidationLog
         DbCommand.Connection = tempConnection
         DbCommand.Connection.Open()
         Try
+        DbCommand.Transaction = tempConnection.BeginTransaction()
         DbCommand.CommandText = _
         "DELETE * FROM PROP WHERE EXISTS " & _
         "(SELECT * FROM TempPROP WHERE " & _
@@ -577,6 +582,7 @@ Public Class ValidationLog
         "GEOID " & _
         "FROM TEMPPROP"
         DbCommand.ExecuteNonQuery()
+        DbCommand.Transaction.Commit()
         Finally
             tempConnection.Close()
         End Try
@@ -597,6 +603,7 @@ Public Class ValidationLog
         DbCommand.Connection = tempConnection
         DbCommand.Connection.Open()
         Try
+        DbCommand.Transaction = tempConnection.BeginTransaction()
         DbCommand.CommandText = _
         "DELETE * FROM BLDGPNTS WHERE EXISTS " & _
         "(SELECT * FROM TempBLDGPNTS WHERE " & _
@@ -631,6 +638,7 @@ Public Class ValidationLog
        "UN_WGS84 " & _
        "FROM TEMPBLDGPNTS"
         DbCommand.ExecuteNonQuery()
+        DbCommand.Transaction.Commit()
         Finally
             tempConnection.Close()
         End Try
@@ -653,6 +661,7 @@ Public Class ValidationLog
         DbCommand.Connection = tempConnection
         DbCommand.Connection.Open()
         Try
+        DbCommand.Transaction = tempConnection.BeginTransaction()
         DbCommand.CommandText = _
         "DELETE * FROM BLDG WHERE EXISTS " & _
         "(SELECT * FROM TempBLDG WHERE " & _
@@ -683,6 +692,7 @@ Public Class ValidationLog
          "GEOID " & _
          "FROM TEMPBLDG"
         DbCommand.ExecuteNonQuery()
+        DbCommand.Transaction.Commit()
         Finally
             tempConnection.Close()
         End Try
@@ -704,6 +714,7 @@ Public Class ValidationLog
         DbCommand.Connection = tempConnection
         DbCommand.Connection.Open()
         Try
+        DbCommand.Transaction = tempConnection.BeginTransaction()
         DbCommand.CommandText = _
         "DELETE * FROM S_UP WHERE EXISTS " & _
         "(SELECT * FROM TempS_UP WHERE " & _
@@ -733,6 +744,7 @@ Public Class ValidationLog
          "GEOID " & _
          "FROM TEMPS_UP"
         DbCommand.ExecuteNonQuery()
+        DbCommand.Transaction.Commit()
         Finally
             tempConnection.Close()
         End Try
@@ -754,6 +766,7 @@ Public Class ValidationLog
         DbCommand.Connection = tempConnection
         DbCommand.Connection.Open()
         Try
+        DbCommand.Transaction = tempConnection.BeginTransaction()
         DbCommand.CommandText = _
         "DELETE * FROM EXCESS WHERE EXISTS " & _
         "(SELECT * FROM TempEXCESS WHERE " & _
@@ -787,6 +800,7 @@ Public Class ValidationLog
          "FROM TEMPEXCESS"
 
         DbCommand.ExecuteNonQuery()
+        DbCommand.Transaction.Commit()
         Finally
             tempConnection.Close()
         End Try
@@ -812,6 +826,7 @@ Public Class ValidationLog
         ' Same delete-then-insert pattern as the other Save methods. The exception from a failed
         ' statement is not caught here; it reaches the Catch in btnImport_Click.
         Try
+        DbCommand.Transaction = tempConnection.BeginTransaction()
         DbCommand.CommandText = _
         "DELETE * FROM FACILITY WHERE EXISTS " & _
         "(SELECT * FROM TempFACILITY WHERE " & _
@@ -924,6 +939,7 @@ Public Class ValidationLog
 
 
         DbCommand.ExecuteNonQuery()
+        DbCommand.Transaction.Commit()
         Finally
             tempConnection.Close()
         End Try
@@ -946,6 +962,7 @@ Public Class ValidationLog
         DbCommand.Connection = tempConnection
         DbCommand.Connection.Open()
         Try
+        DbCommand.Transaction = tempConnection.BeginTransaction()
         DbCommand.CommandText = _
         "DELETE * FROM STACK WHERE EXISTS " & _
         "(SELECT * FROM TempSTACK WHERE " & _
@@ -1010,6 +1027,7 @@ Public Class ValidationLog
         "FROM TEMPSTACK"
 
         DbCommand.ExecuteNonQuery()
+        DbCommand.Transaction.Commit()
         Finally
             tempConnection.Close()
         End Try
@@ -1029,6 +1047,7 @@ Public Class ValidationLog
         DbCommand.Connection = tempConnection
         DbCommand.Connection.Open()
         Try
+        DbCommand.Transaction = tempConnection.BeginTransaction()
         DbCommand.CommandText = _
         "DELETE * FROM DEVICE WHERE EXISTS " & _
         "(SELECT * FROM TempDEVICE WHERE " & _
@@ -1078,6 +1097,7 @@ Public Class ValidationLog
          "GEOID " & _
          "FROM TEMPDEVICE"
         DbCommand.ExecuteNonQuery()
+        DbCommand.Transaction.Commit()
         Finally
             tempConnection.Close()
         End Try
@@ -1098,6 +1118,7 @@ Public Class ValidationLog
         DbCommand.Connection = tempConnection
         DbCommand.Connection.Open()
         Try
+        DbCommand.Transaction = tempConnection.BeginTransaction()
         DbCommand.CommandText = _
         "DELETE * FROM PROCESS WHERE EXISTS " & _
         "(SELECT * FROM TempPROCESS WHERE " & _
@@ -1165,6 +1186,7 @@ Public Class ValidationLog
          "GEOID " & _
          "FROM TEMPPROCESS"
         DbCommand.ExecuteNonQuery()
+        DbCommand.Transaction.Commit()
         Finally
             tempConnection.Close()
         End Try
@@ -1186,6 +1208,7 @@ Public Class ValidationLog
         DbCommand.Connection = tempConnection
         DbCommand.Connection.Open()
         Try
+        DbCommand.Transaction = tempConnection.BeginTransaction()
         DbCommand.CommandText = _
         "DELETE * FROM EMISSION WHERE EXISTS " & _
         "(SELECT * FROM TempEMISSION WHERE " & _
@@ -1242,6 +1265,7 @@ Public Class ValidationLog
          "GEOID " & _
          "FROM TEMPEMISSION"
         DbCommand.ExecuteNonQuery()
+        DbCommand.Transaction.Commit()
         Finally
             tempConnection.Close()
         End Try

@@ -155,13 +155,15 @@ Partial Public Class fdeExcelImport
             Next i
 
         Catch ex As Exception
-            ' The error ends the import of the remaining rows, but records added before it stay in
-            ' SourceTEMP. The key-field check below still runs on them.
+            ' The error ends the import of the remaining rows. Saving is disabled and the key-field
+            ' check below is skipped.
             MsgBox(ex.ToString)
+            SaveToDatabaseToolStripMenuItem.Enabled = False
+            Exit Sub
         End Try
 
-        ' The check covers every record in the temporary data, including any added before an
-        ' error. A single record missing a key field blocks saving for the whole import.
+        ' The check covers every record in the temporary data. A single record missing a key field
+        ' blocks saving for the whole import.
         If NullKeyFields() = True Then
             ' Disabling the menu item keeps the user from saving the incomplete records by hand.
             SaveToDatabaseToolStripMenuItem.Enabled = False
