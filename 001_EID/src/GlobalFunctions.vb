@@ -2870,7 +2870,8 @@ Module GlobalFunctions
 
                         Call SetDatumInputOutput(DatumVar, "WGS84")
                         Call GeoTrans.ConvertUTMToGeodetic(Eastingvariable * 1000, Northingvariable * 1000, WestCoast_Zone, WGS84LatVar, WGS84LongVar)
-
+                    Case Else
+                        Continue For
                 End Select
 
                 ' Of everything computed for the row, only these four WGS84 columns are written to
@@ -3329,7 +3330,8 @@ Module GlobalFunctions
 
                         Call SetDatumInputOutput(DatumVar, "WGS84")
                         Call GeoTrans.ConvertUTMToGeodetic(Eastingvariable * 1000, Northingvariable * 1000, WestCoast_Zone, WGS84LatVar, WGS84LongVar)
-
+                    Case Else
+                        Continue For
                 End Select
 
                 ' Only the four WGS84 columns are written back for each converted row.
@@ -3687,7 +3689,8 @@ Module GlobalFunctions
 
                         Call SetDatumInputOutput(DatumVar, "WGS84")
                         Call GeoTrans.ConvertUTMToGeodetic(Eastingvariable * 1000, Northingvariable * 1000, WestCoast_Zone, WGS84LatVar, WGS84LongVar)
-
+                    Case Else
+                        Continue For
                 End Select
 
                 ' Only the four WGS84 columns are written back for each converted row.
