@@ -301,6 +301,7 @@ Partial Public Class FacDataEntry
         minY = 0
         maxX = 0
         maxY = 0
+        BoundsSet = False
 
         Dim grid1 As New NPlot.Grid()
         grid1.VerticalGridType = NPlot.Grid.GridType.Coarse
@@ -454,6 +455,7 @@ Partial Public Class FacDataEntry
         minY = 0
         maxX = 0
         maxY = 0
+        BoundsSet = False
 
         Dim grid1 As New NPlot.Grid()
         grid1.VerticalGridType = NPlot.Grid.GridType.Coarse
@@ -636,29 +638,28 @@ Partial Public Class FacDataEntry
             UTMX.Add(X)
             UTMY.Add(Y)
 
-            ' Bounds use 0 to mean "not yet set". The first point seeds each bound, and later
-            ' points only widen it. A coordinate of exactly 0 counts as unset and is replaced by
-            ' the next point.
+            ' The first point seeds each bound, and later points only widen it.
             If minX > X Then
                 minX = X
-            ElseIf minX = 0 Then
+            ElseIf Not BoundsSet Then
                 minX = X
             End If
             If minY > Y Then
                 minY = Y
-            ElseIf minY = 0 Then
+            ElseIf Not BoundsSet Then
                 minY = Y
             End If
             If maxX < X Then
                 maxX = X
-            ElseIf maxX = 0 Then
+            ElseIf Not BoundsSet Then
                 maxX = X
             End If
             If maxY < Y Then
                 maxY = Y
-            ElseIf maxY = 0 Then
+            ElseIf Not BoundsSet Then
                 maxY = Y
             End If
+            BoundsSet = True
 
             bQRY = False
         Loop

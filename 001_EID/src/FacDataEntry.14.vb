@@ -91,31 +91,32 @@ Partial Public Class FacDataEntry
             XA.Add(X)
             YA.Add(Y)
 
-            ' minX through maxY grow across calls to frame every plotted shape. Zero means not yet
-            ' set, so the first point seeds each bound.
+            ' minX through maxY grow across calls to frame every plotted shape. The first point
+            ' of a drawing seeds each bound.
             If minX > X Then
                 minX = X
-            ElseIf minX = 0 Then
+            ElseIf Not BoundsSet Then
                 minX = X
             End If
 
             If minY > Y Then
                 minY = Y
-            ElseIf minY = 0 Then
+            ElseIf Not BoundsSet Then
                 minY = Y
             End If
 
             If maxX < X Then
                 maxX = X
-            ElseIf maxX = 0 Then
+            ElseIf Not BoundsSet Then
                 maxX = X
             End If
 
             If maxY < Y Then
                 maxY = Y
-            ElseIf maxY = 0 Then
+            ElseIf Not BoundsSet Then
                 maxY = Y
             End If
+            BoundsSet = True
 
             FirstCoord = False
 
@@ -421,7 +422,7 @@ Partial Public Class FacDataEntry
                 Zone = Val(GlobalForms.FDEFacDataEntry.TextBox12.Text)
 
                 Do While rdrP.Read
-                    If IsDBNull(rdrP("UTME").ToString()) Or IsDBNull(rdrP("UTMN").ToString()) Then Exit Sub
+                    If IsDBNull(rdrP("UTME")) Or IsDBNull(rdrP("UTMN")) Then Continue Do
                     X = Val(rdrP("UTME").ToString())
                     Y = Val(rdrP("UTMN").ToString())
 
@@ -505,7 +506,7 @@ Partial Public Class FacDataEntry
                 Dim SQLstringP As String = ""
 
                 Dim FirstCoord = True
-                Dim R1X, R1Y As Single
+                Dim R1X, R1Y, R1Z As Single
 
                 cnDBP = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & GlobalVariables.CDatabase & "")
 
@@ -528,7 +529,7 @@ Partial Public Class FacDataEntry
 
                 Do While rdrP.Read
 
-                    If IsDBNull(rdrP("UTME").ToString()) Or IsDBNull(rdrP("UTMN").ToString()) Then Exit Sub
+                    If IsDBNull(rdrP("UTME")) Or IsDBNull(rdrP("UTMN")) Then Continue Do
 
                     X = Val(rdrP("UTME").ToString())
                     Y = Val(rdrP("UTMN").ToString())
@@ -538,7 +539,7 @@ Partial Public Class FacDataEntry
                     X = X + Val(TextBox8.Text) * 1000
                     Y = Y + Val(TextBox9.Text) * 1000
 
-                    If FirstCoord Then R1X = X : R1Y = Y
+                    If FirstCoord Then R1X = X : R1Y = Y : R1Z = Z
 
                     ''Initialize all datums
                     GeoTrans.GeoInitialize()
@@ -567,7 +568,7 @@ Partial Public Class FacDataEntry
                 ''Do conversions here
                 GeoTrans.ConvertUTMToGeodetic(X_east, Y_north, Zone, Latitude, Longitude)
 
-                SteamFileWriter.WriteLine(Longitude & "," & Latitude & ",0" & " " & "</coordinates>")
+                SteamFileWriter.WriteLine(Longitude & "," & Latitude & "," & R1Z & " " & "</coordinates>")
                 SteamFileWriter.WriteLine("		        </LinearRing>")
                 SteamFileWriter.WriteLine("	          </outerBoundaryIs>")
                 SteamFileWriter.WriteLine("          </Polygon>")

@@ -54,6 +54,8 @@ Partial Public Class FacDataEntry
     Dim minY As Single = 0
     Dim maxX As Single = 0
     Dim maxY As Single = 0
+    ' False until the first plotted point of a drawing has set the four bounds.
+    Dim BoundsSet As Boolean = False
     ''' <summary>
     ''' Zi is the zoom step used when replotting. Button14 multiplies it and Button16 resets it to
     ''' 1.
@@ -90,7 +92,7 @@ Partial Public Class FacDataEntry
         Else
             ' Tabs other than buildings and property replot through BackgroundWorker3 instead of a
             ' direct call.
-            BackgroundWorker3.RunWorkerAsync()
+            If Not BackgroundWorker3.IsBusy Then BackgroundWorker3.RunWorkerAsync()
         End If
 
     End Sub
