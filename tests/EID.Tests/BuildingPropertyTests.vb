@@ -62,8 +62,10 @@ Public Class BuildingPropertyTests
         Dim Entry = OpenBuildings()
         TestDb.Sql(EID.CDatabase, "INSERT INTO PROP (YEAR, CO, FACID, AB, DIS, ID, DESCRIPTION, NPTS) VALUES (2020, 34, 4, 'SV', 'SAC', 1, 'FENCE', 0)")
         Dim Kml As String = Path.Combine(Path.GetDirectoryName(EID.CDatabase), "fence.kml")
-        File.WriteAllText(Kml, "<kml><Document><Folder><name>Site</name><Placemark><name>Fence</name><Polygon><outerBoundaryIs><LinearRing><coordinates>" &
-                          "-121.4891655,38.5795264,4 -121.4880155,38.5795264,5 -121.4880155,38.5804264,6 -121.4891655,38.5795264,4</coordinates></LinearRing></outerBoundaryIs></Polygon></Placemark></Folder></Document></kml>")
+        ' Tuples on lines of their own, as exported KML files write them.
+        File.WriteAllText(Kml, "<kml><Document><Folder><name>Site</name><Placemark><name>Fence</name><Polygon><outerBoundaryIs><LinearRing><coordinates>" & vbLf & vbTab &
+                          Join({"-121.4891655,38.5795264,4", "-121.4880155,38.5795264,5", "-121.4880155,38.5804264,6", "-121.4891655,38.5795264,4"}, vbLf & vbTab) &
+                          vbLf & "</coordinates></LinearRing></outerBoundaryIs></Polygon></Placemark></Folder></Document></kml>")
         Dim Points As New EID.fdeBuildingPropertySub
         Points.SetType(False, False)
         Points.SetAlphaRecord("4", "34", "SV", "SAC", "2020")

@@ -111,8 +111,12 @@ Public Class FacilitySubRecordTests
         ' A toxic pollutant: EMS = EMFACT x PR.
         Dialogs.Answer(Sub() ps.UpdateAllEmissionsWithProcessRateToolStripMenuItem.PerformClick(), Dialogs.Press(DialogResult.Yes), Dialogs.Press(DialogResult.OK), Dialogs.Press(DialogResult.OK))
         Assert.Equal(100.0, CDbl(TestDb.Sql(EID.CDatabase, "SELECT EMS FROM EMISSION WHERE " & Keys & " AND DEV=5")))
-        Dialogs.Answer(Sub() ps.DeleteProcess(5, 1), Dialogs.Press(DialogResult.Yes), Dialogs.Press(DialogResult.OK))
+        Dialogs.Answer(Sub() ps.DeleteProcess(5, 1), Dialogs.Press(DialogResult.Yes))
         Assert.Equal(0L, CLng(TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM PROCESS WHERE PROID=1") + TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM EMISSION") + TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM EXCESS")))
+        ' The last process goes too, and Delete on the emptied window does nothing.
+        Dialogs.Answer(Sub() ps.DeleteProcess(5, 2), Dialogs.Press(DialogResult.Yes))
+        Assert.Equal(0, TestDb.Count(EID.CDatabase, "PROCESS"))
+        Dialogs.Answer(Sub() ps.DeleteToolStripMenuItem.PerformClick())
         ps.Dispose()
     End Sub
 

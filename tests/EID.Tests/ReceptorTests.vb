@@ -205,6 +205,9 @@ Public Class ReceptorTests
     Public Sub KmlFolderImportCreatesReceptorsFromThePoints()
         Dim Frm = Explorer("1|ELM SCHOOL")
         Dim FileName = Kml()
+        ' A polygon placemark ahead of the points, and a name with an ampersand.
+        File.WriteAllText(FileName, File.ReadAllText(FileName).Replace("<Placemark><name>OAK SCHOOL", "<Placemark><name>FIELD</name><Polygon><outerBoundaryIs><LinearRing><coordinates>" &
+            "-118.3,34.1,0 -118.2,34.1,0 -118.3,34.1,0</coordinates></LinearRing></outerBoundaryIs></Polygon></Placemark><Placemark><name>OAK &amp; ELM SCHOOL"))
         Dialogs.Answer(Sub() Frm.ToolStripButton2.PerformClick(),
             Sub(f)
                 With CType(f, EID.RecDataEntry)
@@ -226,7 +229,9 @@ Public Class ReceptorTests
             Dialogs.Press(DialogResult.OK))
 
         Dim Rows = TestDb.Query(EID.CDatabase, "SELECT RECID, RECNAME, X_USERCOORD, ELEV FROM RECEP ORDER BY RECID").Rows
-        Assert.Equal({"1 ELM SCHOOL", "2 OAK SCHOOL -118.3 75", "3 PINE SCHOOL -118.2 90"}, Rows.Cast(Of DataRow).Select(Function(r) (r(0) & " " & r(1) & " " & r(2) & " " & r(3)).Trim()))
+        Assert.Equal({"1 ELM SCHOOL", "2 OAK & ELM SCHOOL -118.3 75", "3 PINE SCHOOL -118.2 90"}, Rows.Cast(Of DataRow).Select(Function(r) (r(0) & " " & r(1) & " " & r(2) & " " & r(3)).Trim()))
+        ' Decimal degrees need no zone to be converted.
+        Assert.InRange(CDbl(TestDb.Sql(EID.CDatabase, "SELECT UE_NAD83 FROM RECEP WHERE RECID = 2")), 379, 381)
     End Sub
 
     <Fact>
@@ -260,6 +265,16 @@ Public Class ReceptorTests
         Assert.Equal({"HOMES", "BIRCH HOME", "DD"}, {r("RECGROUP"), r("RECNAME"), r("COORD_SYS")}.Select(Function(v) v.ToString))
         Assert.Equal(34.2, CDbl(r("LAT_NAD83")), 6)
         Assert.Equal(2, Frm.DataGridView1.Rows.Count)
+
+        ' A last row without its group is reported, and Save to Database stays off.
+        Sheet.GetRow(1).RemoveCell(Sheet.GetRow(1).GetCell(4))
+        Using Out = File.Create(Book)
+            Wb.Write(Out)
+        End Using
+        EID.rdeExcelFile = Book
+        Dim Import As New EID.rdeExcelImport
+        Dialogs.Answer(Sub() Import.Show(), Dialogs.Press(DialogResult.OK))
+        Assert.False(Import.SaveToDatabaseToolStripMenuItem.Enabled)
     End Sub
 
     <Fact>

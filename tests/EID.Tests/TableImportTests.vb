@@ -82,6 +82,21 @@ Public Class TableImportTests
     End Sub
 
     <Fact>
+    Public Sub AWorkbookWhoseLastRowLacksItsKeyIsNotSaved()
+        Facility()
+        TestDb.Sql(EID.CDatabase, "INSERT INTO PROCESS (CO, FACID, AB, DIS, DEV, PROID, YEAR) VALUES (19, 1, 'SC', 'SC', 1, 1, 2020)")
+        EID.fdeExcelFile = Workbook("Emission", False, {"DEV", "PROID", "POL", "EMS"}, {"1", "1", "71432", "5"}, {"1", "1", "", "7"})
+        Dim Frm As New EID.fdeExcelImport
+        Frm.FormSettings(EID.fdeExcelImport.TrgtCntrl.Emission, "", "", False, True)
+        Dialogs.Answer(Sub() Frm.Show(), Dialogs.Press(DialogResult.OK))
+        ' Load: the missing pollutant ID is reported, and Save to Database stays off.
+        Dialogs.Answer(Sub() Frm.Button1.PerformClick(), Dialogs.Press(DialogResult.OK))
+        Assert.False(Frm.SaveToDatabaseToolStripMenuItem.Enabled)
+        Assert.Equal(0, TestDb.Count(EID.CDatabase, "TempEMISSION"))
+        Frm.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub AFormWorkbookAddsTheFacilityOfItsNamedCells()
         Facility()
         Import(EID.fdeExcelImport.TrgtCntrl.Facility, Workbook("Form", True, {"CO", "19"}, {"FACID", "6"}, {"AB", "SC"}, {"DIS", "SC"}, {"YEAR", "2020"}, {"FNAME", "Form Plant"}, {"FSIC", "2911"}), False)
