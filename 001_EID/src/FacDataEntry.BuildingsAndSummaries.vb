@@ -342,18 +342,18 @@ Partial Public Class FacDataEntry
     Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         ' All the work is marshalled back to the UI thread with Invoke, because the grid and plot
         ' surface are UI controls. The worker thread only waits.
-        Me.Invoke(New DrawBLDGSafe(AddressOf BW1))
+        Me.Invoke(New DrawBLDGSafe(AddressOf DrawSelectedBuilding))
     End Sub
-    Public Sub BW1()
+    Public Sub DrawSelectedBuilding()
         ' With zero rows CurrentRow is Nothing, so the guard must come before reading its index.
         If DataGridView5.RowCount = 0 Then Exit Sub
         Dim Ci As Int32 = DataGridView5.CurrentRow.Index
         LoadPlotBuildingsPrimary(Ci)
     End Sub
     Private Sub BackgroundWorker2_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
-        Me.Invoke(New DrawPROPSafe(AddressOf BW2))
+        Me.Invoke(New DrawPROPSafe(AddressOf DrawSelectedProperty))
     End Sub
-    Public Sub BW2()
+    Public Sub DrawSelectedProperty()
         If DataGridView7.RowCount = 0 Then Exit Sub
         Dim Ci As Int32 = DataGridView7.CurrentRow.Index
         LoadPlotPropertyPrimary(Ci)

@@ -24,7 +24,7 @@ Partial Public Class FacDataEntry
     ''' Builds a closed outline of one property boundary from PROPPNTS in PLOTORDER sequence,
     ''' widening the plot extent as it goes. The returned plot is not added to the surface here.
     ''' </summary>
-    Public Function xP2(ByVal PColor As Color, ByVal FACID As String, ByVal CO As String, ByVal AB As String, ByVal DIS As String, ByVal Year As String, ByVal ID As String) As NPlot.LinePlot
+    Public Function PropertyOutlinePlot(ByVal PColor As Color, ByVal FACID As String, ByVal CO As String, ByVal AB As String, ByVal DIS As String, ByVal Year As String, ByVal ID As String) As NPlot.LinePlot
 
         Dim rdr As OleDbDataReader
         Dim cmd As OleDbCommand
@@ -57,7 +57,7 @@ Partial Public Class FacDataEntry
         cmd.Connection.Open()
         rdr = cmd.ExecuteReader
 
-        xP2 = New NPlot.LinePlot
+        PropertyOutlinePlot = New NPlot.LinePlot
         'Create a ArrayList and add a few points to it. 
         Dim XA As ArrayList = New ArrayList()
         Dim YA As ArrayList = New ArrayList()
@@ -134,9 +134,9 @@ Partial Public Class FacDataEntry
         XA.Add(R1X)
         YA.Add(R1Y)
 
-        xP2.AbscissaData = XA
-        xP2.DataSource = YA
-        xP2.Color = PColor
+        PropertyOutlinePlot.AbscissaData = XA
+        PropertyOutlinePlot.DataSource = YA
+        PropertyOutlinePlot.Color = PColor
 
     End Function
 
@@ -144,19 +144,19 @@ Partial Public Class FacDataEntry
     ''' Returns a circle marker for one release point. When labels are on, the label plot is added
     ''' straight to PlotSurface2D1, so the caller adds only the returned marker.
     ''' </summary>
-    Public Function xP3(ByVal PColor As Color, ByVal X As Single, ByVal Y As Single, ByVal Name As String, ByVal SrcType As String) As NPlot.PointPlot
+    Public Function ReleasePointPlot(ByVal PColor As Color, ByVal X As Single, ByVal Y As Single, ByVal Name As String, ByVal SrcType As String) As NPlot.PointPlot
 
         ' Create a new marker
         Dim m As Marker = New Marker(Marker.MarkerType.Circle, 6, New Pen(PColor, 2))
         ' Create the PointPlot, which will plot the data in the 
         ' XArr and YArr arrays.
-        xP3 = New PointPlot(m)
+        ReleasePointPlot = New PointPlot(m)
 
         Dim XA As ArrayList = New ArrayList()
         Dim YA As ArrayList = New ArrayList()
         Dim NameSrcArr As ArrayList = New ArrayList()
 
-        ' Here the inputs are full UTM coordinates in kilometres, the reverse of xP2, so relative
+        ' Here the inputs are full UTM coordinates in kilometres, the reverse of PropertyOutlinePlot, so relative
         ' mode subtracts the origin before scaling. Example: X 500.30 with origin 500.25 plots at
         ' 50 m.
         If Not ShowCoordinatesInUTMWGS84ToolStripMenuItem.Checked Then
@@ -171,8 +171,8 @@ Partial Public Class FacDataEntry
         YA.Add(Y)
         NameSrcArr.Add(Name & " (" & SrcType & ")")
 
-        xP3.AbscissaData = XA
-        xP3.DataSource = YA
+        ReleasePointPlot.AbscissaData = XA
+        ReleasePointPlot.DataSource = YA
 
         If ShowLabelsToolStripMenuItem.Checked Then
             'Create the label

@@ -295,7 +295,7 @@ Partial Public Class FacDataEntry
 
         Me.PlotSurface2D1.BackColor = Color.Empty
 
-        ' Reset here because xP1 only widens the bounds. Without this, the extent of the previous
+        ' Reset here because BuildingOutlinePlot only widens the bounds. Without this, the extent of the previous
         ' drawing would carry over.
         minX = 0
         minY = 0
@@ -314,9 +314,9 @@ Partial Public Class FacDataEntry
                 ' The property at CurrentPoint is drawn red and the others blue. Buildings are
                 ' drawn afterwards in black as context.
                 If z = CurrentPoint Then
-                    C = xP2(Color.Red, FACID, CO, AB, DIS, YEAR, DataGridView7.Rows(z).Cells(0).Value)
+                    C = PropertyOutlinePlot(Color.Red, FACID, CO, AB, DIS, YEAR, DataGridView7.Rows(z).Cells(0).Value)
                 Else
-                    C = xP2(Color.Blue, FACID, CO, AB, DIS, YEAR, DataGridView7.Rows(z).Cells(0).Value)
+                    C = PropertyOutlinePlot(Color.Blue, FACID, CO, AB, DIS, YEAR, DataGridView7.Rows(z).Cells(0).Value)
                 End If
                 Me.PlotSurface2D1.Add(C) 'NPLOT
                 z = z + 1
@@ -326,7 +326,7 @@ Partial Public Class FacDataEntry
         If Me.DisplayBuildingDataToolStripMenuItem.Checked = True Then
             Dim y As Integer = 0
             Do While Not y = DataGridView5.Rows.Count
-                C = xP1(Color.Black, FACID, CO, AB, DIS, YEAR, DataGridView5.Rows(y).Cells(0).Value, DataGridView5.Rows(y).Cells(1).Value)
+                C = BuildingOutlinePlot(Color.Black, FACID, CO, AB, DIS, YEAR, DataGridView5.Rows(y).Cells(0).Value, DataGridView5.Rows(y).Cells(1).Value)
                 Me.PlotSurface2D1.Add(C) 'NPLOT
                 y = y + 1
             Loop
@@ -468,9 +468,9 @@ Partial Public Class FacDataEntry
                 ' The building at CurrentPoint is drawn red and the others blue. Properties are
                 ' drawn afterwards in black as context.
                 If b = CurrentPoint Then
-                    C = xP1(Color.Red, FACID, CO, AB, DIS, YEAR, DataGridView5.Rows(b).Cells(0).Value, DataGridView5.Rows(b).Cells(1).Value)
+                    C = BuildingOutlinePlot(Color.Red, FACID, CO, AB, DIS, YEAR, DataGridView5.Rows(b).Cells(0).Value, DataGridView5.Rows(b).Cells(1).Value)
                 Else
-                    C = xP1(Color.Blue, FACID, CO, AB, DIS, YEAR, DataGridView5.Rows(b).Cells(0).Value, DataGridView5.Rows(b).Cells(1).Value)
+                    C = BuildingOutlinePlot(Color.Blue, FACID, CO, AB, DIS, YEAR, DataGridView5.Rows(b).Cells(0).Value, DataGridView5.Rows(b).Cells(1).Value)
                 End If
                 Me.PlotSurface2D1.Add(C) 'NPLOT
                 b = b + 1
@@ -480,7 +480,7 @@ Partial Public Class FacDataEntry
         If Me.DisplayPropertyDataToolStripMenuItem.Checked = True Then
             Dim p As Integer = 0
             Do While Not p = DataGridView7.Rows.Count
-                C = xP2(Color.Black, FACID, CO, AB, DIS, YEAR, DataGridView7.Rows(p).Cells(0).Value)
+                C = PropertyOutlinePlot(Color.Black, FACID, CO, AB, DIS, YEAR, DataGridView7.Rows(p).Cells(0).Value)
                 Me.PlotSurface2D1.Add(C) 'NPLOT
                 p = p + 1
             Loop
@@ -578,7 +578,7 @@ Partial Public Class FacDataEntry
     ''' form's bounds as a side effect. In UTM mode each vertex is shifted by the origin from
     ''' TextBox8 and TextBox9.
     ''' </summary>
-    Public Function xP1(PColor As Color, FACID As String, CO As String, AB As String, DIS As String, Year As String, ID As String, TIER As String) As NPlot.LinePlot
+    Public Function BuildingOutlinePlot(PColor As Color, FACID As String, CO As String, AB As String, DIS As String, Year As String, ID As String, TIER As String) As NPlot.LinePlot
         Dim QRY As String = ""
         Dim bQRY As Boolean = True
         Dim UTMEx As Single

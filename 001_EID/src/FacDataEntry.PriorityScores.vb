@@ -917,7 +917,7 @@ Partial Public Class FacDataEntry
     ''' Reloads the stored facility scores from the summary query into the form. Only the first row
     ''' returned is shown.
     ''' </summary>
-    Private Sub UpdateSores()
+    Private Sub UpdateScores()
 
         Dim EISConnection As OleDbConnection
         Dim ScoreReader As OleDbDataReader

@@ -18,7 +18,7 @@ Public Class fdeBuildingProp
     Public Shared DaRELEASE As OleDbDataAdapter
     Public Shared SourceRELEASE As New BindingSource
     ''' <summary>
-    ''' Holds the plot just built by xP1 or xP2 until it is added to the surface.
+    ''' Holds the plot just built by BuildingOutlinePlot or PropertyOutlinePlot until it is added to the surface.
     ''' </summary>
     Private WithEvents C As Object
     ''' <summary>
@@ -27,7 +27,7 @@ Public Class fdeBuildingProp
     Public Ch As Boolean = True
     ''' <summary>
     ''' Running bounds of every outline point drawn in the current pass, in the chart's current
-    ''' frame. Each LoadPlot method resets them to 0, and xP1 and xP2 widen them.
+    ''' frame. Each LoadPlot method resets them to 0, and BuildingOutlinePlot and PropertyOutlinePlot widen them.
     ''' </summary>
     Dim minX As Single = 0
     Dim minY As Single = 0
@@ -332,7 +332,7 @@ Public Class fdeBuildingProp
 
         If DisplayBuildingDataToolStripMenuItem.Checked Then
             For i As Integer = 0 To DataGridView1.Rows.Count - 1
-                C = xP1(Color.Black, DataGridView1.Rows(i).Cells(2).Value, _
+                C = BuildingOutlinePlot(Color.Black, DataGridView1.Rows(i).Cells(2).Value, _
                                DataGridView1.Rows(i).Cells(1).Value, _
                                DataGridView1.Rows(i).Cells(3).Value, _
                                DataGridView1.Rows(i).Cells(4).Value, _
@@ -345,7 +345,7 @@ Public Class fdeBuildingProp
 
         If DisplayPropertyDataToolStripMenuItem.Checked Then
             For i As Integer = 0 To DataGridView2.Rows.Count - 1
-                C = xP2(Color.Black, DataGridView2.Rows(i).Cells(2).Value, _
+                C = PropertyOutlinePlot(Color.Black, DataGridView2.Rows(i).Cells(2).Value, _
                        DataGridView2.Rows(i).Cells(1).Value, _
                        DataGridView2.Rows(i).Cells(3).Value, _
                        DataGridView2.Rows(i).Cells(4).Value, _
@@ -469,14 +469,14 @@ Public Class fdeBuildingProp
         If DisplayPropertyDataToolStripMenuItem.Checked Then
             For i As Integer = 0 To DataGridView2.Rows.Count - 1
                 If i = d Then
-                    C = xP2(Color.Red, DataGridView2.Rows(i).Cells(2).Value, _
+                    C = PropertyOutlinePlot(Color.Red, DataGridView2.Rows(i).Cells(2).Value, _
                            DataGridView2.Rows(i).Cells(1).Value, _
                            DataGridView2.Rows(i).Cells(3).Value, _
                            DataGridView2.Rows(i).Cells(4).Value, _
                            DataGridView2.Rows(i).Cells(0).Value, _
                            DataGridView2.Rows(i).Cells(5).Value)
                 Else
-                    C = xP2(Color.Blue, DataGridView2.Rows(i).Cells(2).Value, _
+                    C = PropertyOutlinePlot(Color.Blue, DataGridView2.Rows(i).Cells(2).Value, _
                            DataGridView2.Rows(i).Cells(1).Value, _
                            DataGridView2.Rows(i).Cells(3).Value, _
                            DataGridView2.Rows(i).Cells(4).Value, _
@@ -490,7 +490,7 @@ Public Class fdeBuildingProp
 
         If DisplayBuildingDataToolStripMenuItem.Checked Then
             For i As Integer = 0 To DataGridView1.Rows.Count - 1
-                C = xP1(Color.Black, DataGridView1.Rows(i).Cells(2).Value, _
+                C = BuildingOutlinePlot(Color.Black, DataGridView1.Rows(i).Cells(2).Value, _
                                DataGridView1.Rows(i).Cells(1).Value, _
                                DataGridView1.Rows(i).Cells(3).Value, _
                                DataGridView1.Rows(i).Cells(4).Value, _
@@ -610,7 +610,7 @@ Public Class fdeBuildingProp
         If DisplayBuildingDataToolStripMenuItem.Checked Then
             For i As Integer = 0 To DataGridView1.Rows.Count - 1
                 If i = d Then
-                    C = xP1(Color.Red, DataGridView1.Rows(i).Cells(2).Value, _
+                    C = BuildingOutlinePlot(Color.Red, DataGridView1.Rows(i).Cells(2).Value, _
                            DataGridView1.Rows(i).Cells(1).Value, _
                            DataGridView1.Rows(i).Cells(3).Value, _
                            DataGridView1.Rows(i).Cells(4).Value, _
@@ -618,7 +618,7 @@ Public Class fdeBuildingProp
                            DataGridView1.Rows(i).Cells(5).Value, _
                            DataGridView1.Rows(i).Cells(6).Value)
                 Else
-                    C = xP1(Color.Blue, DataGridView1.Rows(i).Cells(2).Value, _
+                    C = BuildingOutlinePlot(Color.Blue, DataGridView1.Rows(i).Cells(2).Value, _
                            DataGridView1.Rows(i).Cells(1).Value, _
                            DataGridView1.Rows(i).Cells(3).Value, _
                            DataGridView1.Rows(i).Cells(4).Value, _
@@ -633,7 +633,7 @@ Public Class fdeBuildingProp
 
         If DisplayPropertyDataToolStripMenuItem.Checked Then
             For i As Integer = 0 To DataGridView2.Rows.Count - 1
-                C = xP2(Color.Black, DataGridView2.Rows(i).Cells(2).Value, _
+                C = PropertyOutlinePlot(Color.Black, DataGridView2.Rows(i).Cells(2).Value, _
                        DataGridView2.Rows(i).Cells(1).Value, _
                        DataGridView2.Rows(i).Cells(3).Value, _
                        DataGridView2.Rows(i).Cells(4).Value, _
@@ -725,7 +725,7 @@ Public Class fdeBuildingProp
     ''' stored relative to the facility origin in metres. It opens its own connection, so a redraw
     ''' runs one query per building row.
     ''' </summary>
-    Public Function xP1(ByVal PColor As Color, ByVal FACID As String, ByVal CO As String, ByVal AB As String,
+    Public Function BuildingOutlinePlot(ByVal PColor As Color, ByVal FACID As String, ByVal CO As String, ByVal AB As String,
    ByVal DIS As String, ByVal Year As String, ByVal ID As String, ByVal TIER As String) As NPlot.LinePlot
         Dim L As NPlot.LinePlot
         Dim d As OleDb.OleDbDataReader
@@ -841,9 +841,9 @@ NextPoint:
     End Function
 
     ''' <summary>
-    ''' Same as xP1 for one property boundary from PROPPNTS, keyed without TIER.
+    ''' Same as BuildingOutlinePlot for one property boundary from PROPPNTS, keyed without TIER.
     ''' </summary>
-    Public Function xP2(ByVal PColor As Color, ByVal FACID As String, ByVal CO As String, ByVal AB As String,
+    Public Function PropertyOutlinePlot(ByVal PColor As Color, ByVal FACID As String, ByVal CO As String, ByVal AB As String,
     ByVal DIS As String, ByVal Year As String, ByVal ID As String) As NPlot.LinePlot
         Dim L As NPlot.LinePlot
         Dim d As OleDb.OleDbDataReader
@@ -952,7 +952,7 @@ NextPoint:
     ''' against an origin of 512.345 plots at 655 m, and in UTM mode at 513000. The label plot goes
     ''' straight onto the surface, and only the marker plot is returned.
     ''' </summary>
-    Public Function xP3(ByVal PColor As Color, ByVal X As Single, ByVal Y As Single,
+    Public Function ReleasePointPlot(ByVal PColor As Color, ByVal X As Single, ByVal Y As Single,
     ByVal Name As String, ByVal SrcType As String) As NPlot.PointPlot
 
         Dim P As NPlot.PointPlot
@@ -1586,19 +1586,19 @@ NextPoint:
     End Sub
 
     ''' <summary>
-    ''' DoWork only marshals BW1 onto the UI thread and blocks until it returns, because the drawing
+    ''' DoWork only marshals DrawSelectedBuilding onto the UI thread and blocks until it returns, because the drawing
     ''' reads the grids and the chart, which belong to that thread. RunWorkerAsync throws on a
     ''' worker that is still busy, so each worker runs one redraw at a time.
     ''' </summary>
     Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) _
     Handles BackgroundWorker1.DoWork
-        Me.Invoke(New DrawBLDGSafe(AddressOf BW1))
+        Me.Invoke(New DrawBLDGSafe(AddressOf DrawSelectedBuilding))
     End Sub
 
     ''' <summary>
     ''' An empty grid has nothing to highlight, so the chart keeps its last content.
     ''' </summary>
-    Sub BW1()
+    Sub DrawSelectedBuilding()
         If DataGridView1.RowCount = 0 Then Exit Sub
         Dim CurrentCellID As Integer
         CurrentCellID = DataGridView1.CurrentRow.Index
@@ -1607,10 +1607,10 @@ NextPoint:
 
     Private Sub BackgroundWorker2_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) _
     Handles BackgroundWorker2.DoWork
-        Me.Invoke(New DrawPROPSafe(AddressOf BW2))
+        Me.Invoke(New DrawPROPSafe(AddressOf DrawSelectedProperty))
     End Sub
 
-    Sub BW2()
+    Sub DrawSelectedProperty()
         If DataGridView2.RowCount = 0 Then Exit Sub
         Dim CurrentCellID As Integer
         CurrentCellID = DataGridView2.CurrentRow.Index

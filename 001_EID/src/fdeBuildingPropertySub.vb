@@ -727,11 +727,11 @@ Public Class fdeBuildingPropertySub
                 ' others in black.
                 If iCtr = d Then
 
-                    C = xP1(Color.Red, CSng(DataGridView1.Rows(iCtr).Cells(CIDX).Value), CSng(DataGridView1.Rows(iCtr).Cells(CIDY).Value))
+                    C = VertexPointPlot(Color.Red, CSng(DataGridView1.Rows(iCtr).Cells(CIDX).Value), CSng(DataGridView1.Rows(iCtr).Cells(CIDY).Value))
 
                 Else
 
-                    C = xP1(Color.Black, CSng(DataGridView1.Rows(iCtr).Cells(CIDX).Value), CSng(DataGridView1.Rows(iCtr).Cells(CIDY).Value))
+                    C = VertexPointPlot(Color.Black, CSng(DataGridView1.Rows(iCtr).Cells(CIDX).Value), CSng(DataGridView1.Rows(iCtr).Cells(CIDY).Value))
 
                 End If
 
@@ -745,11 +745,11 @@ Public Class fdeBuildingPropertySub
 
                 If iCtr = d Then
 
-                    C = xP1(Color.Red, CSng(DataGridView1.Rows(iCtr).Cells(CIDX).Value), CSng(DataGridView1.Rows(iCtr).Cells(CIDY).Value))
+                    C = VertexPointPlot(Color.Red, CSng(DataGridView1.Rows(iCtr).Cells(CIDX).Value), CSng(DataGridView1.Rows(iCtr).Cells(CIDY).Value))
 
                 Else
 
-                    C = xP1(Color.Black, CSng(DataGridView1.Rows(iCtr).Cells(CIDX).Value), CSng(DataGridView1.Rows(iCtr).Cells(CIDY).Value))
+                    C = VertexPointPlot(Color.Black, CSng(DataGridView1.Rows(iCtr).Cells(CIDX).Value), CSng(DataGridView1.Rows(iCtr).Cells(CIDY).Value))
 
                 End If
 
@@ -795,7 +795,7 @@ Public Class fdeBuildingPropertySub
 
     End Sub
 
-    Public Function xP1(ByVal PColor As Color, ByVal X As Single, ByVal Y As Single) As NPlot.PointPlot
+    Public Function VertexPointPlot(ByVal PColor As Color, ByVal X As Single, ByVal Y As Single) As NPlot.PointPlot
 
         ' Create a new pointmarker array for a scatter plot
         Dim pm3 = New NPlot.Marker(NPlot.Marker.MarkerType.Circle, 6, New Pen(PColor, 2))
@@ -811,7 +811,7 @@ Public Class fdeBuildingPropertySub
         scatterplot_2.AbscissaData = scatterx_2
         scatterplot_2.DataSource = scattery_2
 
-        xP1 = scatterplot_2
+        VertexPointPlot = scatterplot_2
 
     End Function
 
