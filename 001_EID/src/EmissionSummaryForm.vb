@@ -71,7 +71,7 @@ Public Class EmissionSummaryForm
         Ufld = Ufld & " FROM EMISSION INNER JOIN [" & CCEIDARSUtilityTables & "].POLLUTANT ON EMISSION.POL = POLLUTANT.POL"
         ' The keys are grouped and then fixed by HAVING, so each pollutant gives one row carrying
         ' its summed EMS.
-        Ufld = Ufld & " GROUP BY EMISSION.POL, POLLUTANT.POLN, EMISSION.CO, EMISSION.FACID, EMISSION.AB, EMISSION.DIS, EMISSION.YEAR"
+        Ufld = Ufld & " GROUP BY EMISSION.POL, POLLUTANT.POLN, EMISSION.CO, EMISSION.FACID, EMISSION.AB, EMISSION.DIS, EMISSION.YEAR, POLLUTANT.POL_TYPE"
         Ufld = Ufld & " HAVING ("
         UCriteria = "((EMISSION.FACID)=?)"
         UCriteria = UCriteria & " AND ((EMISSION.CO)=?)"

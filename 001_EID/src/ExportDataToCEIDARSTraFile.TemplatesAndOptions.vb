@@ -436,6 +436,7 @@ Partial Public Class ExportDataToCEIDARSTraFile
         If f.ShowDialog() = DialogResult.OK Then
             fstream = f.OpenFile()
             If Not fstream Is Nothing Then
+                fstream.Close()
                 Dim nextLine As String
                 Do
                     nextLine = zlist.ReadLine
@@ -488,6 +489,7 @@ Partial Public Class ExportDataToCEIDARSTraFile
                 End If
                 ' Only the file name is returned. Callers rebuild the full path from the project
                 ' directory (see Button2_Click), which is why the file must end up copied there.
+                zlist.Close()
                 Return System.IO.Path.GetFileName(f.FileName)
             End If
         End If

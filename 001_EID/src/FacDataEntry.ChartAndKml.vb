@@ -202,7 +202,7 @@ Partial Public Class FacDataEntry
         SteamFileWriter.WriteLine("<?xml version=""1.0"" encoding=""UTF-8""?>")
         SteamFileWriter.WriteLine("<kml xmlns=""http://www.opengis.net/kml/2.2"" xmlns:gx=""http://www.google.com/kml/ext/2.2"" xmlns:kml=""http://www.opengis.net/kml/2.2"" xmlns:atom=""http://www.w3.org/2005/Atom"">")
         SteamFileWriter.WriteLine("  <Document>")
-        SteamFileWriter.WriteLine("    <name>" & FNAME & "</name>")
+        SteamFileWriter.WriteLine("    <name><![CDATA[" & FNAME & "]]></name>")
         SteamFileWriter.WriteLine("    <open>1</open>")
         SteamFileWriter.WriteLine("    <description>" & FACID & "/" & CO & "/" & AB & "/" & DIS & "</description>")
         Dim X, Y, Z, Lat, Lon As Single
@@ -290,7 +290,7 @@ Partial Public Class FacDataEntry
             SteamFileWriter.WriteLine("    <Folder>")
             SteamFileWriter.WriteLine("      <name>Facility Origin</name>")
             SteamFileWriter.WriteLine("        <Placemark>")
-            SteamFileWriter.WriteLine("          <name>" & FNAME & "</name>")
+            SteamFileWriter.WriteLine("          <name><![CDATA[" & FNAME & "]]></name>")
             SteamFileWriter.WriteLine("          <Point>")
 
             'Convert UTM (X,Y) to Lat Lon
@@ -344,7 +344,7 @@ Partial Public Class FacDataEntry
         rdr = cmd.ExecuteReader
 
         Do While rdr.Read()
-            If Not (IsDBNull(rdr("LAT_WGS84").ToString()) Or IsDBNull(rdr("LON_WGS84").ToString())) Then
+            If Not (IsDBNull(rdr("LAT_WGS84")) Or IsDBNull(rdr("LON_WGS84"))) Then
 
                 stackname = rdr("STACKNAME").ToString()
                 srctyp = rdr("SRCTYP").ToString()
@@ -352,7 +352,7 @@ Partial Public Class FacDataEntry
                 Lon = Val(rdr("LON_WGS84").ToString())
 
                 SteamFileWriter.WriteLine("        <Placemark>")
-                SteamFileWriter.WriteLine("          <name>" & stackname & " (" & srctyp & ")</name>")
+                SteamFileWriter.WriteLine("          <name><![CDATA[" & stackname & " (" & srctyp & ")]]></name>")
                 SteamFileWriter.WriteLine("          <Point>")
                 SteamFileWriter.WriteLine("            <coordinates>" & Lon & "," & Lat & ",0</coordinates>")
                 SteamFileWriter.WriteLine("          </Point>")
@@ -380,7 +380,7 @@ Partial Public Class FacDataEntry
                     ShortName = DataGridView5.Rows(i).Cells(2).Value
                 End If
 
-                SteamFileWriter.WriteLine("          <name>" & ShortName & "</name>")
+                SteamFileWriter.WriteLine("          <name><![CDATA[" & ShortName & "]]></name>")
                 SteamFileWriter.WriteLine("          <description>Building ID: " & DataGridView5.Rows(i).Cells(0).Value & ", Tier:" & DataGridView5.Rows(i).Cells(1).Value & "</description>")
                 SteamFileWriter.WriteLine("	        <styleUrl>#sn_ylw-pushpin</styleUrl>")
                 SteamFileWriter.WriteLine("          <Polygon>")
@@ -490,7 +490,7 @@ Partial Public Class FacDataEntry
                     ShortName = DataGridView7.Rows(i).Cells(1).Value
                 End If
 
-                SteamFileWriter.WriteLine("          <name>" & ShortName & "</name>")
+                SteamFileWriter.WriteLine("          <name><![CDATA[" & ShortName & "]]></name>")
                 SteamFileWriter.WriteLine("          <description>Property ID: " & DataGridView7.Rows(i).Cells(0).Value & "</description>")
                 SteamFileWriter.WriteLine("	        <styleUrl>#sn_ylw-pushpin0</styleUrl>")
                 SteamFileWriter.WriteLine("          <Polygon>")

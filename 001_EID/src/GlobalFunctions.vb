@@ -43,12 +43,10 @@ Module GlobalFunctions
             arcsin = 0
         ElseIf x = 1 Then
             arcsin = System.Math.PI / 2
-            arcsin = 0
         ElseIf x = -1 Then
 
 
             arcsin = -System.Math.PI / 2
-            arcsin = 0
         Else
             ' Uses asin x = atan(x / sqrt(1 - x²)); x = 0.5 gives atan(0.5 / 0.866) = 0.5236,
             ' which is π/6.

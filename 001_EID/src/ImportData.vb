@@ -1698,8 +1698,8 @@ KickOut:            TempLine = nRead.ReadLine()
     End Sub
     ''' <summary>
     ''' Replaces permanent rows using the pattern shared by every Save routine: delete rows whose
-    ''' key matches any TEMP row, then insert all TEMP rows. The two statements are not in one
-    ''' transaction, so a failed insert does not bring back the deleted rows.
+    ''' key matches any TEMP row, then insert all TEMP rows. The two statements are in one
+    ''' transaction, so a failed insert brings back the deleted rows.
     ''' </summary>
     Public Sub SaveRECEPData()
         Dim pconn As OleDb.OleDbConnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" &
@@ -1708,6 +1708,8 @@ KickOut:            TempLine = nRead.ReadLine()
 
         pcmd.Connection = pconn
         pcmd.Connection.Open()
+        Try
+        pcmd.Transaction = pconn.BeginTransaction()
 
         ' The receptor key has no YEAR, so a receptor row replaces the matching receptor for all
         ' years.
@@ -1720,7 +1722,10 @@ KickOut:            TempLine = nRead.ReadLine()
         pcmd.CommandText =
             "INSERT INTO RECEP SELECT RECID, CO, AB, DIS, RECGROUP, RECNAME, RECTYPE, UTMZONE, COORD_SYS, DATUM, SPHEROID, X_USERCOORD, Y_USERCOORD, UE_NAD27, UN_NAD27, UE_NAD83, UN_NAD83, LAT_NAD83, LON_NAD83, X_TA83, Y_TA83, XWORK, YWORK, ZONEWORK, ELEV, POPRES, POPWORK, LOC_METH, ARB_LOC_METH, LON_WGS84, LAT_WGS84, UE_WGS84, UN_WGS84 FROM TEMPRECEP"
         pcmd.ExecuteNonQuery()
-        pconn.Close()
+        pcmd.Transaction.Commit()
+        Finally
+            pconn.Close()
+        End Try
     End Sub
 
     Public Sub SavePROPPntsData()
@@ -1730,6 +1735,8 @@ KickOut:            TempLine = nRead.ReadLine()
 
         pcmd.Connection = pconn
         pcmd.Connection.Open()
+        Try
+        pcmd.Transaction = pconn.BeginTransaction()
 
         ' PROPPNTS rows are keyed down to POINTID. Any TEMP point replaces only the same point.
         pcmd.CommandText = "DELETE * FROM PROPPNTS WHERE EXISTS (SELECT * FROM TempPROPPNTS WHERE " &
@@ -1740,7 +1747,10 @@ KickOut:            TempLine = nRead.ReadLine()
         pcmd.CommandText =
             "INSERT INTO PROPPNTS SELECT YEAR, CO, FACID, AB, DIS, ID, POINTID, PLOTORDER, UTME, UTMN, ELEVATION, UE_WGS84, UN_WGS84 FROM TEMPPROPPNTS"
         pcmd.ExecuteNonQuery()
-        pconn.Close()
+        pcmd.Transaction.Commit()
+        Finally
+            pconn.Close()
+        End Try
     End Sub
 
     Public Sub SavePROPData()
@@ -1750,6 +1760,8 @@ KickOut:            TempLine = nRead.ReadLine()
 
         pcmd.Connection = pconn
         pcmd.Connection.Open()
+        Try
+        pcmd.Transaction = pconn.BeginTransaction()
 
         pcmd.CommandText = "DELETE * FROM PROP WHERE EXISTS (SELECT * FROM TempPROP WHERE " &
                 "(PROP.FACID = TempPROP.FACID) AND (PROP.CO = TempPROP.CO) AND " &
@@ -1759,7 +1771,10 @@ KickOut:            TempLine = nRead.ReadLine()
         pcmd.CommandText =
             "INSERT INTO PROP SELECT YEAR, CO, FACID, AB, DIS, ID, DESCRIPTION, NPTS, ISDEFAULT FROM TEMPPROP"
         pcmd.ExecuteNonQuery()
-        pconn.Close()
+        pcmd.Transaction.Commit()
+        Finally
+            pconn.Close()
+        End Try
     End Sub
     Public Sub SaveBLDGPntsData()
         Dim pconn As OleDb.OleDbConnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" &
@@ -1768,6 +1783,8 @@ KickOut:            TempLine = nRead.ReadLine()
 
         pcmd.Connection = pconn
         pcmd.Connection.Open()
+        Try
+        pcmd.Transaction = pconn.BeginTransaction()
 
         ' Building points are keyed by ID, TIER and POINTID within a facility and year.
         pcmd.CommandText = "DELETE * FROM BLDGPNTS WHERE EXISTS (SELECT * FROM TempBLDGPNTS WHERE " &
@@ -1778,7 +1795,10 @@ KickOut:            TempLine = nRead.ReadLine()
         pcmd.CommandText =
             "INSERT INTO BLDGPNTS SELECT YEAR, CO, FACID, AB, DIS, ID, TIER, POINTID, PLOTORDER, UTME, UTMN, UE_WGS84, UN_WGS84 FROM TEMPBLDGPNTS"
         pcmd.ExecuteNonQuery()
-        pconn.Close()
+        pcmd.Transaction.Commit()
+        Finally
+            pconn.Close()
+        End Try
     End Sub
 
     Public Sub SaveBLDGData()
@@ -1788,6 +1808,8 @@ KickOut:            TempLine = nRead.ReadLine()
 
         pcmd.Connection = pconn
         pcmd.Connection.Open()
+        Try
+        pcmd.Transaction = pconn.BeginTransaction()
 
         pcmd.CommandText = "DELETE * FROM BLDG WHERE EXISTS (SELECT * FROM TempBLDG WHERE " &
                 "(BLDG.FACID = TempBLDG.FACID) AND (BLDG.CO = TempBLDG.CO) AND " &
@@ -1797,7 +1819,10 @@ KickOut:            TempLine = nRead.ReadLine()
         pcmd.CommandText =
             "INSERT INTO BLDG SELECT YEAR, CO, FACID, AB, DIS, ID, TIER, DESCRIPTION, HEIGHT, ELEVATION, NPTS, ISDEFAULT FROM TEMPBLDG"
         pcmd.ExecuteNonQuery()
-        pconn.Close()
+        pcmd.Transaction.Commit()
+        Finally
+            pconn.Close()
+        End Try
     End Sub
 
     Public Sub SaveSUPData()
@@ -1807,6 +1832,8 @@ KickOut:            TempLine = nRead.ReadLine()
 
         pcmd.Connection = pconn
         pcmd.Connection.Open()
+        Try
+        pcmd.Transaction = pconn.BeginTransaction()
 
         ' Supplemental rows are keyed per pollutant within a facility and year.
         pcmd.CommandText = "DELETE * FROM S_UP WHERE EXISTS (SELECT * FROM TempS_UP WHERE " &
@@ -1817,7 +1844,10 @@ KickOut:            TempLine = nRead.ReadLine()
         pcmd.CommandText =
             "INSERT INTO S_UP SELECT CO, FACID, AB, DIS, POL, YEAR, USED, PRODUCED, PRESENT, HOW_PRESENT, S_UPU, NOTE_SUP FROM TEMPS_UP"
         pcmd.ExecuteNonQuery()
-        pconn.Close()
+        pcmd.Transaction.Commit()
+        Finally
+            pconn.Close()
+        End Try
     End Sub
     Public Sub SaveExcessData()
         Dim pconn As OleDb.OleDbConnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" &
@@ -1826,6 +1856,8 @@ KickOut:            TempLine = nRead.ReadLine()
 
         pcmd.Connection = pconn
         pcmd.Connection.Open()
+        Try
+        pcmd.Transaction = pconn.BeginTransaction()
 
         ' Excess rows are keyed per device, process and pollutant.
         pcmd.CommandText = "DELETE * FROM EXCESS WHERE EXISTS (SELECT * FROM TempEXCESS WHERE " &
@@ -1836,7 +1868,10 @@ KickOut:            TempLine = nRead.ReadLine()
         pcmd.CommandText =
             "INSERT INTO EXCESS SELECT CO, FACID, AB, DIS, DEV, PROID, POL, YEAR, EXTYPE, EXQTR, EXYR, EXCESS FROM TEMPEXCESS"
         pcmd.ExecuteNonQuery()
-        pconn.Close()
+        pcmd.Transaction.Commit()
+        Finally
+            pconn.Close()
+        End Try
     End Sub
 
     Public Sub SaveFacData()
@@ -1845,6 +1880,8 @@ KickOut:            TempLine = nRead.ReadLine()
         Dim pcmd As OleDb.OleDbCommand = New OleDb.OleDbCommand
         pcmd.Connection = pconn
         pcmd.Connection.Open()
+        Try
+        pcmd.Transaction = pconn.BeginTransaction()
 
         ' The key includes YEAR, so other years of the same facility stay in FACILITY.
         pcmd.CommandText = "DELETE * FROM FACILITY WHERE EXISTS (SELECT * FROM TempFACILITY WHERE " &
@@ -1856,7 +1893,10 @@ KickOut:            TempLine = nRead.ReadLine()
         pcmd.CommandText =
             "INSERT INTO FACILITY SELECT CO, FACID, AB, DIS, YEAR, FRS_ID, GEOID, FSIC, FNAICS, FZIP, FZIPEXT, FCC, AREAC, PHONE, NEMP, COORD_SYS, DATUM, SPHEROID, X_USERCOORD, Y_USERCOORD, LOC_METH, UTMZONE, UE_NAD27, UN_NAD27, UE_NAD83, UN_NAD83, LAT_NAD83, LON_NAD83, X_TA83, Y_TA83, XWORK, YWORK, ARB_LOC_METH, FACD1, FACD2, CODESIG, NO2DESIG, OZDESIG, PMDESIG, SO2DESIG, PCONTACT, FNAME, FSTREET, FCITY, MNAME, MSTREET, MCITY, MSTATE, MZIP, MZIPEXT, MCONTACT, AQCR, FACSUBCO, FAC_PHASE, FEE_CAT, FAC_FORECAST, PRIORITY, INDUSTRYWIDE, SMALL_COMM, FAC_LOC_ONLY, CERR_CODE, FAC_UPDATE, MAINTAINED, CHAPIS, VINTAGE_EMS, SIC_FEEREG, EXEMPT, SMALL_BUS, VINTAGE_RISK, VINTAGE_PS, NUM_SCC, PROXIMITY, CANCEREPP, NONCANCEREPP, ACUTEEPP, CHRONICEPP, CANCERDAP, NONCANCERDAP, ACUTEDAP, CHRONICDAP, TS, PRIORITYMULTIPLIER, HRA_CAN, CHRONIC_HI, ACUTE_HI, FACU_D, NOTE_FAC, PROXIMITYMETHOD, FSTATE, LON_WGS84, LAT_WGS84, UE_WGS84, UN_WGS84, USERID FROM TEMPFACILITY"
         pcmd.ExecuteNonQuery()
-        pconn.Close()
+        pcmd.Transaction.Commit()
+        Finally
+            pconn.Close()
+        End Try
     End Sub
     Public Sub SaveReleaseData()
 
@@ -1865,6 +1905,8 @@ KickOut:            TempLine = nRead.ReadLine()
         Dim pcmd As OleDb.OleDbCommand = New OleDb.OleDbCommand
         pcmd.Connection = pconn
         pcmd.Connection.Open()
+        Try
+        pcmd.Transaction = pconn.BeginTransaction()
 
         pcmd.CommandText = "DELETE * FROM STACK WHERE EXISTS (SELECT * FROM TempSTACK WHERE " &
                    "(STACK.FACID = TempSTACK.FACID) AND (STACK.CO = TempSTACK.CO) AND " &
@@ -1876,7 +1918,10 @@ KickOut:            TempLine = nRead.ReadLine()
         pcmd.CommandText =
             "INSERT INTO STACK SELECT CO, FACID, AB, DIS, STK, YEAR, STACKNAME, AIRS_STACK, STKHT, STKDIAM, GT, GF, GV, GEOID, GEOID_STK, COORD_SYS, DATUM, SPHEROID, X_USERCOORD, Y_USERCOORD, LOC_METH, UTMZONE, SUTME_NAD27, SUTMN_NAD27, SUTME_NAD83, SUTMN_NAD83, SLAT_NAD83, SLON_NAD83, XSTK_TA83, YSTK_TA83, XWORK, YWORK, ARB_LOC_METH, ELEV, SRCTYP, SYINIT, SZINIT, XINIT, YINIT, ANGLE, PITVOL, STKU_D, NOTE_STK, ISDEFAULT, LON_WGS84, LAT_WGS84, UE_WGS84, UN_WGS84 FROM TEMPSTACK"
         pcmd.ExecuteNonQuery()
-        pconn.Close()
+        pcmd.Transaction.Commit()
+        Finally
+            pconn.Close()
+        End Try
 
     End Sub
 
@@ -1887,6 +1932,8 @@ KickOut:            TempLine = nRead.ReadLine()
         Dim pcmd As OleDb.OleDbCommand = New OleDb.OleDbCommand
         pcmd.Connection = pconn
         pcmd.Connection.Open()
+        Try
+        pcmd.Transaction = pconn.BeginTransaction()
 
         ' Device rows are keyed by DEV within a facility and year.
         pcmd.CommandText = "DELETE * FROM DEVICE WHERE EXISTS (SELECT * FROM TempDEVICE WHERE " &
@@ -1897,7 +1944,10 @@ KickOut:            TempLine = nRead.ReadLine()
         pcmd.CommandText =
             "INSERT INTO DEVICE SELECT CO, FACID, AB, DIS, DEV, YEAR, AIRS_POINT, DEVNM, DEVCAP, NUMDEV, DEVSUBCO, SECT, TWNSHP, TWNSHPB, RANGE, RANGEB, DEVD1, DEVD2, PERID, EQSIZE, EQSIZE_CF, EQUNITC, EQTYPEC, CANCEREPP, NONCANCEREPP, ACUTEEPP, CHRONICEPP, CANCERDAP, NONCANCERDAP, ACUTEDAP, CHRONICDAP, DEVU_D, NOTE_DEV FROM TEMPDEVICE"
         pcmd.ExecuteNonQuery()
-        pconn.Close()
+        pcmd.Transaction.Commit()
+        Finally
+            pconn.Close()
+        End Try
 
     End Sub
     Public Sub SaveProcessData()
@@ -1906,6 +1956,8 @@ KickOut:            TempLine = nRead.ReadLine()
         Dim pcmd As OleDb.OleDbCommand = New OleDb.OleDbCommand
         pcmd.Connection = pconn
         pcmd.Connection.Open()
+        Try
+        pcmd.Transaction = pconn.BeginTransaction()
 
         ' Process rows are keyed by DEV and PROID within a facility and year.
         pcmd.CommandText = "DELETE * FROM PROCESS WHERE EXISTS (SELECT * FROM TempPROCESS WHERE " &
@@ -1916,7 +1968,10 @@ KickOut:            TempLine = nRead.ReadLine()
         pcmd.CommandText =
             "INSERT INTO PROCESS SELECT CO, FACID, AB, DIS, DEV, PROID, YEAR, SCC, SIC, NAICS, STK, JANT, FEBT, MART, APRT, MAYT, JUNT, JULT, AUGT, SEPT, OCTT, NOVT, DECT, DPWK, HPDY, WPYR, PR, PRUNITS, OUTPUT, UPR, MAXD, HEAT, ASH, MAXHR_PR, S, PRUP, PRUPID, YREST, SEST, PROD1, PROD2, CONF, PRDESC, PRORIG, PRREL, SPATIAL, PR_FORECAST, PRUP_D, NOTE_PRO, ISDEFAULT FROM TEMPPROCESS"
         pcmd.ExecuteNonQuery()
-        pconn.Close()
+        pcmd.Transaction.Commit()
+        Finally
+            pconn.Close()
+        End Try
 
     End Sub
     Public Sub SaveEmissionData()
@@ -1926,6 +1981,8 @@ KickOut:            TempLine = nRead.ReadLine()
         Dim pcmd As OleDb.OleDbCommand = New OleDb.OleDbCommand
         pcmd.Connection = pconn
         pcmd.Connection.Open()
+        Try
+        pcmd.Transaction = pconn.BeginTransaction()
 
         ' Emission rows are keyed by DEV, PROID and POL within a facility and year.
         pcmd.CommandText = "DELETE * FROM EMISSION WHERE EXISTS (SELECT * FROM TempEMISSION WHERE " &
@@ -1936,7 +1993,10 @@ KickOut:            TempLine = nRead.ReadLine()
         pcmd.CommandText =
             "INSERT INTO EMISSION SELECT CO, FACID, AB, DIS, DEV, PROID, POL, YEAR, CR_FLAG, FRAC_1, FRAC_2, FRAC_3, EMFACT, UEMFACT, EMS, EXEMS, UNREMS, EMORIG, EMREL, EMFACUP, EMFACUPID, EMSUP, EMSUPID, CNTL1, CNTL2, REASCH, METH, HRMAXEMS, CNTLEFF, EMS_FORECAST, POTENTIAL, MAINTAINED, ARBFR1, ARBFR2, EMSUP_D, NOTE_EMS FROM TEMPEMISSION"
         pcmd.ExecuteNonQuery()
-        pconn.Close()
+        pcmd.Transaction.Commit()
+        Finally
+            pconn.Close()
+        End Try
 
     End Sub
     ''' <summary>

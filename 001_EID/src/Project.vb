@@ -915,7 +915,7 @@ Module Project
         ' that matches a row decides its category. The pollutant table is reached by writing the
         ' utility database path in front of the table name, so the statement joins across two
         ' database files over cn.
-        SQLstr = "UPDATE emission as a, " & CCEIDARSUtilityTables & ".pollutant as b " & _
+        SQLstr = "UPDATE emission as a, [" & CCEIDARSUtilityTables & "].pollutant as b " & _
                     "SET a.TempName=b.polabbrev, a.TempCategory='Criteria' " & _
                     "WHERE a.pol=b.pol and b.toxappen='CRIT' and a.TempName IS NULL"
         cm.CommandText = SQLstr
@@ -924,14 +924,14 @@ Module Project
         cm.ExecuteScalar()
         ' This runs after the criteria pass, so a row already named as criteria keeps that
         ' category even if its pollutant also matches here.
-        SQLstr = "UPDATE emission as a, " & CCEIDARSUtilityTables & ".pollutant as b " & _
+        SQLstr = "UPDATE emission as a, [" & CCEIDARSUtilityTables & "].pollutant as b " & _
                     "SET a.TempName=b.polabbrev, a.TempCategory='GHG' " & _
                     "WHERE a.pol=b.pol and b.toxappen='G' and a.TempName IS NULL"
         cm.CommandText = SQLstr
         cm.ExecuteScalar()
         'populate the toxics last because they can be assigned in multiple categories
         '2/7/12
-        SQLstr = "UPDATE emission as a, " & CCEIDARSUtilityTables & ".pollutant as b " & _
+        SQLstr = "UPDATE emission as a, [" & CCEIDARSUtilityTables & "].pollutant as b " & _
                     "SET a.TempName=b.polabbrev, a.TempCategory='Toxics' " & _
                     "WHERE a.pol=b.pol and (b.toxappen<>'G' OR b.toxappen<>'CRIT') and a.TempName IS NULL"
         ' This must stay the last of the three passes. Moved earlier, it would claim rows before
@@ -1211,7 +1211,7 @@ errCantRepair:
             fd.Title = "Save Database"
             fd.InitialDirectory = Path.GetDirectoryName(ProjectPath) & "\" & Path.GetFileNameWithoutExtension(ProjectPath) & "BackupData"
             fd.FileName = Path.GetFileNameWithoutExtension(CDatabase) & "Backup" & CBackupDatabase
-            fd.ShowDialog()
+            If fd.ShowDialog() <> DialogResult.OK Then Exit Sub
             Select Case fd.FileName
                 Case Is <> ""
                     ' Kill comes first because File.Copy does not overwrite an existing target.

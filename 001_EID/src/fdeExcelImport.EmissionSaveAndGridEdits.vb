@@ -85,8 +85,8 @@ Partial Public Class fdeExcelImport
     Public Sub DeleteRows()
         ' Each pass removes whichever row is first in the current selection, once per row that was
         ' selected at the start.
-        For counter = DataGridView1.SelectedRows.Count - 1 To 0 Step -1
-            SourceTEMP.Position = DataGridView1.SelectedRows(0).Index.ToString
+        For counter = DataGridView2.SelectedRows.Count - 1 To 0 Step -1
+            SourceTEMP.Position = DataGridView2.SelectedRows(0).Index.ToString
             Call SourceTEMP.RemoveCurrent()
         Next
         ' Removing rows can empty the grid, so the save option is rechecked.

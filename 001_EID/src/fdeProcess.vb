@@ -322,14 +322,16 @@ Public Class fdeProcess
     Public Sub SavePROCESSData()
         SourcePROCESS.EndEdit()
 
+        If DataGridView1.CurrentRow IsNot Nothing Then
         Dim lRow As Integer = DataGridView1.CurrentRow.Index
         SIC = DataGridView1.Rows(lRow).Cells(7).Value.ToString
         SCC = DataGridView1.Rows(lRow).Cells(8).Value.ToString
+        End If
 
         Dim UpdateTime As DateTime
         UpdateTime = DateTime.Now
 
-        If SIC = "" Or SCC = "" Then
+        If DataGridView1.CurrentRow IsNot Nothing AndAlso (SIC = "" Or SCC = "") Then
             MsgBox("The process SIC and/or SCC must be completed before you can save your data.", MsgBoxStyle.Exclamation, "SIC and/or SCC are Missing")
             Exit Sub
         End If
@@ -411,6 +413,7 @@ Public Class fdeProcess
     End Sub
 
     Private Sub DeleteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteToolStripMenuItem.Click
+        If DataGridView1.CurrentRow Is Nothing Then Exit Sub
         Me.Focus()
         Dim lRow As Integer
         lRow = DataGridView1.CurrentRow.Index
@@ -418,6 +421,7 @@ Public Class fdeProcess
     End Sub
 
     Private Sub ChangeRecordKeyFieldsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChangeRecordKeyFieldsToolStripMenuItem.Click
+        If DataGridView1.CurrentRow Is Nothing Then Exit Sub
         Dim PPID As New fdeChangeProcessID
         Dim lRow As Integer
         lRow = DataGridView1.CurrentRow.Index
@@ -427,6 +431,7 @@ Public Class fdeProcess
     End Sub
 
     Private Sub DuplicateProcessToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DuplicateProcessToolStripMenuItem.Click
+        If DataGridView1.CurrentRow Is Nothing Then Exit Sub
         'Duplicate Emission and Excess records
         Me.Focus()
         Dim i As Integer
@@ -534,7 +539,7 @@ Public Class fdeProcess
                         If newDT2.Rows(i).Item("TempCategory") = "Toxics" Then
                             If Not IsDBNull(newDT2.Rows(i).Item("EMFACT")) Then
                                 Dim dEMFACT As Single = CType(Val(newDT2.Rows(i).Item("EMFACT")), Single)
-                                Dim dEMSPR As Single
+                                Dim dEMSPR As Single = CType(Val(DtPROCESS.Select("DEV=" & dDEV & " AND PROID=" & dPROID)(0).Item("PR").ToString), Single)
                                 Dim Eacem As Single
                                 Eacem = dEMFACT * dEMSPR
                                 newDT2.Rows(i).Item("EMS") = Eacem
@@ -546,7 +551,7 @@ Public Class fdeProcess
                         ElseIf newDT2.Rows(i).Item("TempCategory") = "Criteria" Then
                             If Not IsDBNull(newDT2.Rows(i).Item("EMFACT")) Then
                                 Dim dEMFACT As Single = CType(Val(newDT2.Rows(i).Item("EMFACT")), Single)
-                                Dim dEMSPR As Single
+                                Dim dEMSPR As Single = CType(Val(DtPROCESS.Select("DEV=" & dDEV & " AND PROID=" & dPROID)(0).Item("PR").ToString), Single)
                                 Dim Ecem As Single
 
                                 Ecem = ((dEMFACT * dEMSPR) / 2000)   'EMFACT is user input tons per ACTIVITY, thus EMS is tons.  EACT is activity rate that corresponds with EMFACT

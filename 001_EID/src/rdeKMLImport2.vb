@@ -373,6 +373,8 @@ Public Class rdeKMLImport2
         fdeCommand = New OleDbCommand
         fdeCommand.Connection = fdeConnection
         fdeCommand.Connection.Open()
+        Try
+        fdeCommand.Transaction = fdeConnection.BeginTransaction()
 
         ' Rows are matched on RECID, CO, AB, DIS and RECGROUP, so saving the same temporary rows
         ' again replaces them in RECEP instead of adding copies. The read-only grid columns 0 to 4
@@ -385,7 +387,10 @@ Public Class rdeKMLImport2
         ' by position, so RECEP must keep the same column order.
         fdeCommand.CommandText = "INSERT INTO RECEP SELECT RECID, CO, AB, DIS, RECGROUP, RECNAME, RECTYPE, UTMZONE, COORD_SYS, DATUM, SPHEROID, X_USERCOORD, Y_USERCOORD, UE_NAD27, UN_NAD27, UE_NAD83, UN_NAD83, LAT_NAD83, LON_NAD83, X_TA83, Y_TA83, Xwork, Ywork, ZoneWork, ELEV, POPRES, POPWORK, LOC_METH, ARB_LOC_METH FROM TEMPRECEP"
         fdeCommand.ExecuteNonQuery()
-        fdeConnection.Close()
+        fdeCommand.Transaction.Commit()
+        Finally
+            fdeConnection.Close()
+        End Try
         StatusLabel1.Text = "Ready"
         Me.Cursor = Cursors.Arrow
         GlobalForms.RDERecDataEntry.LoadData()

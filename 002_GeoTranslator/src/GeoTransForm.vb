@@ -678,6 +678,8 @@ Public Class GeoTransForm
 
         Dim QueryString As String
         Dim dt As New DataTable
+        Dim con As OleDb.OleDbConnection = Nothing
+        Dim sw As StreamWriter = Nothing
         Try
             ' The wait cursor stays on for the whole run. Both the success path and the Catch put
             ' the arrow back.
@@ -685,7 +687,7 @@ Public Class GeoTransForm
 
             ' The Jet 4.0 provider with "Excel 8.0" reads the binary .xls format. Columns are
             ' found by the header names in the first row.
-            Dim con As New OleDb.OleDbConnection( _
+            con = New OleDb.OleDbConnection( _
                 "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + _
                 InputFile + ";Extended Properties=Excel 8.0;")
             con.Open()
@@ -704,7 +706,6 @@ Public Class GeoTransForm
             Dim aa As String()
             Dim OutLine As String
             Dim CoordSys2 As Integer
-            Dim sw As StreamWriter
             Dim OverrideUTMzone As Boolean
 
             sw = New StreamWriter(OutputFile)
@@ -1101,7 +1102,9 @@ Public Class GeoTransForm
             MsgBox("Finished", MsgBoxStyle.Information, "GeoTranslator")
         Catch ex As Exception
             ' Any failure ends the run and shows the full exception text. Rows before the failing
-            ' one may already have been passed to the writer.
+            ' one are written to the output, and the workbook and output file are released.
+            If con IsNot Nothing Then con.Close()
+            If sw IsNot Nothing Then sw.Close()
             Me.Cursor = Cursors.Arrow
             MsgBox(ex.ToString)
         End Try
@@ -1517,13 +1520,15 @@ Public Class GeoTransForm
                     End Select
                 End If
             Loop Until ConvStr Is Nothing
-            ' The reader and writer are closed only on this path. The Catch below restores the
-            ' cursor and reports the error.
+            ' The Catch below also closes the reader and writer, restores the cursor and reports
+            ' the error.
             sr.Close()
             sw.Close()
             Me.Cursor = Cursors.Arrow
         MsgBox("Finished", MsgBoxStyle.Information, "GeoTranslator")
         Catch ex As Exception
+            If sr IsNot Nothing Then sr.Close()
+            If sw IsNot Nothing Then sw.Close()
             Me.Cursor = Cursors.Arrow
             MsgBox(ex.ToString)
         End Try

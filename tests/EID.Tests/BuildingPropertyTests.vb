@@ -45,10 +45,15 @@ Public Class BuildingPropertyTests
 
         ' Saved over an earlier file outside the project folder (the file dialog asks to overwrite it): the project
         ' folder gets a copy of the chart written, not of the earlier file.
+        ' A release without its location gets no placemark; a name with an ampersand stays readable XML.
+        TestDb.Sql(EID.CDatabase, "INSERT INTO STACK (CO, FACID, AB, DIS, YEAR, STK, STACKNAME, SRCTYP, LON_WGS84, LAT_WGS84) VALUES (34, 4, 'SV', 'SAC', 2020, 1, 'VENT & FLUE', 'P', -121.49, 38.58)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO STACK (CO, FACID, AB, DIS, YEAR, STK, STACKNAME, SRCTYP) VALUES (34, 4, 'SV', 'SAC', 2020, 2, 'UNPLACED', 'P')")
         Dim Kml As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".kml")
         File.WriteAllText(Kml, "<kml/>")
         Dialogs.Answer(Sub() Entry.ExportChartToAKMLFileToolStripMenuItem.PerformClick(), PickFile(Kml), Press(DialogResult.OK), Press(DialogResult.OK), Press(DialogResult.OK))
-        Dim Building = XDocument.Load(Path.Combine(Path.GetDirectoryName(EID.ProjectPath), Path.GetFileName(Kml))).Descendants.First(Function(x) x.Name.LocalName = "Placemark" AndAlso x.Elements.First.Value = "New Building")
+        Dim Placemarks = XDocument.Load(Path.Combine(Path.GetDirectoryName(EID.ProjectPath), Path.GetFileName(Kml))).Descendants.Where(Function(x) x.Name.LocalName = "Placemark")
+        Assert.Equal({"VENT & FLUE (P)"}, Placemarks.Select(Function(x) x.Elements.First.Value).Where(Function(n) n.EndsWith("(P)")))
+        Dim Building = Placemarks.First(Function(x) x.Elements.First.Value = "New Building")
         Dim Corners = Building.Descendants.First(Function(x) x.Name.LocalName = "coordinates").Value.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
         ' Four corners and the first again to close the ring; the first corner is the origin.
         Assert.Equal(5, Corners.Length)

@@ -121,6 +121,28 @@ Public Class FacilitySubRecordTests
     End Sub
 
     <Fact>
+    Public Sub ProcessPanelRateUpdatesItsEmissionsAndItsLastProcessIsDeleted()
+        Facility()
+        TestDb.Sql(EID.CDatabase, "INSERT INTO PROCESS (CO, FACID, AB, DIS, YEAR, DEV, PROID, SIC, SCC, PR) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 2911, 10200401, 200)")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO EMISSION (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL, EMFACT, TempCategory) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 71432, 0.5, 'Toxics')")
+        TestDb.Sql(EID.CDatabase, "INSERT INTO EMISSION (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL, EMFACT, TempCategory) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1, 42101, 4, 'Criteria')")
+        Dim Explorer As EID.FacilityExplorer = Nothing
+        Dim fde = PriorityTests.OpenFacility(Explorer)
+        Dim p As New EID.fdeProcess
+        p.Show()
+        p.GetPROCESSTable()
+        ' Toxics: EMS = EMFACT x PR; criteria: EMFACT x PR / 2000.
+        Dialogs.Answer(Sub() p.UpdateEMSPRbyEF("5", "1"), Dialogs.Press(DialogResult.Yes), Dialogs.Press(DialogResult.OK))
+        Dim Ems = TestDb.Query(EID.CDatabase, "SELECT EMS FROM EMISSION ORDER BY POL").Rows.Cast(Of DataRow).Select(Function(r) CDbl(r(0))).ToArray()
+        Assert.Equal(0.4, Ems(0), 5) : Assert.Equal(100.0, Ems(1), 5)
+        ' Deleting the only process saves with no row left, and Delete on the emptied panel does nothing.
+        Dialogs.Answer(Sub() p.DeleteToolStripMenuItem.PerformClick(), Dialogs.Press(DialogResult.Yes))
+        Assert.Equal(0, TestDb.Count(EID.CDatabase, "PROCESS") + TestDb.Count(EID.CDatabase, "EMISSION"))
+        Dialogs.Answer(Sub() p.DeleteToolStripMenuItem.PerformClick())
+        p.Dispose() : fde.Dispose() : Explorer.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub ValuesThePickersWriteIntoAProcessAreSaved()
         Facility()
         TestDb.Sql(EID.CDatabase, "INSERT INTO PROCESS (CO, FACID, AB, DIS, YEAR, DEV, PROID) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1)")

@@ -67,5 +67,7 @@ Public Class PriorityTests
         ' 100 m from the stack to the property line, and 200 m from there to the receptor.
         Assert.InRange(CDbl(fde.txtPROXIMITY.Text), 299.9, 300.1)
         fde.Dispose() : Explorer.Dispose()
+        ' The edge angles come from arcsin, which gives plus or minus a right angle at 1 and -1.
+        Assert.Equal({Math.PI / 2, -Math.PI / 2}, {CDbl(EID.arcsin(1)), CDbl(EID.arcsin(-1))})
     End Sub
 End Class

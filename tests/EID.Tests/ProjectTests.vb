@@ -30,6 +30,17 @@ Public Class ProjectTests
     End Sub
 
     <Fact>
+    Public Sub BackupCopiesTheDatabaseAndACancelledBackupCopiesNothing()
+        TestProject.Create()
+        Dim Backup As String = Path.Combine(Path.GetDirectoryName(EID.ProjectPath), "Saved.mdb")
+        Dialogs.Answer(Sub() EID.BackupDatabase(), Dialogs.PickFile(Backup), Dialogs.Press(DialogResult.OK))
+        Assert.Equal(File.ReadAllBytes(EID.CDatabase), File.ReadAllBytes(Backup))
+        ' Cancel copies nothing under the suggested name and reports nothing.
+        Dialogs.Answer(Sub() EID.BackupDatabase(), Dialogs.Press(DialogResult.Cancel))
+        Assert.False(File.Exists(Path.GetFileNameWithoutExtension(EID.CDatabase) & "Backup" & Date.Today.ToShortDateString.Replace("/", "")))
+    End Sub
+
+    <Fact>
     Public Sub ReopenedProjectShowsItsCounts()
         Dim ProjectFile As String = TestProject.Create()
         TestDb.Sql(EID.CDatabase, "INSERT INTO FACILITY (CO, FACID, AB, DIS, YEAR) VALUES (1, 100, 'SF', 'BA', 2020)")

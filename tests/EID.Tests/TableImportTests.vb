@@ -37,13 +37,21 @@ Public Class TableImportTests
         Return Xls
     End Function
 
-    ''' <summary>Imports the workbook into Target as the user does: the note, Load (tabular only), Save to Database, Yes, OK.</summary>
-    Private Shared Sub Import(ByVal Target As EID.fdeExcelImport.TrgtCntrl, ByVal Xls As String, Optional ByVal Tabular As Boolean = True)
+    ''' <summary>
+    ''' Imports the workbook into Target as the user does: the note, Load (tabular only), Save to Database, Yes, OK.
+    ''' A Deleted row of the loaded records is selected and taken out with the Delete key first.
+    ''' </summary>
+    Private Shared Sub Import(ByVal Target As EID.fdeExcelImport.TrgtCntrl, ByVal Xls As String, Optional ByVal Tabular As Boolean = True, Optional ByVal Deleted As Integer = -1)
         EID.fdeExcelFile = Xls
         Dim Frm As New EID.fdeExcelImport
         Frm.FormSettings(Target, "", "", False, Tabular)
         Dialogs.Answer(Sub() Frm.Show(), Dialogs.Press(DialogResult.OK))
         If Tabular Then Frm.Button1.PerformClick()
+        If Deleted >= 0 Then
+            Frm.DataGridView2.ClearSelection()
+            Frm.DataGridView2.Rows(Deleted).Selected = True
+            Frm.DeleteRows()
+        End If
         Dialogs.Answer(Sub() Frm.SaveToDatabaseToolStripMenuItem.PerformClick(), Dialogs.Press(DialogResult.Yes), Dialogs.Press(DialogResult.OK))
     End Sub
 
@@ -76,7 +84,7 @@ Public Class TableImportTests
     Public Sub ARowWhoseKeyIsStoredReplacesThatRow()
         Facility()
         TestDb.Sql(EID.CDatabase, "INSERT INTO PROCESS (CO, FACID, AB, DIS, DEV, PROID, YEAR, SCC) VALUES (19, 1, 'SC', 'SC', 1, 1, 2020, 10200602)")
-        Import(EID.fdeExcelImport.TrgtCntrl.Process, Workbook("Process", False, {"DEV", "PROID", "SCC"}, {"1", "1", "10200603"}, {"1", "2", "10200604"}))
+        Import(EID.fdeExcelImport.TrgtCntrl.Process, Workbook("Process", False, {"DEV", "PROID", "SCC"}, {"1", "1", "10200603"}, {"1", "2", "10200604"}, {"1", "3", "10200605"}), Deleted:=2)
 
         Assert.Equal("10200603|10200604", String.Join("|", TestDb.Query(EID.CDatabase, "SELECT SCC FROM PROCESS ORDER BY PROID").Rows.Cast(Of DataRow).Select(Function(r) r(0))))
     End Sub

@@ -56,6 +56,8 @@ Public Class GeoTransFormTests
         Dim inFile = Path.Combine(dir, "in.csv"), outFile = Path.Combine(dir, "out.csv")
         File.WriteAllLines(inFile, {"X,Y,COORD_SYS,DATUM,UNITS", "-118.25,34.05,DD,NAD83,DD",
                                     "161561.8266,-439129.5848,ta,NAD83,M", "384.6294454,3768.404621,U11,NAD83,KM"})
+        Dim badFile = Path.Combine(dir, "bad.csv")
+        File.WriteAllLines(badFile, {"X,Y,COORD_SYS,DATUM,UNITS", "-118.25,34.05,DD,NAD83,DD", "west,34.05,DD,NAD83,DD"})
         Using frm As New GeoTransForm()
             frm.Show()
             Ctl(frm, "ListBox1").SelectedItem = "UTM11/NAD83/meters"
@@ -64,10 +66,14 @@ Public Class GeoTransFormTests
             GetType(GeoTransForm).GetField("InputFile", flags).SetValue(frm, inFile)
             GetType(GeoTransForm).GetField("OutputFile", flags).SetValue(frm, outFile)
             Ctl(frm, "ComboBox1").SelectedItem = "UTM/NAD83/meters"
-            ' The run ends with a "Finished" message box; close it when it shows.
+            ' The run ends with a "Finished" or error message box; close it when it shows.
             Dim t As New Timer With {.Interval = 200}
             AddHandler t.Tick, Sub() Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot frm).ToList().ForEach(Sub(f) f.Close())
             t.Start()
+            ' A run stopped by a line that is not a number leaves the output free for the next run.
+            GetType(GeoTransForm).GetField("InputFile", flags).SetValue(frm, badFile)
+            GetType(GeoTransForm).GetMethod("Button3_Click", flags).Invoke(frm, {Nothing, EventArgs.Empty})
+            GetType(GeoTransForm).GetField("InputFile", flags).SetValue(frm, inFile)
             GetType(GeoTransForm).GetMethod("Button3_Click", flags).Invoke(frm, {Nothing, EventArgs.Empty})
             t.Stop()
             ' The single-point tab keeps its own input units and output after the run.
