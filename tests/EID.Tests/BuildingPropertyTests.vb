@@ -43,11 +43,11 @@ Public Class BuildingPropertyTests
         Assert.Equal("0|0 30|0 30|20 0|20", String.Join(" ", TestDb.Query(EID.CDatabase, "SELECT UTME & '|' & UTMN FROM BLDGPNTS WHERE FACID=4 AND ID=1 AND TIER=1 ORDER BY PLOTORDER").Rows.Cast(Of DataRow).Select(Function(r) r(0))))
         Assert.Equal(4.0, CDbl(TestDb.Sql(EID.CDatabase, "SELECT NPTS FROM BLDG WHERE FACID=4 AND ID=1")))
 
-        ' Saved over an earlier file outside the project folder (the file dialog asks to overwrite it): the project
-        ' folder gets a copy of the chart written, not of the earlier file.
         ' A release without its location gets no placemark; a name with an ampersand stays readable XML.
         TestDb.Sql(EID.CDatabase, "INSERT INTO STACK (CO, FACID, AB, DIS, YEAR, STK, STACKNAME, SRCTYP, LON_WGS84, LAT_WGS84) VALUES (34, 4, 'SV', 'SAC', 2020, 1, 'VENT & FLUE', 'P', -121.49, 38.58)")
         TestDb.Sql(EID.CDatabase, "INSERT INTO STACK (CO, FACID, AB, DIS, YEAR, STK, STACKNAME, SRCTYP) VALUES (34, 4, 'SV', 'SAC', 2020, 2, 'UNPLACED', 'P')")
+        ' Saved over an earlier file outside the project folder (the file dialog asks to overwrite it): the project
+        ' folder gets a copy of the chart written, not of the earlier file.
         Dim Kml As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".kml")
         File.WriteAllText(Kml, "<kml/>")
         Dialogs.Answer(Sub() Entry.ExportChartToAKMLFileToolStripMenuItem.PerformClick(), PickFile(Kml), Press(DialogResult.OK), Press(DialogResult.OK), Press(DialogResult.OK))
