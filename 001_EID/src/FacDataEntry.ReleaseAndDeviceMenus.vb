@@ -329,7 +329,7 @@ Partial Public Class FacDataEntry
 
 
         ' The count shown is the number of selected devices. Each one also removes its PROCESS and
-        ' EMISSION rows.
+        ' EMISSION and EXCESS rows.
         Dim response As MsgBoxResult = MsgBox("You are about to delete " & Me.DataGridView2.SelectedRows.Count & " record(s) and all associated child records.  Are you sure you want to proceed?", MsgBoxStyle.YesNo, "Warning")
         If response = MsgBoxResult.Yes Then
 
@@ -342,7 +342,7 @@ Partial Public Class FacDataEntry
             Try
             objcmd.Transaction = conn.BeginTransaction()
 
-            ' All three deletes for a device use the same DEV value from the selected row, taken
+            ' All four deletes for a device use the same DEV value from the selected row, taken
             ' from column 0.
             For i = Me.DataGridView2.SelectedRows.Count - 1 To 0 Step -1
 
@@ -372,7 +372,7 @@ Partial Public Class FacDataEntry
                 strSQL = strSQL & " AND DEV=?"
 
                 objcmd.CommandText = strSQL
-                ' Cleared before each statement because the same command object carries all three
+                ' Cleared before each statement because the same command object carries all four
                 ' deletes.
                 objcmd.Parameters.Clear()
                 AddFacilityKeyParameters(objcmd)
@@ -382,6 +382,22 @@ Partial Public Class FacDataEntry
                 'now delete from EMISSION where same key
                 strSQL = ""
                 strSQL = "DELETE * FROM EMISSION WHERE"
+                strSQL = strSQL & " FACID=?"
+                strSQL = strSQL & " AND CO=?"
+                strSQL = strSQL & " AND AB=?"
+                strSQL = strSQL & " AND DIS=?"
+                strSQL = strSQL & " AND YEAR=?"
+                strSQL = strSQL & " AND DEV=?"
+
+                objcmd.CommandText = strSQL
+                objcmd.Parameters.Clear()
+                AddFacilityKeyParameters(objcmd)
+                objcmd.Parameters.AddWithValue("@DEV", Me.DataGridView2.SelectedRows(i).Cells(0).Value)
+                objcmd.ExecuteNonQuery()
+
+                'now delete from EXCESS where same key
+                strSQL = ""
+                strSQL = "DELETE * FROM EXCESS WHERE"
                 strSQL = strSQL & " FACID=?"
                 strSQL = strSQL & " AND CO=?"
                 strSQL = strSQL & " AND AB=?"

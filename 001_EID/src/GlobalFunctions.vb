@@ -215,6 +215,7 @@ Module GlobalFunctions
             str = Path.GetFileName(srReadLine.ReadLine)
             If str = Path.GetFileName(Filename) Then
                 ChkIfFileExistsInProject = True
+                srReadLine.Close()
                 Exit Function
             End If
 
@@ -933,6 +934,7 @@ Module GlobalFunctions
         myConnection_Pollutant.Open()
 
         If FACID <> "" Then
+            myConnection.Close()
             myConnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
             MyCommand = New OleDb.OleDbCommand
 
@@ -966,6 +968,8 @@ Module GlobalFunctions
 
             GetNumberEmsUserDFromDatabase = "Other (" & RowCount & ")"
         Else
+            myConnection.Close()
+            myConnection_Pollutant.Close()
             GetNumberEmsUserDFromDatabase = "Other (0)"
         End If
 
@@ -989,6 +993,7 @@ Module GlobalFunctions
         myConnection_Pollutant.Open()
 
         If FACID <> "" Then
+            myConnection.Close()
             myConnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
             MyCommand = New OleDb.OleDbCommand
 
@@ -1019,6 +1024,8 @@ Module GlobalFunctions
 
             GetNumberEmsToxicsFromDatabase = "Toxics (" & RowCount & ")"
         Else
+            myConnection.Close()
+            myConnection_Pollutant.Close()
             GetNumberEmsToxicsFromDatabase = "Toxics (0)"
         End If
 
@@ -1042,6 +1049,7 @@ Module GlobalFunctions
         myConnection_Pollutant.Open()
 
         If FACID <> "" Then
+            myConnection.Close()
             myConnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
             MyCommand = New OleDb.OleDbCommand
 
@@ -1072,6 +1080,8 @@ Module GlobalFunctions
 
             GetNumberEmsCriteriaFromDatabase = "Criteria (" & RowCount & ")"
         Else
+            myConnection.Close()
+            myConnection_Pollutant.Close()
             GetNumberEmsCriteriaFromDatabase = "Criteria (0)"
         End If
 
@@ -1095,6 +1105,7 @@ Module GlobalFunctions
         myConnection_Pollutant.Open()
 
         If FACID <> "" Then
+            myConnection.Close()
             myConnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & CDatabase & "")
             MyCommand = New OleDb.OleDbCommand
 
@@ -1125,6 +1136,8 @@ Module GlobalFunctions
 
             GetNumberSupFromDatabase = "Supplemental Data (" & RowCount & ")"
         Else
+            myConnection.Close()
+            myConnection_Pollutant.Close()
             GetNumberSupFromDatabase = "Supplemental Data (0)"
         End If
 

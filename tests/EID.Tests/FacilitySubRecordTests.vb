@@ -88,7 +88,7 @@ Public Class FacilitySubRecordTests
     End Sub
 
     <Fact>
-    Public Sub DeviceReKeyMovesItsChildRows()
+    Public Sub DeviceReKeyMovesItsChildRowsAndDeleteRemovesThem()
         Dim fde = Facility()
         TestDb.Sql(EID.CDatabase, "INSERT INTO DEVICE (CO, FACID, AB, DIS, YEAR, DEV) VALUES (19, 1, 'SC', 'SC', 2019, 5)")
         TestDb.Sql(EID.CDatabase, "INSERT INTO PROCESS (CO, FACID, AB, DIS, YEAR, DEV, PROID) VALUES (19, 1, 'SC', 'SC', 2019, 5, 1)")
@@ -96,6 +96,20 @@ Public Class FacilitySubRecordTests
         fde.UpdateDeviceandChildRecKeys(5, 7)
         Assert.Equal(0L, CLng(TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM PROCESS WHERE DEV=5") + TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM EMISSION WHERE DEV=5")))
         Assert.Equal(3L, CLng(TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM DEVICE WHERE DEV=7") + TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM PROCESS WHERE DEV=7") + TestDb.Sql(EID.CDatabase, "SELECT COUNT(*) FROM EMISSION WHERE DEV=7")))
+        ' Deleting the device takes its child rows with it, excess emissions included.
+        TestDb.Sql(EID.CDatabase, "INSERT INTO EXCESS (CO, FACID, AB, DIS, YEAR, DEV, PROID, POL) VALUES (19, 1, 'SC', 'SC', 2019, 7, 1, 71432)")
+        Dim Explorer As New EID.FacilityExplorer
+        Explorer.Show()
+        Dim Entry As New EID.FacDataEntry
+        Entry.SetAlphaRecord2("1", "", "19", "SC", "SC", "2019")
+        Entry.SetNewRecord(False)
+        Entry.Show()
+        Explorer.Dispose()
+        Entry.TreeView1.SelectedNode = Entry.TreeView1.Nodes(5)
+        Entry.DataGridView2.Rows(0).Selected = True
+        Dialogs.Answer(Sub() Entry.ToolStripMenuItem5.PerformClick(), Dialogs.Press(DialogResult.Yes))
+        Assert.Equal({0, 0, 0, 0}, {"DEVICE", "PROCESS", "EMISSION", "EXCESS"}.Select(Function(t) TestDb.Count(EID.CDatabase, t)).ToArray())
+        Entry.Dispose()
     End Sub
 
     <Fact>

@@ -51,6 +51,13 @@ Public Class QueryListTests
         Dialogs.Answer(Sub() Query.ExportToACSVFileToolStripMenuItem.PerformClick(), PickFile(Path.Combine(Folder, "a.csv")))
         Dialogs.Answer(Sub() Query.SaveToolStripMenuItem.PerformClick(), PickFile(Path.Combine(Folder, "a.qry")))
         Assert.Contains("SELECT FACID FROM FACILITY", File.ReadAllText(Path.Combine(Folder, "a.qry")))
+        ' That file opened, saved over itself, then as a new one, which rewrites the project's file list.
+        EID.QueryFile = Path.Combine(Folder, "a.qry")
+        Dim Other As New EID.QueryPage
+        Other.Show()
+        Dialogs.Answer(Sub() Other.SaveAsToolStripMenuItem1.PerformClick(), PickFile(Path.Combine(Folder, "a.qry")), Press(DialogResult.Yes))
+        Dialogs.Answer(Sub() Other.SaveAsToolStripMenuItem1.PerformClick(), PickFile(Path.Combine(Folder, "b.qry")))
+        Assert.Contains("b.qry", File.ReadAllText(Path.Combine(EID.AppFilesPath(), "HARPEIDzlist.txt")))
     End Sub
 
     <Fact>
